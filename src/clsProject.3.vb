@@ -22,7 +22,6 @@ Imports System.Runtime.InteropServices
 Imports System.ComponentModel
 
 Partial Friend Class clsProject
-    Friend Const EOM As Integer = 9999
 
     ' *******************************************************
     ' * Function WriteModelData() As Boolean

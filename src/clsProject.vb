@@ -16,7 +16,6 @@ Partial Friend Class clsProject
     Friend Shared DOStdDesc() As String = {"No DO Standard", "Fixed Minimum", "User-defined by Reach", "Natural DO Standard", "Special"}
 
     Friend Const MIN_DAM_HT As Double = 5.0
-    Friend Const MAX_DAM_HT As Double = 15
     ''' <summary>
     ''' EOM as a DSReach marks no further downstream reach, and the renumbering code never shifts
     ''' it.
