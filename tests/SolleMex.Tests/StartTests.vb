@@ -1,0 +1,18 @@
+''' <summary>
+''' The start: the main form is created and shown as My.Application does it.
+''' </summary>
+Public Class StartTests
+
+    <Fact>
+    Public Sub MainFormShowsItsMenus()
+        Using frm As New frmMain
+            frm.Show()
+            Application.DoEvents()
+            Assert.Equal("Georgia Dosag", frm.Text)
+            Dim Captions = frm.MenuMain.Items.Cast(Of ToolStripItem).Select(Function(m) m.Text.Replace("&", "")).ToList
+            Assert.Equal({"File", "Version", "Model", "Reports", "Help"}, Captions.Take(5))
+            Assert.True(frm.ToolbarMain.Items.Count > 0)
+        End Using
+    End Sub
+
+End Class
