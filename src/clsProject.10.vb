@@ -243,6 +243,7 @@ Partial Friend Class clsProject
                             Show(0) = True
                             Show(1) = True
                             Show(3) = True
+                            Show(27) = True
                             Show(5) = True
                             Show(6) = True
                             Show(11) = True
@@ -449,7 +450,7 @@ Partial Friend Class clsProject
                             Show(74) = True
                             Show(75) = .ToxicFlag
                             Show(76) = .ToxicFlag
-                            Show(71) = .Substance.Flag
+                            Show(77) = .Substance.Flag
                         Case enumReports.Reaeration
                             Show(0) = True
                             Show(1) = True

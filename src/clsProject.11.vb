@@ -570,16 +570,17 @@ Partial Friend Class clsProject
         End Sub
 
         ''' <summary>
-        ''' Empties the reach lists of Depth, Velocity, Reaeration, SOD, DODef and Flow_Soil only.
-        ''' Names, check flags and limits are kept.
+        ''' Empties the reach lists that the run fills. Names, check flags and limits are kept.
         ''' </summary>
         Public Sub Clear()
             Depth.ReachList = ""
             Velocity.ReachList = ""
             Reaeration.ReachList = ""
+            SODRate.ReachList = ""
             SOD.ReachList = ""
             DODef.ReachList = ""
             Flow_Soil.ReachList = ""
+            DobbinsDepth.ReachList = ""
         End Sub
     End Structure
 

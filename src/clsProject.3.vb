@@ -84,7 +84,7 @@ Partial Friend Class clsProject
                 WriteLine(fil, "")
                 WriteLine(fil, Int(.NetPRFlag), " = net P/R " & IIf(.NetPRFlag, "WILL", "will NOT") & " be used.")
                 WriteLine(fil, "")
-                WriteLine(fil, Int(.NH3InhibitFlag), " = Nitrification " & IIf(CInt(.NH3InhibitFlag) + 1, "IS", "is NOT") & " inhibited.")
+                WriteLine(fil, Int(.NH3InhibitFlag), " = Nitrification " & IIf(.NH3InhibitFlag, "IS", "is NOT") & " inhibited.")
                 WriteLine(fil, "")
                 WriteLine(fil, Int(.VelocityCoefType), " = Velocity coefficient " & IIf(.VelocityCoefType = enumInputType.itCalc, "WILL", "will NOT") & " be calculated (Georgia MPM Formula.).")
                 WriteLine(fil, .PoolRiffleType, " = EXPONENT type:  " & PoolRiffleDesc(.PoolRiffleType))

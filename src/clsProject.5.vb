@@ -275,7 +275,7 @@ Partial Friend Class clsProject
 
 				' Term drops below zero only when rho is negative (Height above about 29.4) and
 				' theta * rho * TempFactor is below -1.
-				If Term < 0.0# Then ErrorMsg("Negative term value computed for dam " & d + 1, Nothing)
+				If Term < 0.0# Then ErrorMsg("Negative term value computed for dam " & d, Nothing)
 
 				' WQF must take the deficit before it is reduced. After the next two lines it
 				' holds the deficit removed by the dam. Example: a deficit of 4 and Term 0.75

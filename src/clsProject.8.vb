@@ -570,9 +570,6 @@ Partial Friend Class clsProject
                 Case enumReportVars.FlowUsed, enumReportVars.Inflow, enumReportVars.SumFlow
                     strRval = .Flow.Flow
 
-                Case enumReportVars.FlowUsedMgd
-                    strRval = .Flow.CalcFlow
-
                 Case enumReportVars.VelocityFixed, enumReportVars.VelocityUsed, enumReportVars.Velocity
                     strRval = .Velocity.Velocity
 

@@ -169,7 +169,7 @@ Partial Public Class frmMain
                         fgReachProp.AddPropRow("Streamflow Option", clsProject.TypeDesc(CInt(.Flow.Type)), False, 0, False, False)
                         fgReachProp.AddPropRow("Fixed Flow, cfs", CStr(.Flow.Flow), False, 0, False, False)
                         fgReachProp.AddPropRow("HW Dr. Area, sq mi", CStr(.Area), False, 0, False, False)
-                        fgReachProp.AddPropRow("Stream Yield, cfs/sq mi", CStr(.Flow.Flow), False, 0, False, False)
+                        fgReachProp.AddPropRow("Stream Yield, cfs/sq mi", CStr(.Flow.Factor), False, 0, False, False)
                         fgReachProp.AddPropRow("Water Temperature, °C", CStr(.Temp), False, 0, False, False)
                         fgReachProp.AddPropRow("DO Option", clsProject.TypeDesc(CInt(.DOx.Type)), False, 0, False, False)
                         fgReachProp.AddPropRow("Fixed DO, mg/L", CStr(.DOx.DOx), False, 0, False, False)
@@ -255,7 +255,7 @@ Partial Public Class frmMain
                         fgReachProp.AddPropRow("CBODu2, 1/day", CStr(.KCBOD2), False, 0, False, False)
                         fgReachProp.AddPropRow("NBODu, 1/day", CStr(.K3d), False, 0, False, False)
                         fgReachProp.AddPropRow("TNH3, 1/day", CStr(.KNH3), False, 0, False, False)
-                        fgReachProp.AddPropRow(ThisProject.ProjectData.Substance.Name & ", " & ThisProject.ProjectData.Substance.Units, CStr(.KSubstance), False, 0, False, False)
+                        fgReachProp.AddPropRow(ThisProject.ProjectData.Substance.Name & ", 1/day", CStr(.KSubstance), False, 0, False, False)
 
                         fgReachProp.AddPropRow("Reaeration, SOD, Net P/R at 20°C", "", True, 0, False, False)
 
@@ -311,7 +311,7 @@ Partial Public Class frmMain
                         fgReachProp.AddPropRow("CBODu2, mg/L", CStr(.CBOD2), False, 0, False, False)
                         fgReachProp.AddPropRow("NBODu, mg/L", CStr(.NBOD), False, 0, False, False)
                         fgReachProp.AddPropRow("DO (+/-), mg/L", CStr(.DOx.DOx), False, 0, False, False)
-                        fgReachProp.AddPropRow("TNH3, mg/L", CStr(.KNH3), False, 0, False, False)
+                        fgReachProp.AddPropRow("TNH3, mg/L", CStr(.NH3), False, 0, False, False)
                         fgReachProp.AddPropRow(ThisProject.ProjectData.Substance.Name & ", " & ThisProject.ProjectData.Substance.Units, CStr(.Substance), False, 0, False, False)
 
                     ' The dam's data is not part of the reach record. It is found by searching the

@@ -164,10 +164,11 @@ Partial Public Class frmMain
                         fgReachProp.GetPropRow(ThisProject.ProjectData.Substance.Name & ", " & ThisProject.ProjectData.Substance.Units, .Substance, Nothing, False, "")
                         fgReachProp.GetPropRow("pH", .pH, Nothing, False, "")
                         fgReachProp.GetPropRow("CBODu, 1/day", .K1d, Nothing, False, "")
+                        .K1r = .K1d
                         fgReachProp.GetPropRow("CBODu2, 1/day", .KCBOD2, Nothing, False, "")
                         fgReachProp.GetPropRow("NBODu, 1/day", .K3d, Nothing, False, "")
                         fgReachProp.GetPropRow("TNH3, 1/day", .KNH3, Nothing, False, "")
-                        fgReachProp.GetPropRow(ThisProject.ProjectData.Substance.Name & ", " & ThisProject.ProjectData.Substance.Units, .KSubstance, Nothing, False, "")
+                        fgReachProp.GetPropRow(ThisProject.ProjectData.Substance.Name & ", 1/day", .KSubstance, Nothing, False, "")
                         With .K2
                             fgReachProp.GetPropRow("K2 Option", .Type, clsProject.TypeDesc, False, "")
                             fgReachProp.GetPropRow("Fixed K2, 1/day", .K2, Nothing, False, "")
@@ -206,7 +207,7 @@ Partial Public Class frmMain
                         fgReachProp.GetPropRow("CBODu2, mg/L", .CBOD2, Nothing, False, "")
                         fgReachProp.GetPropRow("NBODu, mg/L", .NBOD, Nothing, False, "")
                         fgReachProp.GetPropRow("DO (+/-), mg/L", .DOx.DOx, Nothing, False, "")
-                        fgReachProp.GetPropRow("TNH3, mg/L", .KNH3, Nothing, False, "")
+                        fgReachProp.GetPropRow("TNH3, mg/L", .NH3, Nothing, False, "")
                         fgReachProp.GetPropRow(ThisProject.ProjectData.Substance.Name & ", " & ThisProject.ProjectData.Substance.Units, .Substance, Nothing, False, "")
                     ElseIf .Type = clsProject.enumReachType.rtDam Then
                         Dim D As Integer

@@ -203,16 +203,6 @@ Partial Public Class frmMain
 
                         ' The branch-end point is plotted at the branch's own river mile.
                         aData.Add(New clsChartData(Math.Round(nDSRMile, 2), Math.Round(d, 2), nReach))
-                        If chkReachNumbers.Checked Then                                                 '-- show reach number
-                            Dim t2 As C1.Win.Chart.Annotation.Text = New C1.Win.Chart.Annotation.Text
-                            t2.Content = nReach
-                            t2.Position = C1.Chart.Annotation.AnnotationPosition.Top
-                            t2.Attachment = C1.Chart.Annotation.AnnotationAttachment.DataIndex
-                            t2.SeriesIndex = chtProfile.Series.Count
-                            t2.PointIndex = nCount
-
-                            lyrProfile.Annotations.Add(t2)
-                        End If
                         nCount += 1
 
                         '-- Populate the chart
@@ -236,9 +226,9 @@ Partial Public Class frmMain
                                 .Position = C1.Chart.Annotation.AnnotationPosition.Top
                                 .Attachment = C1.Chart.Annotation.AnnotationAttachment.DataIndex
                                 ' The series has been added by now, so its index is one less than
-                                ' the count.
+                                ' the count; the end point is the last one added.
                                 .SeriesIndex = chtProfile.Series.Count - 1
-                                .PointIndex = nCount
+                                .PointIndex = nCount - 1
                             End With
                             lyrProfile.Annotations.Add(t2)
                         End If
@@ -334,7 +324,7 @@ Partial Public Class frmMain
                     Next
                     .ComboList = s
 
-                ElseIf PropName Like "DO Standard*" Then
+                ElseIf PropName = "DO Standard" Then
                     s = ""
                     For i As Integer = 0 To 4
                         s &= IIf(s = "", "", "|") & DOStdDesc(i)

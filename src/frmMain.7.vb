@@ -113,7 +113,7 @@ Partial Public Class frmMain
                     .BotFrac = fgScaleFactors.GetCell(row, 1, Nothing, True)
                     .Kpr = fgScaleFactors.GetCell(row, 1, Nothing, True)
                     .K1d = fgScaleFactors.GetCell(row, 1, Nothing, True)
-                    .CBOD2 = fgScaleFactors.GetCell(row, 1, Nothing, True)
+                    .Kcbod2 = fgScaleFactors.GetCell(row, 1, Nothing, True)
                     .K3d = fgScaleFactors.GetCell(row, 1, Nothing, True)
                     .KNH3 = fgScaleFactors.GetCell(row, 1, Nothing, True)
                     .KSubstance = fgScaleFactors.GetCell(row, 1, Nothing, True)
@@ -137,13 +137,9 @@ Partial Public Class frmMain
                         .SOD.UBound = CDbl(fgBounds.GetCell(row, 3, Nothing, True))
 
                         'Checks
-                        .DONeg.CheckIt = lstIntegrity.GetItemChecked(0)
-                        ' The list positions map to fixed checks: 0 is DONeg, 1 is DOHigh, 2 is
-                        ' DODef and 3 is Flow_Soil. GetItemChecked throws if the list has fewer
-                        ' than four items.
-                        .DOHigh.CheckIt = lstIntegrity.GetItemChecked(1)
-                        .DODef.CheckIt = lstIntegrity.GetItemChecked(2)
-                        .Flow_Soil.CheckIt = lstIntegrity.GetItemChecked(3)
+                        ' The list positions map to fixed checks: 0 is DODef and 1 is Flow_Soil.
+                        .DODef.CheckIt = lstIntegrity.GetItemChecked(0)
+                        .Flow_Soil.CheckIt = lstIntegrity.GetItemChecked(1)
                     End With
                 End With
 

@@ -67,7 +67,7 @@ Partial Public Class frmMain
                 'Size the columns
                 With fg
                     .Cols.Fixed = 1
-                    For I = 0 To 7 - 1
+                    For I = 0 To 7
                         ' Widths come from sample strings measured in the grid font, plus 10
                         ' percent.
                         .Cols(I).WidthDisplay = CreateGraphics.MeasureString(CStr(Choose(I + 1, "BranchXX", "12345678901234567890123456789012345", "12345678901234567890123456789012345", "Main Stem", "Computed?", "Tsivoglou/Wallace", "Dobbins-O'Connor", "Georgia Soil Equation")), .Styles.Normal.Font).Width * 1.1
@@ -272,7 +272,7 @@ Partial Public Class frmMain
                 Else
                     btnImportStd.Visible = False
                     fgStandards.SetRow(Row, "Reach|No.", "Reach|Name", "Allowable DO|mg/L")
-                    If .DOStd.Type <> clsProject.enumDOStd.doByReach Then fg.SetReadOnlyColumn(2)
+                    If .DOStd.Type <> clsProject.enumDOStd.doByReach Then fgStandards.SetReadOnlyColumn(2)
                 End If
 
                 For Branch = 1 To .NumBranches

@@ -165,8 +165,8 @@ Partial Public Class frmMain
 			End Select
 
 			'refresh calculated values
-			ThisProject.CalcDepth()
 			ThisProject.CalcFlow()
+			ThisProject.CalcDepth()
 			ThisProject.CalcVelocity()
 			ThisProject.CalcDoDef()
 			ThisProject.CalcReaeration()
@@ -416,6 +416,7 @@ Partial Public Class frmMain
 									.Substance = fgStreams.GetCell(r, c, Nothing, False)
 									' Rates follow the substance load directly, in columns 30-34.
 									.K1d = fgStreams.GetCell(r, c, Nothing, False)
+									.K1r = .K1d
 									.KCBOD2 = fgStreams.GetCell(r, c, Nothing, False)
 									.K3d = fgStreams.GetCell(r, c, Nothing, False)
 									.KNH3 = fgStreams.GetCell(r, c, Nothing, False)
