@@ -720,11 +720,40 @@ Partial Friend Class clsProject
         btSubBranch8
         btSubBranch9
         btSubBranchMax
+        ' The loops over branch types run from btIntake down to btMainStream.
+        btIntake = btSubBranchMax
+        btMainStream = btMainStem
     End Enum
 
     Friend Enum enumInputType
         itInput
         itCalc
+        ' TypeDesc(0), "Fixed", is the entered value.
+        Fixed = itInput
+    End Enum
+
+    ''' <summary>
+    ''' Depth, DO and velocity coefficient types are enumInputType values; these names are the
+    ''' entered (user) value, itInput.
+    ''' </summary>
+    Friend Enum enumDepthType
+        dtEnter = enumInputType.itInput
+    End Enum
+
+    Friend Enum enumDOxType
+        dxEnter = enumInputType.itInput
+    End Enum
+
+    Friend Enum enumPreBuildOrUser
+        User = enumInputType.itInput
+    End Enum
+
+    ''' <summary>
+    ''' The part of the rates CalcRates computes: 1 and 2 compute only part of them, FlowThru (0)
+    ''' all of them.
+    ''' </summary>
+    Friend Enum enumCalcRatesType
+        FlowThru = 0
     End Enum
 
     ''' <summary>
@@ -929,6 +958,11 @@ Partial Friend Class clsProject
         CMC_Absent
         NH3Violation
         Null
+        ' The custom table variables run from ReachNum to ComputedDO14 and from CBODu to
+        ' ToxLimit.
+        ComputedDO14 = SumArea
+        CBODu = Depth
+        ToxLimit = NH3Violation
     End Enum
 
     Public Enum enumReportReachBranch
