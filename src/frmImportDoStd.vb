@@ -1,0 +1,3 @@
+Public Class frmImportDoStd
+
+End Class
