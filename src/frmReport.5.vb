@@ -383,14 +383,14 @@ Partial Public Class frmReport
                                 Idx += 1
                             End If
                         Next
-                        ThisProject.BuildReport(Reports, Grid, OutputTo, 0, Nothing)
+                        ThisProject.BuildReport(Reports, Grid, frm.OutputTo, 0, Nothing)
                     Else
                         Dim Reports(0) As clsProject.enumReports
                         For I As Integer = 0 To .Items.Count - 1
                             SaveSetting("DOSAG", "Reports", .Items(I), .GetItemChecked(I))
                             If .GetItemChecked(I) Then
                                 Reports(0) = Choose(I + 1, clsProject.enumReports.CalculatedReachRpt, clsProject.enumReports.WastewaterRpt, clsProject.enumReports.ProcessedReachRpt, clsProject.enumReports.DoSummaryRpt, clsProject.enumReports.DecayRatesRpt, clsProject.enumReports.ReaerationRpt, clsProject.enumReports.DoDefPart, clsProject.enumReports.AmmoniaRpt, clsProject.enumReports.Custom)
-                                ThisProject.BuildReport(Reports, Grid, OutputTo, 0, Nothing)
+                                ThisProject.BuildReport(Reports, Grid, frm.OutputTo, 0, Nothing)
                             End If
                         Next
                     End If
