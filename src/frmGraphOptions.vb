@@ -1,11 +1,11 @@
 Public Class frmGraphOptions
 
-  Private Sub chkX_CheckedChanged(sender As Object, e As EventArgs)
+  Private Sub chkX_CheckedChanged(sender As Object, e As EventArgs) Handles chkX.CheckedChanged
     txtMinX.Enabled = Not (chkX.Checked)
     txtMaxX.Enabled = Not (chkX.Checked)
   End Sub
 
-  Private Sub chkY_CheckedChanged(sender As Object, e As EventArgs)
+  Private Sub chkY_CheckedChanged(sender As Object, e As EventArgs) Handles chkY.CheckedChanged
     txtMinY.Enabled = Not (chkY.Checked)
     txtMaxY.Enabled = Not (chkY.Checked)
   End Sub

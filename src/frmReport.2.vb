@@ -64,10 +64,12 @@ Partial Public Class frmReport
             .Footnote = GetSetting("DOSAG", "GraphOptions", "Footnote", "")
         End With
         ' Setting Checked can raise CheckStateChanged, whose handler copies all three check boxes
-        ' back into GraphOptions and redraws chtData, so GraphOptions must be loaded before these
-        ' lines.
-        chkCalData.Checked = GraphOptions.Display_calibration
-        chkReachNumbers.Checked = GraphOptions.Label_computed_number
+        ' back into GraphOptions and redraws chtData, so the three options are read into locals
+        ' before any box is set.
+        Dim blnStd As Boolean = GraphOptions.Display_DO_standards, blnCal As Boolean = GraphOptions.Display_calibration, blnNumbers As Boolean = GraphOptions.Label_computed_number
+        chkStdData.Checked = blnStd
+        chkCalData.Checked = blnCal
+        chkReachNumbers.Checked = blnNumbers
 
         fgSummary.SetHeadings("Branch|No.~Branch|Name~Reach|Number~Minimum DO|River Mile~Minimum DO|(mg/L)")
         With ThisProject.ProjectData
@@ -85,7 +87,7 @@ Partial Public Class frmReport
                 Dim intReachAtMinimum As Integer
                 Dim intCount As Integer
                 For intCount = 1 To .Branch(intBranch).NumReaches
-                    With .Reach(intCount).Calibration
+                    With .Reach(intReach).Calibration
                         If Not Double.IsNaN(.CBOD) Or Not Double.IsNaN(.CBOD2) Or Not Double.IsNaN(.Depth) _
                             Or Not Double.IsNaN(.DODef) Or Not Double.IsNaN(.DOSat) Or Not Double.IsNaN(.DOx) _
                             Or Not Double.IsNaN(.Flow) Or Not Double.IsNaN(.NBOD) Or Not Double.IsNaN(.NH3) _
@@ -95,7 +97,7 @@ Partial Public Class frmReport
                         End If
                     End With
 
-                    With .Reach(intCount).DoStd
+                    With .Reach(intReach).DoStd
                         If .MinDO <> 0.0# Then bStdData = True
                     End With
                     chkCalData.Enabled = bCalibrationData
@@ -109,7 +111,7 @@ Partial Public Class frmReport
                     'Special case of starting reach of model
                     If intBranch = 1 AndAlso intCount = .Branch(intBranch).NumReaches _
                         AndAlso .Branch(intBranch).DOx.CalcDO < dblDOMin Then
-                        dblDOMin = .Reach(intBranch).DoMin
+                        dblDOMin = .Branch(intBranch).DOx.CalcDO
                         dblRMile = .DSRMile
                         ' 9999 marks the end of the model rather than a real reach; the row shows
                         ' "EOM" and "End of Model", and 9999 itself appears in the reach column.

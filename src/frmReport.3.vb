@@ -67,7 +67,7 @@ Partial Public Class frmReport
         End If
 
         If TabMain.SelectedIndex = 3 Or (dlg.optAllTabs.Checked And dlg.chkAllGraphs.Checked) Then
-            TempStr = IIf(cboBranch.SelectedIndex = 0, "All Branches", "Branch " & cboBranch.Text) & "--".Replace("/", "--")
+            TempStr = CStr(IIf(cboBranch.SelectedIndex = 0, "All Branches", "Branch " & cboBranch.Text) & "--").Replace("/", "--")
             ' A single chart skips the print document. It is closed and set to Nothing, and the
             ' chart goes straight to Excel or the printer, so the final Print call is skipped.
             If dlg.optThisGrid.Checked Then
@@ -103,7 +103,7 @@ Partial Public Class frmReport
         If TabMain.SelectedIndex = 4 Or dlg.optAllTabs.Checked Then
             TempStr = "Partition--" & IIf(cboBranch.SelectedIndex = 0, "All Branches", "Branch " & cboBranch.Text) & ": "
             For i = 0 To ":\/?[]".Length - 1
-                TempStr.Replace(":\/?[]"(i), "_")
+                TempStr = TempStr.Replace(":\/?[]"(i), "_")
             Next
             If TabPart.SelectedIndex = 0 Or dlg.optAllTabs.Checked Then
                 ' The whole partition category list is output only when all tabs are chosen.
@@ -137,7 +137,7 @@ Partial Public Class frmReport
                         System.Windows.Forms.MessageBox.Show("You cannot export a chart to a text file.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
                 Else
-                    For PageNum = 0 To (cboCategoryPart.Items.Count - 2)
+                    For PageNum = 0 To (cboCategoryPart.Items.Count - 1)
                         cboCategoryPart.SelectedIndex = PageNum
                         OutputDoc.AddImage(chtPartition, TempStr & cboCategoryPart.Text)
                     Next
@@ -149,15 +149,15 @@ Partial Public Class frmReport
         If TabMain.SelectedIndex = 5 Or dlg.optAllTabs.Checked Then
             TempStr = "Calibration--" & IIf(cboBranch.SelectedIndex = 0, "All Branches", "Branch " & cboBranch.Text) & ": "
             For i = 0 To ":\/?[]".Length - 1
-                TempStr.Replace(":\/?[]"(i), "_")
+                TempStr = TempStr.Replace(":\/?[]"(i), "_")
             Next
             If TabCal.SelectedIndex = 0 Or dlg.optAllTabs.Checked Then
                 If Not dlg.optThisGrid.Checked Then
-                    For PageNum = 0 To (cboCategoryTable.Items.Count - 2)
+                    For PageNum = 0 To (cboCategoryCal.Items.Count - 1)
                         cboCategoryCal.SelectedIndex = PageNum
                         OutputDoc.AddGridContents(TempStr & cboCategoryCal.Text, fgCalibration, 0, False)
                     Next
-                    cboCategoryTable.SelectedIndex = 0
+                    cboCategoryCal.SelectedIndex = 0
                 Else
                     OutputDoc.AddGridContents(TempStr & cboCategoryCal.Text, fgCalibration, 0, False)
                 End If
@@ -171,7 +171,7 @@ Partial Public Class frmReport
                     End If
                     If dlg.OutputTo = enumOutput.outputExcel Then
                         Dim excel As New clsExcel
-                        excel.ExportC1Chart(chtCalibration, TempStr & cboCategoryPart.Text, "", Nothing)
+                        excel.ExportC1Chart(chtCalibration, TempStr & cboCategoryCal.Text, "", Nothing)
                         excel.Close()
                     ElseIf dlg.OutputTo = enumOutput.outputPrint Then
                         PrintChart(chtCalibration, False)

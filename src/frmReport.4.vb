@@ -103,7 +103,7 @@ Partial Public Class frmReport
             If (cboCategory.SelectedIndex = -1) Then Exit Sub
             iBranch = cboBranch.SelectedIndex
             ' Now set up the graph
-            Call SetupChart(chtPlot, CStr(IIf(iBranch = 0, "All Branches", projData.Branch(iBranch).Name)), CStr(IIf(blnDifferences, cboCategory.Text & IIf(blnDifferences, " (Computed)", ""), "River Mile")), cboCategory.Text & IIf(whichChart = enumChart.chtPartition, " (Partition)", " (Observed)"))
+            Call SetupChart(chtPlot, CStr(IIf(iBranch = 0, "All Branches", projData.Branch(iBranch).Name)), CStr(IIf(blnDifferences, cboCategory.Text & IIf(whichChart = enumChart.chtPartition, " (Partition)", " (Observed)"), "River Mile")), cboCategory.Text & IIf(blnDifferences, " (Computed)", ""))
             chtPlot.Legend.Position = CType(IIf(chkLegendHere.Checked, C1.Chart.Position.Bottom, C1.Chart.Position.None), C1.Chart.Position)
             chtPlot.ChartType = CType(IIf(blnDifferences, C1.Chart.ChartType.LineSymbols, C1.Chart.ChartType.Line), C1.Chart.ChartType)
 
@@ -167,9 +167,9 @@ Partial Public Class frmReport
 
                         ' Standard?
                         Dim serDOStds As C1.Win.Chart.Series = Nothing
-                        ' The DO standard line is built only on the data chart, when the category
-                        ' text matches exactly.
-                        If whichChart = enumChart.chtData And Me.GraphOptions.Display_DO_standards And cboCategory.SelectedItem = "Dissolved Oxygen (mg/L)" Then
+                        ' The DO standard line is built only on the data chart, for the two
+                        ' Dissolved Oxygen categories.
+                        If whichChart = enumChart.chtData And Me.GraphOptions.Display_DO_standards And cboCategory.SelectedItem Like "*Dissolved Oxygen (mg/L)" Then
                             serDOStds = New C1.Win.Chart.Series
                             With serDOStds
                                 .Name = projData.Branch(iBranch).Name & " - DO Std"
@@ -253,9 +253,9 @@ Partial Public Class frmReport
                         iPoint = 0
                         For i = 1 To projData.Branch(iBranch).NumReaches
                             With projData.Reach(iReach)
-                                ' Categories from index 9 on are plotted only for stream reaches.
+                                ' Categories from index 10 on are plotted only for stream reaches.
                                 ' Skipped reaches add no point and do not advance iPoint.
-                                If cboCategory.SelectedIndex < 9 Or .Type = clsProject.enumReachType.rtStream Then
+                                If cboCategory.SelectedIndex < 10 Or .Type = clsProject.enumReachType.rtStream Then
                                     If (Me.GraphOptions.Display_computed) Then
                                         ' Choose is 1-based, hence SelectedIndex + 1. The order of
                                         ' these values must match the order of the category list,
@@ -307,7 +307,7 @@ Partial Public Class frmReport
                                             ' every list filled in this pass, and each label
                                             ' attaches to its own point.
                                             ubtext.PointIndex = iPoint
-                                            ubtext.Attachment = AnnotationAttachment.DataCoordinate
+                                            ubtext.Attachment = AnnotationAttachment.DataIndex
                                             ubtext.SeriesIndex = chtPlot.Series.IndexOf(serProjected)
                                             lyrAnnotations.Annotations.Add(ubtext)
                                         End If
@@ -326,7 +326,7 @@ Partial Public Class frmReport
                                                 ' are shown, the name replaces the suffix.
                                                 .Content = iReach & IIf(Me.GraphOptions.Label_calibration_name, ". " & projData.Reach(iReach).Name, Choose(projData.Reach(iReach).Type, "", " (I)", " (D)", " (T)", " (B)", " (DAM)"))
                                                 .Position = AnnotationPosition.Top
-                                                .Attachment = AnnotationAttachment.DataCoordinate
+                                                .Attachment = AnnotationAttachment.DataIndex
                                                 .SeriesIndex = chtPlot.Series.IndexOf(serCalibrations)
                                                 .PointIndex = iPoint
                                             End With
@@ -343,7 +343,7 @@ Partial Public Class frmReport
                                                 .Content = iReach & IIf(Me.GraphOptions.Label_DOStd_name, ". " & projData.Reach(iReach).Name, Choose(projData.Reach(iReach).Type, "", " (I)", " (D)", " (T)", " (B)", " (DAM)"))
                                                 .Position = AnnotationPosition.Top
                                                 .PointIndex = iPoint
-                                                .Attachment = AnnotationAttachment.DataCoordinate
+                                                .Attachment = AnnotationAttachment.DataIndex
                                                 .SeriesIndex = chtPlot.Series.IndexOf(serDOStds)
                                             End With
                                             lyrAnnotations.Annotations.Add(ubcalibrationtext)
@@ -404,7 +404,7 @@ Partial Public Class frmReport
                                             .Content = ubenglabel
                                             .Position = AnnotationPosition.Top
                                             .PointIndex = iPoint
-                                            .Attachment = AnnotationAttachment.DataCoordinate
+                                            .Attachment = AnnotationAttachment.DataIndex
                                             .SeriesIndex = chtPlot.Series.IndexOf(serProjected)
                                         End With
                                         ' ubprojected(iPoint) is the branch-end point just added.
@@ -428,7 +428,7 @@ Partial Public Class frmReport
                                             .Content = ubCalibrationLabel
                                             .Position = AnnotationPosition.Top
                                             .PointIndex = iPoint
-                                            .Attachment = AnnotationAttachment.DataCoordinate
+                                            .Attachment = AnnotationAttachment.DataIndex
                                             .SeriesIndex = chtPlot.Series.IndexOf(serCalibrations)
                                         End With
                                         ' ubcalibration(iPoint) is the branch-end point just
@@ -439,7 +439,7 @@ Partial Public Class frmReport
                                 End If
 
                                 If whichChart = enumChart.chtData And Me.GraphOptions.Display_DO_standards Then
-                                    If cboCategory.SelectedItem = "Dissolved Oxygen (mg/L)" Then
+                                    If cboCategory.SelectedItem Like "*Dissolved Oxygen (mg/L)" Then
                                         ubdata.Add(New clsChartData(.RMile, .DoStd.CalcMinDO, .DSReach))
 
                                         If Me.GraphOptions.Label_DOStd_number Or Me.GraphOptions.Label_DOStd_name Then
@@ -455,7 +455,7 @@ Partial Public Class frmReport
                                                 .Content = ubCalibrationLabel
                                                 .Position = AnnotationPosition.Top
                                                 .PointIndex = iPoint
-                                                .Attachment = AnnotationAttachment.DataCoordinate
+                                                .Attachment = AnnotationAttachment.DataIndex
                                                 .SeriesIndex = chtPlot.Series.IndexOf(serDOStds)
                                             End With
                                             ' ubdata(iPoint) is taken to be the branch-end
@@ -473,9 +473,8 @@ Partial Public Class frmReport
                         If Me.GraphOptions.AutoX Then Call modCommon.SetAxisLimits(chtPlot, chtPlot.AxisX, Not blnDifferences)
                         If Me.GraphOptions.AutoY Then Call modCommon.SetAxisLimits(chtPlot, chtPlot.AxisY, Not blnDifferences)
 
-                        ' Bottom labels for any reach type are drawn only when stream labels are
-                        ' on.
-                        If Me.GraphOptions.Label_streams Then
+                        ' Bottom labels are drawn when the label option of any reach type is on.
+                        If Me.GraphOptions.Label_streams Or Me.GraphOptions.Label_intakes Or Me.GraphOptions.Label_discharges Or Me.GraphOptions.Label_tributaries Or Me.GraphOptions.Label_branches Or Me.GraphOptions.Label_dams Then
                             'Now loop through stream reaches
                             iReach = projData.Branch(iBranch).USReach
                             For i = 1 To projData.Branch(iBranch).NumReaches

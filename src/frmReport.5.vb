@@ -204,10 +204,10 @@ Partial Public Class frmReport
                             ' Choose evaluates every argument, and an index outside 0 to 13
                             ' returns Nothing, which becomes 0.
                             CurValue = Choose(cbo.SelectedIndex + 1, .SumFlow, .xDO, .DoMin, .xDoDef, .DOSat, .xCBOD, .xCBOD2, .xNBOD, .xNH3, .xSubstance, .Velocity.CalcVelocity, .Depth.CalcDepth, .Temp, .xPH)
-                            ' Categories from index 9 on (substance, velocity, depth, temperature,
-                            ' pH) apply only to stream reaches. Other reach types get NaN, so they
-                            ' are left out of the statistics.
-                            If cbo.SelectedIndex >= 9 And .Type <> clsProject.enumReachType.rtStream Then CurValue = Double.NaN
+                            ' Categories from index 10 on (velocity, depth, temperature, pH) apply
+                            ' only to stream reaches. Other reach types get NaN, so they are left
+                            ' out of the statistics.
+                            If cbo.SelectedIndex >= 10 And .Type <> clsProject.enumReachType.rtStream Then CurValue = Double.NaN
                             If IsCalibration Then
                                 With .Calibration
                                     ' Minimum DO has no measured counterpart, so it is NaN here.
