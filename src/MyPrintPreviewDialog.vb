@@ -27,7 +27,7 @@ Public Class MyPrintPreviewDialog
     End Sub
 
     Private Sub SavePosition(ByVal sender As Object, ByVal e As EventArgs)
-        SaveWindowPos("DOSAG", "", Me.Left, Me.Top, Me.Width, Me.Height, Me.WindowState)
+        SaveWindowPos("DOSAG", "PrintPreview", Me.Left, Me.Top, Me.Width, Me.Height, Me.WindowState)
         SaveSetting("DOSAG", "PrintPreview", "Zoom", Me.PrintPreviewControl.Zoom)
         SaveSetting("DOSAG", "PrintPreview", "AutoZoom", Me.PrintPreviewControl.AutoZoom)
     End Sub
