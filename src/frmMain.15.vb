@@ -4,22 +4,95 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
+    ''' The input reports, in the order of the Reports menu and the Multiple Reports list.
+    ''' </summary>
+    Private ReadOnly InputReports() As clsProject.enumReports = {clsProject.enumReports.GeneralInput, clsProject.enumReports.BranchInput, clsProject.enumReports.StructureInput, clsProject.enumReports.GeometryInput, clsProject.enumReports.FlowInput, clsProject.enumReports.WaterQualityInput, clsProject.enumReports.IntakesDischargesInput, clsProject.enumReports.DecayInput, clsProject.enumReports.ReaerationInput, clsProject.enumReports.AllDataInput}
+
+    ''' <summary>
     ''' File menu Print Preview, Print, Send to Text File and Send to Excel: the input data of the
-    ''' model version shown.
+    ''' model version shown, as the input reports (all but All Input Data, which repeats them) in
+    ''' one document.
     ''' </summary>
     Private Sub Output(ByVal Dest As enumOutput)
+        Try
+            Dim Reports(InputReports.Length - 2) As clsProject.enumReports
+            Array.Copy(InputReports, Reports, Reports.Length)
+            RunReports(Reports, Dest)
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Builds reports of the version shown from what the form holds now: the form is saved into
+    ''' ThisProject and the model recalculated (silently) for the counts and computed flows.
+    ''' GeneralInput and BranchInput read this form's grids.
+    ''' </summary>
+    Private Sub RunReports(ByVal Reports() As clsProject.enumReports, ByVal Dest As enumOutput)
+        Cursor = Cursors.WaitCursor
+        SaveForm()
+        ThisProject.CalcProcess(True)
+        ThisProject.BuildReport(Reports, New MyFlexGrid, Dest, 0, Me)
+        Cursor = Cursors.Default
     End Sub
 
     ''' <summary>
     ''' Reports menu: each input report goes to print preview.
     ''' </summary>
     Private Sub msReports_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles msReportsGeneral.Click, msReportsBranch.Click, msReportsReach.Click, msReportsGeometry.Click, msReportsFlow.Click, msReportsWQ.Click, msReportsIntakes.Click, msReportsDecay.Click, msReportsReaer.Click, msReportsAll.Click
+        Try
+            Dim Items() As ToolStripMenuItem = {msReportsGeneral, msReportsBranch, msReportsReach, msReportsGeometry, msReportsFlow, msReportsWQ, msReportsIntakes, msReportsDecay, msReportsReaer, msReportsAll}
+            RunReports(New clsProject.enumReports() {InputReports(Array.IndexOf(Items, sender))}, enumOutput.outputPreview)
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
     End Sub
 
+    ''' <summary>
+    ''' Reports|Multiple Reports: the checked input reports, each in a document of its own or
+    ''' combined, to the destination chosen. As frmReport's Multiple Reports, the check states are
+    ''' kept in the registry (DOSAG\Input Reports\&lt;caption&gt;).
+    ''' </summary>
     Private Sub msReportsMultiple_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles msReportsMultiple.Click, tsBtnMult.Click
+        Dim frm As New frmMultipleReports
+        Try
+            Dim Items() As ToolStripMenuItem = {msReportsGeneral, msReportsBranch, msReportsReach, msReportsGeometry, msReportsFlow, msReportsWQ, msReportsIntakes, msReportsDecay, msReportsReaer, msReportsAll}
+            With frm.lstReports
+                For i As Integer = 0 To Items.Length - 1
+                    ' The captions without "&", so "Stream &Flow && Velocity" reads "Stream Flow & Velocity".
+                    Dim Caption As String = Items(i).Text.Replace("&&", Chr(0)).Replace("&", "").Replace(Chr(0), "&")
+                    .Items.Add(Caption, CBool(GetSetting("DOSAG", "Input Reports", Caption, False)))
+                Next
+            End With
+            If frm.ShowDialog(Me) = DialogResult.OK Then
+                Dim Checked As New List(Of clsProject.enumReports)
+                With frm.lstReports
+                    For i As Integer = 0 To .Items.Count - 1
+                        SaveSetting("DOSAG", "Input Reports", .Items(i), .GetItemChecked(i))
+                        If .GetItemChecked(i) Then Checked.Add(InputReports(i))
+                    Next
+                End With
+                If frm.chkCombine.Checked Then
+                    If Checked.Count > 0 Then RunReports(Checked.ToArray, frm.OutputTo)
+                Else
+                    For Each Report As clsProject.enumReports In Checked
+                        RunReports(New clsProject.enumReports() {Report}, frm.OutputTo)
+                    Next
+                End If
+            End If
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
+        frm.Dispose() : frm = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Reports|Report Options: the headings of the version shown.
+    ''' </summary>
     Private Sub msReportsOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles msReportsOptions.Click
+        Dim frm As New frmReportOptions
+        frm.ShowDialog(Me)
+        frm.Dispose() : frm = Nothing
     End Sub
 
 End Class

@@ -72,6 +72,7 @@ Partial Class frmMultipleReports
         'optPreview
         '
         Me.optPreview.AutoSize = True
+        Me.optPreview.Checked = True
         Me.HelpProvider1.SetHelpString(Me.optPreview, "Show the pages on screen before printing.")
         Me.optPreview.Location = New System.Drawing.Point(15, 22)
         Me.optPreview.Name = "optPreview"

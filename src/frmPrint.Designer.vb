@@ -46,7 +46,6 @@ Partial Class frmPrint
         '
         'dlgPrint
         '
-        Me.dlgPrint.AllowSomePages = True
         Me.dlgPrint.Document = Me.PrintDoc
         Me.dlgPrint.UseEXDialog = True
         '

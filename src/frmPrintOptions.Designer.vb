@@ -54,6 +54,7 @@ Partial Class frmPrintOptions
         'optPreview
         '
         Me.optPreview.AutoSize = True
+        Me.optPreview.Checked = True
         Me.HelpProvider1.SetHelpString(Me.optPreview, "Show the pages on screen before printing.")
         Me.optPreview.Location = New System.Drawing.Point(15, 22)
         Me.optPreview.Name = "optPreview"
@@ -122,6 +123,7 @@ Partial Class frmPrintOptions
         'optThisGrid
         '
         Me.optThisGrid.AutoSize = True
+        Me.optThisGrid.Checked = True
         Me.HelpProvider1.SetHelpString(Me.optThisGrid, "Only the table or graph now shown.")
         Me.optThisGrid.Location = New System.Drawing.Point(15, 22)
         Me.optThisGrid.Name = "optThisGrid"
