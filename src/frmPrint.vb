@@ -27,9 +27,14 @@ Public Class frmPrint
         Public KeepTogether As Boolean
         Public IsHeading As Boolean
         Public Picture As Bitmap
-        ' Column widths and font scale, measured when the block is first printed.
+        ' Column widths, font scale and bands of columns, measured when the block is first
+        ' printed.
         Public Widths() As Single
         Public Scale As Single
+        Public Bands As List(Of Integer())
+        ' Text lines straight under a table (its symbol row, theta row and notes) line up with
+        ' the table's columns.
+        Public Table As clsBlock
     End Class
 
     Private Blocks As New List(Of clsBlock)
@@ -39,9 +44,15 @@ Public Class frmPrint
     Private Underlined As New HashSet(Of String)
     Private FitWidth As Boolean = True
 
-    ' Where printing has got to.
+    ' Where printing has got to: the row, the page, and the band of columns of the table
+    ' being printed.
     Private NextRow As Integer
     Private PageNum As Integer
+    Private BandTable As clsBlock
+    Private Band As Integer
+
+    ' The smallest type a wide table is fitted with, as a part of the normal size.
+    Private Const MinScale As Single = 0.7
 
     Private Shared ReadOnly TextFont As New Font("Arial", 9)
     Private Shared ReadOnly BoldFont As New Font("Arial", 9, FontStyle.Bold)
@@ -179,6 +190,11 @@ Public Class frmPrint
     Private Function NewBlock(ByVal Kind As enumBlock, ByVal Title As String) As clsBlock
         If fgPrint.Rows.Count > 0 And (Title <> "" Or Kind <> enumBlock.blkText) Then AddRow(Blocks.Count)
         Dim Block As New clsBlock With {.Kind = Kind, .Title = Title, .FirstRow = fgPrint.Rows.Count}
+        If Kind = enumBlock.blkText And Title = "" And Blocks.Count > 0 Then
+            With Blocks(Blocks.Count - 1)
+                Block.Table = If(.Kind = enumBlock.blkTable, Blocks(Blocks.Count - 1), .Table)
+            End With
+        End If
         Blocks.Add(Block)
         If Title <> "" Then SetCell(AddRow(Blocks.Count - 1), 0, Title)
         Return Block
@@ -202,6 +218,13 @@ Public Class frmPrint
         fgPrint(Row, Col) = Value
     End Sub
 
+    ''' <summary>
+    ''' The lines of a heading: "|" or a line break separates them ("Reach|No.").
+    ''' </summary>
+    Private Function HeadingLines(ByVal Text As String) As String()
+        Return Text.Split(New String() {vbCrLf, vbLf, "|"}, StringSplitOptions.None)
+    End Function
+
     Private Function CellText(ByVal Row As Integer, ByVal Col As Integer) As String
         Dim Value As Object = fgPrint(Row, Col)
         Return IIf(Value Is Nothing, "", CStr(Value))
@@ -212,7 +235,7 @@ Public Class frmPrint
     '**********************************************************************
     '*  WriteTextFile	()
     '*		Writes the rows to a tab-delimited text file chosen in the save dialog; heading line
-    '*		breaks ("|") become spaces.
+    '*		breaks become spaces.
     '**********************************************************************
     Private Sub WriteTextFile()
         With dlgSave
@@ -235,7 +258,7 @@ Public Class frmPrint
     Private Function RowCells(ByVal Row As Integer) As String()
         Dim Cells As New List(Of String)
         For c As Integer = 0 To fgPrint.Cols.Count - 1
-            Cells.Add(CellText(Row, c).Replace("|", " "))
+            Cells.Add(String.Join(" ", HeadingLines(CellText(Row, c))))
         Next
         Do While Cells.Count > 0 AndAlso Cells(Cells.Count - 1) = ""
             Cells.RemoveAt(Cells.Count - 1)
@@ -305,6 +328,7 @@ Public Class frmPrint
     Private Sub PrintDoc_BeginPrint(ByVal sender As Object, ByVal e As PrintEventArgs) Handles PrintDoc.BeginPrint
         NextRow = 0
         PageNum = 0
+        BandTable = Nothing
         ' Widths are measured again for each job, as the page may have changed.
         For Each Block As clsBlock In Blocks
             Block.Widths = Nothing
@@ -314,7 +338,8 @@ Public Class frmPrint
     '**********************************************************************
     '*  PrintDoc_PrintPage	()
     '*		Prints the rows that fit on one page, from NextRow on. A table that runs on to the
-    '*		next page gets its headings again there; a chart starts a page of its own.
+    '*		next page gets its headings again there; a table too wide for the page is printed
+    '*		once for each band of its columns; a chart starts a page of its own.
     '**********************************************************************
     Private Sub PrintDoc_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles PrintDoc.PrintPage
         Try
@@ -326,7 +351,14 @@ Public Class frmPrint
             Dim Started As Integer = -1
             PageNum += 1
 
-            Do While NextRow < fgPrint.Rows.Count
+            Do While NextRow < fgPrint.Rows.Count Or NextBand()
+                ' At the end of a banded table (and the lines under it) the next band starts.
+                If NextBand() Then
+                    Band += 1
+                    NextRow = BandTable.FirstRow
+                    Started = -1
+                End If
+
                 Dim Block As clsBlock = Blocks(RowBlock(NextRow))
                 If Block.Widths Is Nothing Then Measure(g, Block, Bounds.Width)
                 Dim LineHeight As Single = TextFont.GetHeight(g) * Block.Scale * 1.15
@@ -356,6 +388,10 @@ Public Class frmPrint
 
                 If NextRow = Block.FirstRow And Started <> RowBlock(NextRow) Then
                     Started = RowBlock(NextRow)
+                    If Block.Kind = enumBlock.blkTable And Block IsNot BandTable Then
+                        BandTable = Block
+                        Band = 0
+                    End If
                     ' The start of a block: its title, headings and first row go on one page, and
                     ' a table kept together goes whole when it fits on one.
                     Dim Needed As Single = TitleRows * TitleFont.GetHeight(g) * 1.5
@@ -373,7 +409,7 @@ Public Class frmPrint
                     If Not PageEmpty And y + Needed > Bottom Then Exit Do
                     If TitleRows = 1 Then
                         If Not PageEmpty Then y += LineHeight * 0.5
-                        g.DrawString(Block.Title, TitleFont, Brushes.Black, Bounds.Left, y)
+                        g.DrawString(Block.Title & IIf(Block Is BandTable And Band > 0, " (continued)", ""), TitleFont, Brushes.Black, Bounds.Left, y)
                         y += TitleFont.GetHeight(g) * 1.5
                         NextRow += 1
                     End If
@@ -385,9 +421,12 @@ Public Class frmPrint
                     Continue Do
                 End If
 
-                If y + LineHeight > Bottom Then
-                    If Not PageEmpty Then Exit Do
+                If Block.Table IsNot Nothing AndAlso Block.Table Is BandTable AndAlso Band < BandTable.Bands.Count - 1 AndAlso RowCells(NextRow).Length <= 2 Then
+                    ' A note under a banded table is printed with its last band only.
+                    NextRow += 1
+                    Continue Do
                 End If
+                If y + LineHeight > Bottom And Not PageEmpty Then Exit Do
                 If PageEmpty And Block.Kind = enumBlock.blkTable Then
                     ' A table running on from the page before.
                     y = PrintHeading(g, Block, Bounds.Left, y)
@@ -401,7 +440,7 @@ Public Class frmPrint
             ' Footer: the page number.
             Dim Footer As String = "Page " & PageNum
             g.DrawString(Footer, TextFont, Brushes.Black, Bounds.Left + (Bounds.Width - g.MeasureString(Footer, TextFont).Width) / 2, Bounds.Bottom + TextFont.GetHeight(g))
-            e.HasMorePages = (NextRow < fgPrint.Rows.Count)
+            e.HasMorePages = (NextRow < fgPrint.Rows.Count Or NextBand())
         Catch ex As Exception
             e.HasMorePages = False
             ErrorMsg("", ex)
@@ -409,10 +448,38 @@ Public Class frmPrint
     End Sub
 
     ''' <summary>
-    ''' Measures a block's columns. A text line's last cell may run on across the page, so it
-    ''' does not widen its column.
+    ''' A banded table has been printed to its end, and has a band still to print.
+    ''' </summary>
+    Private Function NextBand() As Boolean
+        Return BandTable IsNot Nothing AndAlso Band < BandTable.Bands.Count - 1 AndAlso NextRow = ExtentEnd(BandTable) + 1
+    End Function
+
+    ''' <summary>
+    ''' The last row of a table and of the text lines straight under it.
+    ''' </summary>
+    Private Function ExtentEnd(ByVal Table As clsBlock) As Integer
+        Dim Last As Integer = Table.LastRow
+        For b As Integer = Blocks.IndexOf(Table) + 1 To Blocks.Count - 1
+            If Blocks(b).Table IsNot Table Then Exit For
+            Last = Blocks(b).LastRow
+        Next
+        Return Last
+    End Function
+
+    ''' <summary>
+    ''' Measures a block's columns. A text line's last cell and an underlined cell (a branch
+    ''' heading) may run on across the page, so they do not widen their columns. A table wider
+    ''' than the page is printed in smaller type (with FitToPageWidth, down to MinScale), and
+    ''' when even that is too wide, in bands of columns, each band led by the first two columns.
     ''' </summary>
     Private Sub Measure(ByVal g As Graphics, ByVal Block As clsBlock, ByVal PageWidth As Single)
+        If Block.Table IsNot Nothing Then
+            If Block.Table.Widths Is Nothing Then Measure(g, Block.Table, PageWidth)
+            Block.Widths = Block.Table.Widths
+            Block.Scale = Block.Table.Scale
+            Block.Bands = Block.Table.Bands
+            Exit Sub
+        End If
         Dim Widths(fgPrint.Cols.Count - 1) As Single
         Dim First As Integer = Block.FirstRow + IIf(Block.Title <> "", 1, 0)
         For r As Integer = First To Block.LastRow
@@ -420,21 +487,46 @@ Public Class frmPrint
             Dim IsHeading As Boolean = r < First + Block.HeadingRows And Block.Kind = enumBlock.blkTable
             For c As Integer = 0 To Cells.Length - 1
                 If Block.Kind = enumBlock.blkText And c = Cells.Length - 1 Then Exit For
-                For Each Part As String In CellText(r, c).Split("|")
+                If Underlined.Contains(r & "," & c) Then Continue For
+                For Each Part As String In HeadingLines(CellText(r, c))
                     Widths(c) = Math.Max(Widths(c), g.MeasureString(Part, IIf(IsHeading, BoldFont, TextFont)).Width + 8)
                 Next
             Next
         Next
         Block.Scale = 1
-        If FitWidth And Block.Kind = enumBlock.blkTable And Widths.Sum > PageWidth Then Block.Scale = PageWidth / Widths.Sum
+        If FitWidth And Block.Kind = enumBlock.blkTable And Widths.Sum > PageWidth Then Block.Scale = Math.Max(PageWidth / Widths.Sum, MinScale)
         For c As Integer = 0 To Widths.Length - 1
             Widths(c) *= Block.Scale
         Next
         Block.Widths = Widths
+
+        Block.Bands = New List(Of Integer())
+        Dim Columns As New List(Of Integer)
+        Dim Width As Single = 0
+        For c As Integer = 0 To Widths.Length - 1
+            If Width + Widths(c) > PageWidth And Columns.Count > 2 Then
+                Block.Bands.Add(Columns.ToArray)
+                Columns = New List(Of Integer)({0, 1})
+                Width = Widths(0) + Widths(1)
+            End If
+            Columns.Add(c)
+            Width += Widths(c)
+        Next
+        Block.Bands.Add(Columns.ToArray)
     End Sub
 
     Private Function ScaledFont(ByVal Font As Font, ByVal Block As clsBlock) As Font
         Return If(Block.Scale = 1, Font, New Font(Font.FontFamily, Font.Size * Block.Scale, Font.Style))
+    End Function
+
+    ''' <summary>
+    ''' The columns printed for a block's row: the current band's for a table and the lines
+    ''' under it, all of them for other text.
+    ''' </summary>
+    Private Function BandColumns(ByVal Block As clsBlock, ByVal NumCells As Integer) As Integer()
+        Dim Table As clsBlock = If(Block.Kind = enumBlock.blkTable, Block, Block.Table)
+        If Table IsNot Nothing AndAlso Table Is BandTable Then Return Table.Bands(Band)
+        Return Enumerable.Range(0, NumCells).ToArray
     End Function
 
     Private Function HeadingHeight(ByVal g As Graphics, ByVal Block As clsBlock) As Single
@@ -442,31 +534,32 @@ Public Class frmPrint
         Dim First As Integer = Block.FirstRow + IIf(Block.Title <> "", 1, 0)
         For r As Integer = First To Math.Min(First + Block.HeadingRows - 1, Block.LastRow)
             For c As Integer = 0 To fgPrint.Cols.Count - 1
-                Lines = Math.Max(Lines, CellText(r, c).Split("|").Length)
+                Lines = Math.Max(Lines, HeadingLines(CellText(r, c)).Length)
             Next
         Next
         Return Lines * BoldFont.GetHeight(g) * Block.Scale * 1.15 + 4
     End Function
 
     ''' <summary>
-    ''' Prints a table's heading rows ("|" breaks a heading into lines), centred over their
+    ''' Prints a table's heading rows (a heading may have several lines), centred over their
     ''' columns and underlined by a rule; returns the y under them.
     ''' </summary>
     Private Function PrintHeading(ByVal g As Graphics, ByVal Block As clsBlock, ByVal Left As Single, ByVal y As Single) As Single
         Dim Font As Font = ScaledFont(BoldFont, Block)
         Dim First As Integer = Block.FirstRow + IIf(Block.Title <> "", 1, 0)
         Dim Height As Single = HeadingHeight(g, Block)
+        Dim x As Single = Left
         Using Format As New StringFormat With {.Alignment = StringAlignment.Center}
             For r As Integer = First To Math.Min(First + Block.HeadingRows - 1, Block.LastRow)
-                Dim x As Single = Left
-                For c As Integer = 0 To Block.Widths.Length - 1
-                    g.DrawString(CellText(r, c).Replace("|", vbLf), Font, Brushes.Black, New RectangleF(x, y, Block.Widths(c), Height), Format)
+                x = Left
+                For Each c As Integer In BandColumns(Block, Block.Widths.Length)
+                    g.DrawString(String.Join(vbLf, HeadingLines(CellText(r, c))), Font, Brushes.Black, New RectangleF(x, y, Block.Widths(c), Height), Format)
                     x += Block.Widths(c)
                 Next
+                y += Height
             Next
         End Using
-        y += Height * (Math.Min(First + Block.HeadingRows - 1, Block.LastRow) - First + 1)
-        g.DrawLine(Pens.Black, Left, y - 2, Left + Block.Widths.Sum, y - 2)
+        g.DrawLine(Pens.Black, Left, y - 2, x, y - 2)
         Return y
     End Function
 
@@ -483,19 +576,20 @@ Public Class frmPrint
             Exit Sub
         End If
         Dim x As Single = Bounds.Left
-        For c As Integer = 0 To Cells.Length - 1
-            Dim CellFont As Font = Font
-            If Underlined.Contains(Row & "," & c) Then CellFont = New Font(Font, Font.Style Or FontStyle.Underline)
-            If Block.Kind = enumBlock.blkText And c = Cells.Length - 1 Then
-                g.DrawString(Cells(c), CellFont, Brushes.Black, x, y)
-            Else
-                Using Format As New StringFormat With {.Trimming = StringTrimming.None, .FormatFlags = StringFormatFlags.NoWrap}
-                    If IsNumeric(Cells(c)) Then Format.Alignment = StringAlignment.Far
-                    ' Underlined text such as a branch heading runs on past its column.
-                    Dim Width As Single = IIf(CellFont IsNot Font, Bounds.Right - x, Block.Widths(c))
-                    g.DrawString(Cells(c), CellFont, Brushes.Black, New RectangleF(x, y, Width, Font.GetHeight(g) * 1.2), Format)
-                End Using
-            End If
+        For Each c As Integer In BandColumns(Block, Cells.Length)
+            If c >= Cells.Length Then Exit For
+            ' The last cell of a text line and an underlined cell run on to the page's edge.
+            Dim RunsOn As Boolean = (Block.Kind = enumBlock.blkText And c = Cells.Length - 1) Or Underlined.Contains(Row & "," & c) Or c >= Block.Widths.Length
+            Dim Width As Single = IIf(RunsOn, Bounds.Right - x, Block.Widths(Math.Min(c, Block.Widths.Length - 1)))
+            Using Format As New StringFormat With {.Trimming = StringTrimming.None, .FormatFlags = StringFormatFlags.NoWrap}
+                If IsNumeric(Cells(c)) And Not RunsOn Then Format.Alignment = StringAlignment.Far
+                g.DrawString(Cells(c), Font, Brushes.Black, New RectangleF(x + 3, y, Width - 6, Font.GetHeight(g) * 1.2), Format)
+                If Underlined.Contains(Row & "," & c) Then
+                    ' The line is drawn here: Mono's text drawing leaves it out at some font sizes.
+                    Dim Underline As Single = y + Font.GetHeight(g) * 0.95
+                    g.DrawLine(Pens.Black, x + 3, Underline, x + 3 + g.MeasureString(Cells(c), Font).Width, Underline)
+                End If
+            End Using
             If c < Block.Widths.Length Then x += Block.Widths(c)
         Next
     End Sub
