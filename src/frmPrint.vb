@@ -375,7 +375,7 @@ Public Class frmPrint
                 If Block.Kind = enumBlock.blkImage Then
                     If Not PageEmpty Then Exit Do
                     If TitleRows = 1 Then
-                        g.DrawString(Block.Title, TitleFont, Brushes.Black, Bounds.Left, y)
+                        PrintText(g, Block.Title, TitleFont, Bounds.Left, y)
                         y += TitleFont.GetHeight(g) * 1.5
                     End If
                     Dim Scale As Double = Math.Min(Bounds.Width / Block.Picture.Width, (Bottom - y) / Block.Picture.Height)
@@ -409,7 +409,7 @@ Public Class frmPrint
                     If Not PageEmpty And y + Needed > Bottom Then Exit Do
                     If TitleRows = 1 Then
                         If Not PageEmpty Then y += LineHeight * 0.5
-                        g.DrawString(Block.Title & IIf(Block Is BandTable And Band > 0, " (continued)", ""), TitleFont, Brushes.Black, Bounds.Left, y)
+                        PrintText(g, Block.Title & IIf(Block Is BandTable And Band > 0, " (continued)", ""), TitleFont, Bounds.Left, y)
                         y += TitleFont.GetHeight(g) * 1.5
                         NextRow += 1
                     End If
@@ -439,7 +439,7 @@ Public Class frmPrint
 
             ' Footer: the page number.
             Dim Footer As String = "Page " & PageNum
-            g.DrawString(Footer, TextFont, Brushes.Black, Bounds.Left + (Bounds.Width - g.MeasureString(Footer, TextFont).Width) / 2, Bounds.Bottom + TextFont.GetHeight(g))
+            PrintText(g, Footer, TextFont, Bounds.Left + (Bounds.Width - PrintTextWidth(g, Footer, TextFont)) / 2, Bounds.Bottom + TextFont.GetHeight(g))
             e.HasMorePages = (NextRow < fgPrint.Rows.Count Or NextBand())
         Catch ex As Exception
             e.HasMorePages = False
@@ -489,7 +489,7 @@ Public Class frmPrint
                 If Block.Kind = enumBlock.blkText And c = Cells.Length - 1 Then Exit For
                 If Underlined.Contains(r & "," & c) Then Continue For
                 For Each Part As String In HeadingLines(CellText(r, c))
-                    Widths(c) = Math.Max(Widths(c), g.MeasureString(Part, IIf(IsHeading, BoldFont, TextFont)).Width + 8)
+                    Widths(c) = Math.Max(Widths(c), PrintTextWidth(g, Part, IIf(IsHeading, BoldFont, TextFont)) + 8)
                 Next
             Next
         Next
@@ -549,16 +549,18 @@ Public Class frmPrint
         Dim First As Integer = Block.FirstRow + IIf(Block.Title <> "", 1, 0)
         Dim Height As Single = HeadingHeight(g, Block)
         Dim x As Single = Left
-        Using Format As New StringFormat With {.Alignment = StringAlignment.Center}
-            For r As Integer = First To Math.Min(First + Block.HeadingRows - 1, Block.LastRow)
-                x = Left
-                For Each c As Integer In BandColumns(Block, Block.Widths.Length)
-                    g.DrawString(String.Join(vbLf, HeadingLines(CellText(r, c))), Font, Brushes.Black, New RectangleF(x, y, Block.Widths(c), Height), Format)
-                    x += Block.Widths(c)
+        For r As Integer = First To Math.Min(First + Block.HeadingRows - 1, Block.LastRow)
+            x = Left
+            For Each c As Integer In BandColumns(Block, Block.Widths.Length)
+                Dim LineY As Single = y
+                For Each Line As String In HeadingLines(CellText(r, c))
+                    PrintText(g, Line, Font, x + (Block.Widths(c) - PrintTextWidth(g, Line, Font)) / 2, LineY)
+                    LineY += Font.GetHeight(g)
                 Next
-                y += Height
+                x += Block.Widths(c)
             Next
-        End Using
+            y += Height
+        Next
         g.DrawLine(Pens.Black, Left, y - 2, x, y - 2)
         Return y
     End Function
@@ -572,24 +574,24 @@ Public Class frmPrint
         Dim Cells() As String = RowCells(Row)
         If Block.IsHeading Then
             Dim Text As String = String.Join(" ", Cells)
-            g.DrawString(Text, Font, Brushes.Black, Bounds.Left + (Bounds.Width - g.MeasureString(Text, Font).Width) / 2, y)
+            PrintText(g, Text, Font, Bounds.Left + (Bounds.Width - PrintTextWidth(g, Text, Font)) / 2, y)
             Exit Sub
         End If
         Dim x As Single = Bounds.Left
         For Each c As Integer In BandColumns(Block, Cells.Length)
             If c >= Cells.Length Then Exit For
-            ' The last cell of a text line and an underlined cell run on to the page's edge.
+            ' The last cell of a text line and an underlined cell run on past their column.
             Dim RunsOn As Boolean = (Block.Kind = enumBlock.blkText And c = Cells.Length - 1) Or Underlined.Contains(Row & "," & c) Or c >= Block.Widths.Length
-            Dim Width As Single = IIf(RunsOn, Bounds.Right - x, Block.Widths(Math.Min(c, Block.Widths.Length - 1)))
-            Using Format As New StringFormat With {.Trimming = StringTrimming.None, .FormatFlags = StringFormatFlags.NoWrap}
-                If IsNumeric(Cells(c)) And Not RunsOn Then Format.Alignment = StringAlignment.Far
-                g.DrawString(Cells(c), Font, Brushes.Black, New RectangleF(x + 3, y, Width - 6, Font.GetHeight(g) * 1.2), Format)
-                If Underlined.Contains(Row & "," & c) Then
-                    ' The line is drawn here: Mono's text drawing leaves it out at some font sizes.
-                    Dim Underline As Single = y + Font.GetHeight(g) * 0.95
-                    g.DrawLine(Pens.Black, x + 3, Underline, x + 3 + g.MeasureString(Cells(c), Font).Width, Underline)
-                End If
-            End Using
+            ' Text is placed by a point, not a layout rectangle, which Mono's printing leaves out.
+            Dim Width As Single = PrintTextWidth(g, Cells(c), Font)
+            Dim TextX As Single = x + 3
+            If IsNumeric(Cells(c)) And Not RunsOn Then TextX = x + Block.Widths(c) - 3 - Width
+            PrintText(g, Cells(c), Font, TextX, y)
+            If Underlined.Contains(Row & "," & c) Then
+                ' The line is drawn here: Mono's text drawing leaves it out at some font sizes.
+                Dim Underline As Single = y + Font.GetHeight(g) * 0.95
+                g.DrawLine(Pens.Black, TextX, Underline, TextX + Width, Underline)
+            End If
             If c < Block.Widths.Length Then x += Block.Widths(c)
         Next
     End Sub

@@ -92,7 +92,7 @@ Partial Module modCommon
                                           Dim Bounds As Rectangle = e.MarginBounds
                                           If Title <> "" Then
                                               Using TitleFont As New Font("Arial", 12, FontStyle.Bold)
-                                                  e.Graphics.DrawString(Title, TitleFont, Brushes.Black, Bounds.Left, Bounds.Top)
+                                                  PrintText(e.Graphics, Title, TitleFont, Bounds.Left, Bounds.Top)
                                                   Dim h As Integer = CInt(TitleFont.GetHeight(e.Graphics) * 1.5)
                                                   Bounds = New Rectangle(Bounds.Left, Bounds.Top + h, Bounds.Width, Bounds.Height - h)
                                               End Using
@@ -115,6 +115,24 @@ Partial Module modCommon
             End If
         End Using
     End Sub
+
+    '**********************************************************************
+    '*  PrintText	(), PrintTextWidth	()
+    '*		Text on a printed page. Mono's printer pages (not its preview, drawn on a bitmap)
+    '*		place and measure text in points while lines and pictures are in hundredths of an
+    '*		inch, so there the text's position is scaled to match.
+    '**********************************************************************
+    Friend Sub PrintText(ByVal g As Graphics, ByVal Text As String, ByVal Font As Font, ByVal X As Single, ByVal Y As Single)
+        g.DrawString(Text, Font, Brushes.Black, X / TextScale(g), Y / TextScale(g))
+    End Sub
+
+    Friend Function PrintTextWidth(ByVal g As Graphics, ByVal Text As String, ByVal Font As Font) As Single
+        Return g.MeasureString(Text, Font).Width * TextScale(g)
+    End Function
+
+    Private Function TextScale(ByVal g As Graphics) As Single
+        Return IIf(Type.GetType("Mono.Runtime") IsNot Nothing And g.DpiX <> 96, 100 / 72, 1)
+    End Function
 
     '**********************************************************************
     '*  ShowPreview	()

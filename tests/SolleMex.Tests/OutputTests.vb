@@ -65,7 +65,7 @@ Public Class OutputTests
     Private Sub AnswerSave(FileName As String)
         Answer(Function(f) Button(f, "Save") IsNot Nothing,
                Sub(f)
-                   f.Controls.OfType(Of ComboBox).First.Text = FileName
+                   f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = FileName
                    Button(f, "Save").PerformClick()
                End Sub)
     End Sub
