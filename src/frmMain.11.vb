@@ -139,14 +139,14 @@ Partial Public Class frmMain
     Private Sub fg_BeforeContextMenu(ByVal sender As Object, ByVal e As ContextMenuEventArgs) Handles fgDams.BeforeContextMenu, fgIntakes.BeforeContextMenu, fgStreams.BeforeContextMenu, fgTribs.BeforeContextMenu, fgKinetics.BeforeContextMenu, fgScaleFactors.BeforeContextMenu, fgHeadwaters.BeforeContextMenu, fgDischarges.BeforeContextMenu, fgStandards.BeforeContextMenu
         Select Case e.ContextMenuType
             ' Row counts in these tables cannot be changed through the context menu.
-            Case ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRow, ContextMenuEventArgs.ContextMenuTypeEnum.NewRow, ContextMenuEventArgs.ContextMenuTypeEnum.InsertRow
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRows, ContextMenuEventArgs.ContextMenuTypeEnum.AppendRows, ContextMenuEventArgs.ContextMenuTypeEnum.InsertRows
                 ErrorMsg("You cannot add or delete rows using the context menu.", Nothing)
                 e.Cancel = True
         End Select
     End Sub
     Private Sub fgBrRc_BeforeContextMenu(ByVal sender As Object, ByVal e As ContextMenuEventArgs) Handles fgReaches.BeforeContextMenu, fgGeneral.BeforeContextMenu
         Select Case e.ContextMenuType
-            Case ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRow, ContextMenuEventArgs.ContextMenuTypeEnum.NewRow, ContextMenuEventArgs.ContextMenuTypeEnum.InsertRow
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRows, ContextMenuEventArgs.ContextMenuTypeEnum.AppendRows, ContextMenuEventArgs.ContextMenuTypeEnum.InsertRows
                 ErrorMsg("You cannot add or delete rows using the context menu; please use the provided 'Add...', 'Insert...' or 'Delete...' button for that purpose.", Nothing)
                 e.Cancel = True
         End Select
