@@ -179,6 +179,10 @@ Public Class MyFlexGrid
         End If
     End Sub
 
+    Private Function CellText(ByVal Row As Integer, ByVal Col As Integer) As String
+        Return If(Item(Row, Col) Is Nothing, "", Item(Row, Col).ToString)
+    End Function
+
     Private Function CanEdit(ByVal Row As Integer, ByVal Col As Integer) As Boolean
         Return AllowEditing AndAlso Row >= Rows.Fixed AndAlso Col >= Cols.Fixed AndAlso Not ReadOnlyCols.Contains(Cols(Col)) AndAlso Not ReadOnlyRows.Contains(Rows(Row))
     End Function
@@ -200,7 +204,132 @@ Public Class MyFlexGrid
         End Try
     End Sub
 
+    ' Runs a context-menu command on the selected cells; only editable cells are changed.
     Private Sub DoCommand(ByVal Type As ContextMenuEventArgs.ContextMenuTypeEnum)
+        Dim Sel As CellRange = Selection
+        If Sel.r1 < 0 OrElse Sel.c1 < 0 Then Exit Sub
+        Dim r, c As Integer
+        Dim Number As Double
+        Select Case Type
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.Fill
+                ' The first row's values are copied down the selection.
+                For c = Sel.c1 To Sel.c2
+                    For r = Sel.r1 + 1 To Sel.r2
+                        If CanEdit(r, c) Then Item(r, c) = Item(Sel.r1, c)
+                    Next
+                Next
+
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.Cut, ContextMenuEventArgs.ContextMenuTypeEnum.Copy
+                ' Rows on lines, cells separated by tabs.
+                Dim Text As New System.Text.StringBuilder
+                For r = Sel.r1 To Sel.r2
+                    For c = Sel.c1 To Sel.c2
+                        Text.Append(CellText(r, c))
+                        If c < Sel.c2 Then Text.Append(vbTab)
+                    Next
+                    Text.Append(vbCrLf)
+                Next
+                Clipboard.SetText(Text.ToString)
+                If Type = ContextMenuEventArgs.ContextMenuTypeEnum.Cut Then DoCommand(ContextMenuEventArgs.ContextMenuTypeEnum.Delete)
+
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.Paste
+                ' The clipboard's block goes in from the cursor cell, as far as the grid reaches.
+                If Not Clipboard.ContainsText Then Exit Sub
+                Dim Lines() As String = Clipboard.GetText.Replace(vbCrLf, vbLf).TrimEnd(vbLf).Split(vbLf)
+                For i As Integer = 0 To Lines.Length - 1
+                    r = Sel.r1 + i
+                    If r >= Rows.Count Then Exit For
+                    Dim Cells() As String = Lines(i).Split(vbTab)
+                    For j As Integer = 0 To Cells.Length - 1
+                        c = Sel.c1 + j
+                        If c < Cols.Count AndAlso CanEdit(r, c) Then Item(r, c) = Cells(j)
+                    Next
+                Next
+
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.Delete
+                For r = Sel.r1 To Sel.r2
+                    For c = Sel.c1 To Sel.c2
+                        If CanEdit(r, c) Then Item(r, c) = ""
+                    Next
+                Next
+
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.SelectAll
+                [Select](Rows.Fixed, Cols.Fixed, Rows.Count - 1, Cols.Count - 1)
+
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.Find
+                ' Searches the cells after the cursor, row by row, and wraps round.
+                Dim Find As String = InputBox("Find what:", "Find")
+                If Find = "" Then Exit Sub
+                Dim n As Integer = Rows.Count * Cols.Count
+                For i As Integer = 1 To n
+                    Dim k As Integer = (Sel.r1 * Cols.Count + Sel.c1 + i) Mod n
+                    r = k \ Cols.Count
+                    c = k Mod Cols.Count
+                    If r >= Rows.Fixed AndAlso c >= Cols.Fixed AndAlso CellText(r, c).IndexOf(Find, StringComparison.OrdinalIgnoreCase) >= 0 Then
+                        [Select](r, c, r, c)
+                        Exit Sub
+                    End If
+                Next
+                MsgBox("'" & Find & "' was not found.", MsgBoxStyle.Information)
+
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.Replace
+                Dim Find As String = InputBox("Find what:", "Replace")
+                If Find = "" Then Exit Sub
+                Dim ReplaceWith As String = InputBox("Replace '" & Find & "' with:", "Replace")
+                For r = Sel.r1 To Sel.r2
+                    For c = Sel.c1 To Sel.c2
+                        If CanEdit(r, c) AndAlso CellText(r, c).Contains(Find) Then Item(r, c) = CellText(r, c).Replace(Find, ReplaceWith)
+                    Next
+                Next
+
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.Add, ContextMenuEventArgs.ContextMenuTypeEnum.Multiply
+                ' Numeric cells are changed; text cells are left alone.
+                Dim Answer As String = InputBox(If(Type = ContextMenuEventArgs.ContextMenuTypeEnum.Add, "Add to the selected cells:", "Multiply the selected cells by:"), Type.ToString)
+                If Not IsNumeric(Answer) Then Exit Sub
+                Number = CDbl(Answer)
+                For r = Sel.r1 To Sel.r2
+                    For c = Sel.c1 To Sel.c2
+                        If CanEdit(r, c) AndAlso IsNumeric(Item(r, c)) Then
+                            Item(r, c) = If(Type = ContextMenuEventArgs.ContextMenuTypeEnum.Add, CDbl(Item(r, c)) + Number, CDbl(Item(r, c)) * Number)
+                        End If
+                    Next
+                Next
+
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.Series
+                ' Each column runs in equal steps from its first to its last selected value.
+                If Sel.r2 - Sel.r1 < 2 Then Exit Sub
+                For c = Sel.c1 To Sel.c2
+                    If IsNumeric(Item(Sel.r1, c)) AndAlso IsNumeric(Item(Sel.r2, c)) Then
+                        Number = (CDbl(Item(Sel.r2, c)) - CDbl(Item(Sel.r1, c))) / (Sel.r2 - Sel.r1)
+                        For r = Sel.r1 + 1 To Sel.r2 - 1
+                            If CanEdit(r, c) Then Item(r, c) = CDbl(Item(Sel.r1, c)) + Number * (r - Sel.r1)
+                        Next
+                    End If
+                Next
+
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.AppendRows
+                Rows.Add()
+
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.InsertRows
+                ' As many rows as are selected go in above the selection.
+                For r = Sel.r1 To Sel.r2
+                    Rows.Insert(Sel.r1)
+                Next
+
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRows
+                For r = Sel.r2 To Math.Max(Sel.r1, Rows.Fixed) Step -1
+                    Rows.Remove(r)
+                Next
+
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.Print, ContextMenuEventArgs.ContextMenuTypeEnum.Excel
+                Dim f As New frmPrint
+                f.Initialize(True)
+                f.AddGridContents("", Me, 0, False)
+                f.Print(If(Type = ContextMenuEventArgs.ContextMenuTypeEnum.Print, enumOutput.outputPrint, enumOutput.outputExcel))
+
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.Graph
+                ' Not offered in the menu: no caller plots a grid selection.
+        End Select
     End Sub
 
 #End Region
