@@ -19,6 +19,8 @@ Namespace C1.Win.FlexGrid
         Private mRowSel As Integer = -1
         Private mColSel As Integer = -1
         Private mEditor As Control
+        Private TextEditor As TextBox
+        Private ComboEditor As ComboBox
         Private EditRow, EditCol As Integer
         Private mColumnInfo As String = ""
 
@@ -792,7 +794,12 @@ Namespace C1.Win.FlexGrid
             Dim List As String = If(ComboList <> "", ComboList, mCols(col).ComboList)
             Dim Value As String = CellText(row, col)
             If List <> "" AndAlso List <> "..." Then
-                Dim cbo As New ComboBox
+                If ComboEditor Is Nothing Then
+                    ComboEditor = New ComboBox
+                    AddEditor(ComboEditor)
+                End If
+                Dim cbo As ComboBox = ComboEditor
+                cbo.Items.Clear()
                 cbo.DropDownStyle = If(List.StartsWith("|"), ComboBoxStyle.DropDown, ComboBoxStyle.DropDownList)
                 For Each s As String In List.TrimStart("|"c).Split("|"c)
                     cbo.Items.Add(s)
@@ -810,8 +817,12 @@ Namespace C1.Win.FlexGrid
                 End If
                 mEditor = cbo
             Else
-                Dim txt As New TextBox
-                txt.BorderStyle = BorderStyle.None
+                If TextEditor Is Nothing Then
+                    TextEditor = New TextBox
+                    TextEditor.BorderStyle = BorderStyle.None
+                    AddEditor(TextEditor)
+                End If
+                Dim txt As TextBox = TextEditor
                 txt.Text = If(text, Value)
                 If text Is Nothing Then txt.SelectAll() Else txt.SelectionStart = txt.Text.Length
                 mEditor = txt
@@ -819,15 +830,22 @@ Namespace C1.Win.FlexGrid
             EditRow = row
             EditCol = col
             mEditor.Font = Font
-            AddHandler mEditor.KeyDown, AddressOf Editor_KeyDown
-            AddHandler mEditor.Leave, AddressOf Editor_Leave
-            Controls.Add(mEditor)
             PlaceEditor()
             OnSetupEditor(New RowColEventArgs(row, col))
+            ' Below the grid's other children, so that an error icon over it stays in sight.
+            If mEditor IsNot Nothing Then mEditor.SendToBack()
             If mEditor IsNot Nothing Then mEditor.Focus()
             Invalidate()
             Return True
         End Function
+
+        ' The two editors are made once and hidden between edits.
+        Private Sub AddEditor(ByVal Ed As Control)
+            Ed.Visible = False
+            AddHandler Ed.KeyDown, AddressOf Editor_KeyDown
+            AddHandler Ed.Leave, AddressOf Editor_Leave
+            Controls.Add(Ed)
+        End Sub
 
         Private Sub PlaceEditor()
             If mEditor Is Nothing Then Exit Sub
@@ -893,12 +911,11 @@ Namespace C1.Win.FlexGrid
             Dim Ed As Control = mEditor
             Dim r As Integer = EditRow, c As Integer = EditCol
             mEditor = Nothing
-            RemoveHandler Ed.Leave, AddressOf Editor_Leave
-            RemoveHandler Ed.KeyDown, AddressOf Editor_KeyDown
             Dim HadFocus As Boolean = Ed.ContainsFocus
             Dim Text As String = Ed.Text
-            Controls.Remove(Ed)
-            Ed.Dispose()
+            ' Moved away as well as hidden, so that an error icon placed beside it goes too.
+            Ed.Visible = False
+            Ed.Location = New Point(-1000, -1000)
             If HadFocus Then Focus()
             If Not cancel Then
                 Item(r, c) = Text
