@@ -21,9 +21,12 @@ Partial Class clsProject 'storage for all project data
                     Select Case MessageBox.Show("The current projectdata data has been modified; do you want to save your changes before opening the file " & FileName & "?", "Warning", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
                         Case DialogResult.Yes
                             'save file
-                            If WriteModelData(ProjectData.FileName, False) = False Then
+                            Dim f As Integer = FreeFile()
+                            FileOpen(f, ProjectData.FileName, OpenMode.Output)
+                            If WriteModelData(f, False) = False Then
                                 Return False
                             End If
+                            FileClose(f)
                         Case DialogResult.No
                             'continue reading file from disk
                         Case DialogResult.Cancel

@@ -384,6 +384,12 @@ Partial Public Class frmMain
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         AppIcon = Icon
+        ' Typing and clicking in the controls now mark the project modified.
+        SetupEventHandler(Me)
+        mru = New clsMruStripMenu(msFileMru, AddressOf mnuFileMRU_Click)
+        GetWindowPos("DOSAG", Me)
+        ' Only New/Build, Open, Open Last, Recent Files and Help until a project is open.
+        EnableMenus(False)
 
     End Sub
 

@@ -5,78 +5,502 @@ Partial Public Class frmMain
 
 #Region "File and Model commands"
 
+    ' A project file holds its model versions one after another, each written by WriteModelData,
+    ' then, when the project has other files, the line "OTHER FILES: ",n and one line per file. A
+    ' file holding a single version and no other files is a plain model file.
+    Private Const ProjectFilter As String = "SolleMex project files (*.sag)|*.sag|All files (*.*)|*.*"
+    Private Const OtherFilesLabel As String = "OTHER FILES: "
+
     ''' <summary>
-    ''' Starts a new project holding one new model version.
+    ''' Starts a new project holding one model version of one branch and one reach, and shows it
+    ''' for editing. The project has no file name until it is saved.
     ''' </summary>
     Private Sub NewFile()
+        Try
+            If Not SaveIfModified() Then Exit Sub
+
+            ' A new clsProject starts from structProject.Initialize: one branch, one stream reach.
+            ReDim Project(0)
+            Project(0) = New clsProject
+            NumProjects = 1
+            ThisProject = Project(0)
+            FileName = ""
+
+            cboVersion.Items.Clear()
+            cboVersion.Items.Add(ThisProject.ProjectData.Name)
+            cboVersion.SelectedIndex = 0
+
+            LoadForm(False)
+            TabBranch.SelectedIndex = 0
+            TabModel.SelectedIndex = 0
+            TabMain.SelectedIndex = 0
+            EnableMenus(True)
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
     End Sub
 
     ''' <summary>
-    ''' Builds a new model and shows it for editing.
+    ''' Builds a new model. The wizard is not part of the program, so the new model is the default
+    ''' one-reach model, shown for editing.
     ''' </summary>
     Private Sub BuildModel()
+        NewFile()
     End Sub
 
     ''' <summary>
-    ''' Asks for a project file and opens it.
+    ''' Asks for a project file and opens it the same way as an entry of the recent-files list.
     ''' </summary>
     Private Sub OpenFile()
+        With OpenFileDialog
+            .Filter = ProjectFilter
+            .Multiselect = False
+            .CheckFileExists = True
+            .FileName = ""
+            If .ShowDialog(Me) = DialogResult.OK Then
+                mnuFileMRU_Click(0, .FileName)
+            End If
+        End With
     End Sub
 
     ''' <summary>
-    ''' Reads a project file into modDosag. Returns False on a bad file.
+    ''' Reads all model versions and the other-files list of a project file into modDosag
+    ''' (Project, NumProjects, ThisProject, FileName, OtherProjectFiles). Version receives the index
+    ''' of the version to show. Returns False, after an error message, when the file cannot be
+    ''' read; the open project is then left as it was. A and B are not used (both are False in the
+    ''' only call).
     ''' </summary>
-    Private Function ReadProject(ByVal FileName As String, ByVal A As Boolean, ByVal B As Boolean, ByRef Version As Integer) As Boolean
-        Return False
+    Friend Function ReadProject(ByVal FileName As String, ByVal A As Boolean, ByVal B As Boolean, ByRef Version As Integer) As Boolean
+        Dim fil As Integer = FreeFile()
+        Dim NewProject() As clsProject = {}
+        Dim OldFileName As String = modDosag.FileName
+        Dim Label As String
+        Dim Position As Long
+
+        Try
+            ' The readers name the file in their messages through modDosag.FileName.
+            modDosag.FileName = FileName
+            FileOpen(fil, FileName, OpenMode.Input)
+            Do
+                ' Each new clsProject starts initialized; ReadModelData reads one version into it.
+                ReDim Preserve NewProject(NewProject.Length)
+                NewProject(NewProject.Length - 1) = New clsProject
+                If Not NewProject(NewProject.Length - 1).ReadModelData(fil) Then
+                    ' ReadModelData has shown the error.
+                    FileClose(fil)
+                    modDosag.FileName = OldFileName
+                    Return False
+                End If
+
+                ' Another version starts with the "PROJ: " label of its header, which
+                ' ReadModelData reads itself, so the file goes back to the label's position.
+                Label = ""
+                If EOF(fil) Then Exit Do
+                Position = Seek(fil)
+                Input(fil, Label)
+                If Label <> "PROJ: " Then Exit Do
+                Seek(fil, Position)
+            Loop
+
+            ' The other files are read last: every new clsProject and every read clears the list
+            ' (structProject.Initialize).
+            NumOtherProjectFiles = 0
+            If Label = OtherFilesLabel Then
+                Input(fil, NumOtherProjectFiles)
+            End If
+            ReDim OtherProjectFiles(NumOtherProjectFiles)
+            For i As Integer = 1 To NumOtherProjectFiles
+                Input(fil, OtherProjectFiles(i))
+            Next
+            FileClose(fil)
+
+            Project = NewProject
+            NumProjects = NewProject.Length
+            Version = 0
+            ThisProject = Project(Version)
+            Return True
+        Catch ex As Exception
+            FileClose(fil)
+            modDosag.FileName = OldFileName
+            ErrorMsg("Unable to read the project file " & FileName & ".", ex)
+            Return False
+        End Try
     End Function
 
     ''' <summary>
-    ''' Saves the project to its file, or asks for a name when it has none.
+    ''' Writes all model versions and the other-files list to FileName, in the 4.00 layout or, with
+    ''' Version2, the 2.1 layout. Returns False after an error message when the file cannot be
+    ''' written.
+    ''' </summary>
+    Friend Function WriteProject(ByVal Version2 As Boolean) As Boolean
+        Dim fil As Integer = FreeFile()
+
+        Try
+            FileOpen(fil, FileName, OpenMode.Output)
+            For i As Integer = 0 To NumProjects - 1
+                ' WriteModelData shows its own error and closes the file when it fails.
+                If Not Project(i).WriteModelData(fil, Version2) Then Return False
+            Next
+            If NumOtherProjectFiles > 0 Then
+                WriteLine(fil, OtherFilesLabel, NumOtherProjectFiles)
+                For i As Integer = 1 To NumOtherProjectFiles
+                    WriteLine(fil, OtherProjectFiles(i))
+                Next
+            End If
+            FileClose(fil)
+            mru.AddFile(FileName)
+            Return True
+        Catch ex As Exception
+            FileClose(fil)
+            ErrorMsg("Unable to save the project file " & FileName & ".", ex)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Saves the project to its file in the 4.00 layout; a project without a file name is saved
+    ''' through Save As.
     ''' </summary>
     Private Sub SaveFile()
+        If FileName = "" Then
+            SaveFileAs()
+        Else
+            SaveForm()
+            WriteProject(False)
+        End If
     End Sub
 
     ''' <summary>
-    ''' Saves the project under a new name.
+    ''' Saves the project under a name chosen by the user, in the 4.00 or the older 2.1 layout
+    ''' (second filter entry).
     ''' </summary>
     Private Sub SaveFileAs()
+        With SaveFileDialog
+            .Filter = "SolleMex Version 4.0 SAG files (*.sag)|*.sag|SolleMex Version 2.1 SAG files (*.sag)|*.sag"
+            .FilterIndex = 1
+            .DefaultExt = "sag"
+            .FileName = FileName
+            If .ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            ' SaveForm copies the controls only once the project has a file name, so a new project
+            ' keeps its edits.
+            FileName = .FileName
+            SaveForm()
+            WriteProject(.FilterIndex = 2)
+        End With
     End Sub
 
     ''' <summary>
-    ''' Closes the project and returns to the startup screen.
+    ''' Closes the project, after asking to save it, and returns to the startup screen.
     ''' </summary>
     Private Sub CloseFile()
+        SaveForm()
+        If Not SaveIfModified() Then Exit Sub
+
+        Erase Project
+        NumProjects = 0
+        ThisProject = Nothing
+        FileName = ""
+        cboVersion.Items.Clear()
+        EnableMenus(False)
+        TabMain.Visible = False
+        pnlWatermark.Visible = True
     End Sub
 
     ''' <summary>
-    ''' Appends the branches and reaches of a second model file to the current model.
+    ''' Asks for a second model file and appends its branches and reaches to the current model.
     ''' </summary>
     Private Sub JoinFile()
+        With OpenFileDialog
+            .Filter = ProjectFilter
+            .Multiselect = False
+            .CheckFileExists = True
+            .FileName = ""
+            If .ShowDialog(Me) = DialogResult.OK Then
+                JoinFile(.FileName)
+            End If
+        End With
     End Sub
 
     ''' <summary>
-    ''' Asks to save a modified project. Returns False when the user cancels.
+    ''' Appends the first model version of JoinFileName to the current model and shows the result.
+    ''' </summary>
+    Friend Sub JoinFile(ByVal JoinFileName As String)
+        Dim fil As Integer = FreeFile()
+
+        Try
+            SaveForm()
+            FileOpen(fil, JoinFileName, OpenMode.Input)
+            ' On a read error ReadModelData has shown the message and the model is unchanged.
+            If ThisProject.ReadModelData(fil, Append:=True) Then
+                ThisProject.ProjectData.Modified = True
+                LoadForm(False)
+            End If
+            FileClose(fil)
+        Catch ex As Exception
+            FileClose(fil)
+            ErrorMsg("Unable to read the model file " & JoinFileName & ".", ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Asks to save a modified project. Returns False when the user cancels, or when saving did not
+    ''' happen.
     ''' </summary>
     Private Function SaveIfModified() As Boolean
-        Return True
+        Dim Modified As Boolean = False
+
+        For i As Integer = 0 To NumProjects - 1
+            If Project(i).ProjectData.Modified Then Modified = True
+        Next
+        If Not Modified Then Return True
+
+        Select Case MessageBox.Show("The project has been modified; do you want to save your changes?", "Save Project", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
+            Case DialogResult.Yes
+                SaveFile()
+                ' A cancelled Save As or a failed write leaves the project modified.
+                Return Not ThisProject.ProjectData.Modified
+            Case DialogResult.No
+                Return True
+            Case Else
+                Return False
+        End Select
     End Function
 
     ''' <summary>
-    ''' Fills the main window's controls from ThisProject.ProjectData (the counterpart of SaveForm).
+    ''' Fills the main window's controls from ThisProject.ProjectData, the counterpart of SaveForm,
+    ''' and shows the tabs in place of the startup picture. A is not used (False in all calls).
     ''' </summary>
-    Private Sub LoadForm(ByVal A As Boolean)
+    Friend Sub LoadForm(ByVal A As Boolean)
+        Try
+            If ThisProject Is Nothing Then Exit Sub
+            With ThisProject.ProjectData
+                txtProjName.Text = .Name
+                txtProjDesc1.Text = .Description(0)
+                txtProjDesc2.Text = .Description(1)
+                txtProjDesc3.Text = .Description(2)
+                txtProjDesc4.Text = .Description(3)
+                txtProjComments.Text = .Comments
+                ' SoilType is one-based, the list zero-based.
+                cboSoilType.SelectedIndex = .SoilType - 1
+
+                chkSOD.Checked = .SODFlag
+                chkCBOD2.Checked = .CBOD2Flag
+                chkPR.Checked = .NetPRFlag
+                ' The ammonia toxicity box can never stay checked (chkNH3_CheckedChanged), so it is
+                ' left unchecked rather than raising its warning on every load.
+                chkNH3.Checked = False
+
+                chkSubst1.Checked = .Substance.Flag
+                txtSubst1Name.Text = .Substance.Name
+                txtSubst1Units.Text = .Substance.Units
+
+                txtDeltaX.Text = CStr(.DeltaX)
+                txtDSRMile.Text = CStr(.DSRMile)
+                txtDSElev.Text = CStr(.DSElev)
+
+                optDOASCE.Checked = (.DOSatEqn = enumDOSatEqn.seASCE)
+                optDOAPHA.Checked = Not optDOASCE.Checked
+                chkDOElev.Checked = .DOElevFlag
+
+                ' SaveForm stores any other choice as a standard by reach.
+                Select Case .DOStd.Type
+                    Case enumDOStd.doNone
+                        optStdNone.Checked = True
+                    Case enumDOStd.doGlobal
+                        optStdFixed.Checked = True
+                    Case enumDOStd.doNatural
+                        optStdNatural.Checked = True
+                    Case Else
+                        optStdUser.Checked = True
+                End Select
+                txtMinDO.Text = CStr(.DOStd.MinDO)
+                ' Stored as a fraction and shown as a percentage.
+                txtPctNat.Text = CStr(Math.Round(.DOStd.NaturalMult * 100, 4))
+                chkInhibit.Checked = .NH3InhibitFlag
+
+                optVelCalc.Checked = (.VelocityCoefType = enumInputType.itCalc)
+                optVelInput.Checked = Not optVelCalc.Checked
+                Select Case .PoolRiffleType
+                    Case enumPoolRiffle.prPoolRiffle
+                        optVelPoolRiffle.Checked = True
+                    Case enumPoolRiffle.prChannel
+                        optVelChannel.Checked = True
+                    Case Else
+                        optVelUser.Checked = True
+                End Select
+                txtC1Coef.Text = CStr(.VelocityExponent)
+
+                Dim Row As Integer
+
+                'kinetics: SaveForm reads column 2 of rows 1 to 8 in this order
+                fgKinetics.Rows.Count = 9
+                fgKinetics.Cols.Count = 3
+                fgKinetics.Cols.Fixed = 1
+                fgKinetics.SetReadOnlyColumn(1)
+                Row = 0
+                fgKinetics.SetRow(Row, "Rate", "Description", "Theta")
+                With .Theta
+                    fgKinetics.SetRow(Row, "K1d", "CBODu Rate Theta", .K1d)
+                    fgKinetics.SetRow(Row, "Kcbod2", "CBODu2 Rate Theta", .Kcbod2)
+                    fgKinetics.SetRow(Row, "K3d", "NBODu Rate Theta", .K3d)
+                    fgKinetics.SetRow(Row, "K2", "Reaeration Rate Theta", .K2)
+                    fgKinetics.SetRow(Row, "Ksod", "SOD Rate Theta", .Ksod)
+                    fgKinetics.SetRow(Row, "Kpr", "Net P/R Rate Theta", .Kpr)
+                    fgKinetics.SetRow(Row, "Knh3", "TNH3 Rate Theta", .Knh3)
+                    fgKinetics.SetRow(Row, "Ksub", "Arbitrary Substance Rate Theta", .Ksubstance)
+                End With
+
+                'Scale Factors: SaveForm reads column 1 of rows 1 to 26 in this order; the
+                'temperature row is found by the word "Temperature" (UpdateScaleFactorLabel)
+                fgScaleFactors.Rows.Count = 27
+                fgScaleFactors.Cols.Count = 2
+                fgScaleFactors.Cols.Fixed = 1
+                Row = 0
+                fgScaleFactors.SetRow(Row, "Scale Factor", "Value")
+                With .ScaleFactor
+                    fgScaleFactors.SetRow(Row, "Lateral Inflow", .Flow.Flow)
+                    fgScaleFactors.SetRow(Row, "Lateral Stream Yield", .Flow.Factor)
+                    fgScaleFactors.SetRow(Row, "Lateral Inflow Drainage Area", .Area)
+                    fgScaleFactors.SetRow(Row, "Lateral Inflow DO", .DOx.DOx)
+                    fgScaleFactors.SetRow(Row, "Lateral Inflow Percent Saturation", .DOx.PctSat)
+                    fgScaleFactors.SetRow(Row, "Lateral Inflow CBODu", .CBOD)
+                    fgScaleFactors.SetRow(Row, "Lateral Inflow CBODu2", .CBOD2)
+                    fgScaleFactors.SetRow(Row, "Lateral Inflow NBODu", .NBOD)
+                    fgScaleFactors.SetRow(Row, "Lateral Inflow TNH3", .NH3)
+                    fgScaleFactors.SetRow(Row, "Lateral Inflow Arbitrary Substance", .Substance)
+                    fgScaleFactors.SetRow(Row, "Water Temperature, +/- °C", .Temp)
+                    fgScaleFactors.SetRow(Row, "Lateral Inflow pH", .pH)
+                    fgScaleFactors.SetRow(Row, "Stream Water Depth", .Depth)
+                    fgScaleFactors.SetRow(Row, "Stream Velocity", .Velocity.Velocity)
+                    fgScaleFactors.SetRow(Row, "Stream Velocity Coefficient", .Velocity.Coefficient)
+                    fgScaleFactors.SetRow(Row, "Stream Velocity Exponent", .Velocity.Exponent)
+                    fgScaleFactors.SetRow(Row, "Reaeration Rate Factor", .K2.K2)
+                    fgScaleFactors.SetRow(Row, "Tsivoglou Esc Coefficient", .K2.EscCoefficient)
+                    fgScaleFactors.SetRow(Row, "SOD Rate Factor", .Ksod)
+                    fgScaleFactors.SetRow(Row, "Bottom Fraction", .BotFrac)
+                    fgScaleFactors.SetRow(Row, "Net P/R Rate Factor", .Kpr)
+                    fgScaleFactors.SetRow(Row, "CBODu Rate Factor", .K1d)
+                    fgScaleFactors.SetRow(Row, "CBODu2 Rate Factor", .Kcbod2)
+                    fgScaleFactors.SetRow(Row, "NBODu Rate Factor", .K3d)
+                    fgScaleFactors.SetRow(Row, "TNH3 Rate Factor", .KNH3)
+                    fgScaleFactors.SetRow(Row, "Arbitrary Substance Rate Factor", .KSubstance)
+                End With
+                UpdateScaleFactorLabel()
+
+                'Bounds: SaveForm reads columns 2 and 3 of rows 1 to 5 in this order
+                fgBounds.Rows.Count = 6
+                fgBounds.Cols.Count = 4
+                fgBounds.Cols.Fixed = 1
+                fgBounds.SetReadOnlyColumn(1)
+                Row = 0
+                fgBounds.SetRow(Row, "Check", "Units", "Lower|Bound", "Upper|Bound")
+                With .Errors
+                    fgBounds.SetRow(Row, "Depth", "ft", .Depth.LBound, .Depth.UBound)
+                    fgBounds.SetRow(Row, "Velocity", "ft/s", .Velocity.LBound, .Velocity.UBound)
+                    fgBounds.SetRow(Row, "Reaeration Rate", "1/day", .Reaeration.LBound, .Reaeration.UBound)
+                    fgBounds.SetRow(Row, "SOD Rate", "g/m²/day", .SODRate.LBound, .SODRate.UBound)
+                    fgBounds.SetRow(Row, "SOD", "mg/L/day", .SOD.LBound, .SOD.UBound)
+
+                    'Checks: SaveForm reads items 0 to 3 as DONeg, DOHigh, DODef and Flow_Soil
+                    lstIntegrity.Items.Clear()
+                    lstIntegrity.Items.Add("Warn when DO is less than zero.", .DONeg.CheckIt)
+                    lstIntegrity.Items.Add("Warn when DO is more than 90% of saturation.", .DOHigh.CheckIt)
+                    lstIntegrity.Items.Add("Warn when DO deficit is less than zero (reach is supersaturated).", .DODef.CheckIt)
+                    lstIntegrity.Items.Add("Warn when flow ranges exceeded for Georgia Soil Equation method.", .Flow_Soil.CheckIt)
+                End With
+
+                'lists of branches and reaches
+                Dim Branches(.NumBranches) As String
+                Branches(0) = "(Display All Branches)"
+                For i As Integer = 1 To .NumBranches
+                    Branches(i) = i & ". " & .Branch(i).Name
+                Next
+                ' An empty fgGeneral makes SaveBranch skip, so changing the branch list cannot
+                ' write the grids of a model shown before into this one.
+                fgGeneral.Cols.Count = 0
+                cboBranch.Items.Clear()
+                cboBranch.Items.AddRange(Branches)
+                cboBranch.SelectedIndex = 0
+                cboBranchProfile.Items.Clear()
+                cboBranchProfile.Items.AddRange(Branches)
+                cboBranchProfile.SelectedIndex = 0
+
+                ' The "Branch n." and "Reach n." forms are read back by Val after the word.
+                cboReachProp.Items.Clear()
+                cboReachProp.Items.Add("General Info")
+                cboReachProp.Items.Add("------------------------------")
+                For i As Integer = 1 To .NumBranches
+                    cboReachProp.Items.Add("Branch " & i & ". " & .Branch(i).Name)
+                Next
+                cboReachProp.Items.Add("------------------------------")
+                For i As Integer = 1 To .NumReaches
+                    cboReachProp.Items.Add("Reach " & i & ". " & .Reach(i).Name)
+                Next
+                cboReachProp.SelectedIndex = 0
+
+                ' The order follows the Choose in DrawGraph.
+                If cboProfileCat.Items.Count = 0 Then
+                    cboProfileCat.Items.AddRange(New Object() {"Elevation (ft msl)", "Slope (ft/mi)", "Water Temperature (°C)", "pH",
+                        "Cumulative Flow (cfs)", "Cumulative Travel Time (days)", "CBODu Decay Rate (1/day)", "CBODu2 Decay Rate (1/day)",
+                        "NBODu Decay Rate (1/day)", "TNH3 Decay Rate (1/day)", "Arbitrary Substance Decay Rate (1/day)",
+                        "Reaeration Rate (1/day)", "SOD Rate (1/day)", "Net P/R Rate (mg/L/day)", "Tsivoglou Escape Coefficient"})
+                    cboProfileCat.SelectedIndex = 0
+                End If
+            End With
+
+            'other project files
+            lvFileList.Items.Clear()
+            ilLargeIcons.Images.Clear()
+            ilSmallIcons.Images.Clear()
+            For i As Integer = 1 To NumOtherProjectFiles
+                AddOtherFile(OtherProjectFiles(i))
+            Next
+
+            pnlWatermark.Visible = False
+            TabMain.Visible = True
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
     End Sub
 
     ''' <summary>
-    ''' Enables the menu items and toolbar buttons that need an open project.
+    ''' Enables or disables the menu items and toolbar buttons that need an open project. New,
+    ''' Build, Open, Open Last, Recent Files, Exit and Help are always enabled.
     ''' </summary>
     Private Sub EnableMenus(ByVal Enable As Boolean)
+        For Each Item As ToolStripItem In New ToolStripItem() {msFileSave, msFileSaveAs, msFileClose, msFileText, msFileExcel,
+            msFileSetup, msFilePreview, msFilePrint, msVersion, msModelJoin, msModelRun, msModelPartition, msReports,
+            tsBtnSave, tsBtnClose, tsBtnExcel, tsBtnPreview, tsBtnPrint, tsBtnMult, tsBtnRun, tsBtnPartition, cboVersion, lblVersion}
+            Item.Enabled = Enable
+        Next
     End Sub
 
     ''' <summary>
-    ''' Resets the current model's settings to their defaults.
+    ''' Resets the current model's rate thetas, scale factors and error checks to their defaults.
     ''' </summary>
     Private Sub ModelDefaults()
+        With ThisProject.ProjectData
+            .Theta.Initialize()
+            .ScaleFactor.Initialize()
+            .Errors.Initialize()
+            .Modified = True
+        End With
+        LoadForm(False)
+    End Sub
+
+#End Region
+
+#Region "Form closing"
+
+    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        SaveForm()
+        ' Cancel keeps the program open.
+        If Not SaveIfModified() Then e.Cancel = True
+    End Sub
+
+    Private Sub frmMain_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+        mru.SaveToRegistry()
+        SaveWindowPos("DOSAG", Me)
     End Sub
 
 #End Region
