@@ -196,9 +196,10 @@ Partial Public Class frmMain
         SaveForm()
         If Not SaveIfModified() Then Exit Sub
 
-        Erase Project
-        NumProjects = 0
-        ThisProject = Nothing
+        ' Back to the state at start: an empty model and no file.
+        ThisProject = New clsProject
+        Project = {ThisProject}
+        NumProjects = 1
         FileName = ""
         cboVersion.Items.Clear()
         EnableMenus(False)
