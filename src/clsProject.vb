@@ -326,13 +326,12 @@ Partial Friend Class clsProject
                     Dim dsr As Integer = .Reach(r - 1).DSReach
                     .Reach(r - 1).DSReach = r
                     .Reach(r + numInsReaches - 1).DSReach = dsr
+                ElseIf r + numInsReaches <= .NumReaches Then
+                    .Reach(r + numInsReaches).USReach = r + numInsReaches - 1
                 End If
 
                 If r = 1 Then
                     .Reach(1).USReach = 0
-                    .Reach(r + numInsReaches).USReach = r + numInsReaches - 1
-                Else
-                    .Reach(r + numInsReaches).USReach = r + numInsReaches - 1
                 End If
 
                 '08-02-12 Added for case when add multiple reaches
