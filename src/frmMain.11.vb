@@ -353,7 +353,7 @@ Partial Public Class frmMain
     End Sub
 
 #Region " Update region"
-    Private Sub Updates_Progress(ByVal Value As Integer, ByVal MaxValue As Integer, ByVal Text As String)
+    Private Sub Updates_Progress(ByVal Value As Integer, ByVal MaxValue As Integer, ByVal Text As String) Handles Updates.Progress
         WriteProgress(Value, MaxValue, Text, Me)
     End Sub
 

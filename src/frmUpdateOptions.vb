@@ -1,0 +1,3 @@
+Public Class frmUpdateOptions
+
+End Class
