@@ -698,6 +698,15 @@ Namespace C1.Win.FlexGrid
             End If
         End Sub
 
+        ''' <summary>The row under the mouse, -1 when there is none.</summary>
+        Public ReadOnly Property MouseRow As Integer
+            Get
+                Dim r, c As Integer
+                HitTest(PointToClient(MousePosition), r, c)
+                Return r
+            End Get
+        End Property
+
         Private Dragging As Boolean
 
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
