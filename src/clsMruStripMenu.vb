@@ -53,7 +53,7 @@ Friend Class clsMruStripMenu
 
     Friend Sub SaveToRegistry()
         For i As Integer = 1 To MaxEntries
-            SaveSetting("DOSAG", "Recent Files", "File" & i, IIf(i <= ParentMenu.DropDownItems.Count, ParentMenu.DropDownItems(i - 1).Tag, ""))
+            SaveSetting("DOSAG", "Recent Files", "File" & i, If(i <= ParentMenu.DropDownItems.Count, ParentMenu.DropDownItems(i - 1).Tag, ""))
         Next
     End Sub
 

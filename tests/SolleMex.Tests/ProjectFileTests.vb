@@ -1,0 +1,125 @@
+Imports System.IO
+
+''' <summary>
+''' The project file through the File and Model menus: Build New Model, Save, Close, Open Last
+''' Project, Join Models, Exit, and a file that is not a project.
+''' </summary>
+Public Class ProjectFileTests
+
+    ''' <summary>
+    ''' Closes each message box as it appears (a WinForms timer ticks inside the box's modal loop)
+    ''' and keeps their captions.
+    ''' </summary>
+    Private Class MessageBoxCloser
+        Implements IDisposable
+
+        Friend ReadOnly Captions As New List(Of String)
+        Private WithEvents Tmr As New Timer With {.Interval = 100}
+
+        Friend Sub New()
+            Tmr.Start()
+        End Sub
+
+        Private Sub Tmr_Tick(sender As Object, e As EventArgs) Handles Tmr.Tick
+            For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
+                If frm.GetType.Name.Contains("MessageBox") Then
+                    Captions.Add(frm.Text)
+                    frm.Close()
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Tmr.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Function TempFile(Text As String) As String
+        Dim Name As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString & ".sag")
+        If Text IsNot Nothing Then File.WriteAllText(Name, Text)
+        Return Name
+    End Function
+
+    <Fact>
+    Public Sub SavedProjectOpensAgainWithItsVersionsAndValues()
+        Dim Name As String = TempFile(Nothing)
+        Using frm As New frmMain
+            frm.Show()
+            frm.msModelBuild.PerformClick()
+            Assert.True(frm.TabMain.Visible)
+            frm.txtProjName.Text = "Round Trip"
+            frm.txtDSRMile.Text = "12.5"
+            Dim Second As New clsProject
+            Second.ProjectData.Name = "Second Version"
+            Second.ProjectData.Reach(1).Length = 3.25
+            Project = {ThisProject, Second}
+            NumProjects = 2
+            ' As Save As does once the name is chosen.
+            FileName = Name
+            frm.msFileSave.PerformClick()
+            frm.msFileClose.PerformClick()
+            Assert.False(frm.TabMain.Visible)
+
+            ' Save put the file on top of the recent files.
+            frm.msFileOpenLast.PerformClick()
+            Assert.Equal(2, NumProjects)
+            Assert.Equal("Round Trip", frm.txtProjName.Text)
+            Assert.Equal(12.5, ThisProject.ProjectData.DSRMile)
+            Assert.Equal("Second Version", Project(1).ProjectData.Name)
+            Assert.Equal(3.25, Project(1).ProjectData.Reach(1).Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub JoinModelsAppendsTheBranchesAndReaches()
+        Using frm As New frmMain
+            frm.Show()
+            frm.msModelBuild.PerformClick()
+            Dim Example As String = AppDomain.CurrentDomain.BaseDirectory
+            While Not File.Exists(Path.Combine(Example, "examples", "sample.sag"))
+                Example = Path.GetDirectoryName(Example.TrimEnd(Path.DirectorySeparatorChar))
+            End While
+            frm.JoinFile(Path.Combine(Example, "examples", "sample.sag"))
+            With ThisProject.ProjectData
+                Assert.Equal(3, .NumBranches)
+                Assert.Equal(7, .NumReaches)
+                Assert.Equal("North Fork", .Branch(3).Name)
+                ' The North Fork joined reach 3 of the sample, now reach 4.
+                Assert.Equal(4, .Reach(7).DSReach)
+                Assert.True(.Modified)
+            End With
+            Assert.Equal(4, frm.cboBranch.Items.Count)
+            ThisProject.ProjectData.Modified = False
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FileThatIsNotAProjectIsRefused()
+        Dim Name As String = TempFile("This is not a project file." & vbCrLf)
+        Using frm As New frmMain, Closer As New MessageBoxCloser
+            frm.Show()
+            frm.msModelBuild.PerformClick()
+            Dim Shown As clsProject = ThisProject
+            frm.mnuFileMRU_Click(1, Name)
+            Assert.NotEmpty(Closer.Captions)
+            Assert.Same(Shown, ThisProject)
+            Assert.Equal(1, NumProjects)
+            Assert.Equal("", FileName)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExitWithChangesAsksAndCancelKeepsTheProgram()
+        Using frm As New frmMain, Closer As New MessageBoxCloser
+            frm.Show()
+            frm.msModelBuild.PerformClick()
+            ThisProject.ProjectData.Modified = True
+            frm.msFileExit.PerformClick()
+            ' Closing the question answers Cancel.
+            Assert.Equal({"Save Project"}, Closer.Captions)
+            Assert.True(frm.Visible)
+            ThisProject.ProjectData.Modified = False
+        End Using
+    End Sub
+
+End Class
