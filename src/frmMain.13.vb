@@ -13,11 +13,6 @@ Partial Public Class frmMain
 
     Private Sub frmMain_Load_Profile(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lyrProfile = New AnnotationLayer(chtProfile)
-        ' The order must match the Choose in DrawGraph.
-        cboProfileCat.Items.AddRange(New Object() {"Elevation (ft msl)", "Slope (ft/mi)", "Water Temperature (°C)", "pH (std units)",
-            "Streamflow (cfs)", "Travel Time (days)", "CBODu Decay Rate (1/day)", "CBODu2 Decay Rate (1/day)",
-            "NBODu Decay Rate (1/day)", "TNH3 Decay Rate (1/day)", "Substance Decay Rate (1/day)", "Reaeration Rate (1/day)",
-            "SOD Rate (mg/L/day)", "Net P/R Rate (mg/L/day)", "Tsivoglou Escape Coefficient"})
     End Sub
 
     Private Sub frmMain_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyUp
@@ -211,6 +206,8 @@ Partial Public Class frmMain
     Private Sub LoadBranchLists()
         For Each cbo As ComboBox In {cboBranch, cboBranchProfile}
             Dim Index As Integer = cbo.SelectedIndex
+            ' Clearing the selection first tells cboBranch_SelectedIndexChanged there is nothing to save.
+            cbo.SelectedIndex = -1
             cbo.Items.Clear()
             cbo.Items.Add("(Display All Branches)")
             For b As Integer = 1 To ThisProject.ProjectData.NumBranches
@@ -739,7 +736,8 @@ Partial Public Class frmMain
 
     Private Sub cboProfile_Changed(ByVal sender As Object, ByVal e As EventArgs) Handles cboBranchProfile.SelectedIndexChanged, cboProfileCat.SelectedIndexChanged,
         chkLegend.CheckedChanged
-        DrawGraph()
+        ' DrawGraph needs a branch; the list is empty while it is filled.
+        If cboBranchProfile.SelectedIndex <> -1 Then DrawGraph()
     End Sub
 
 #End Region
