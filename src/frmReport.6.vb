@@ -20,51 +20,48 @@ Partial Public Class frmReport
         HideChart()
     End Sub
 
-    ''' <summary>
-    ''' Copies the picture of the chart (or table) under the menu to the clipboard.
-    ''' </summary>
-    Private Sub mnuCopy_Click(sender As Object, e As EventArgs) Handles mnuCopy.Click
-        Try
-            Dim ctl As Control = mnuPopup.SourceControl
-            Dim bmp As New Bitmap(ctl.Width, ctl.Height)
-            ctl.DrawToBitmap(bmp, New Rectangle(0, 0, ctl.Width, ctl.Height))
-            Clipboard.SetDataObject(bmp, True)
-        Catch ex As Exception
-            ErrorMsg("", ex)
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' A chart is printed after the print dialog; a table goes through the window's print output.
-    ''' </summary>
-    Private Sub mnuPrint_Click(sender As Object, e As EventArgs) Handles mnuPrint.Click
-        If TypeOf mnuPopup.SourceControl Is C1.Win.Chart.FlexChart Then
-            PrintChart(mnuPopup.SourceControl, True)
-        Else
-            Output(enumOutput.outputPrint)
-        End If
-    End Sub
-
-    Private Sub mnuExcel_Click(sender As Object, e As EventArgs) Handles mnuExcel.Click
-        If TypeOf mnuPopup.SourceControl Is C1.Win.Chart.FlexChart Then
-            Dim cht As C1.Win.Chart.FlexChart = mnuPopup.SourceControl
-            Dim excel As New clsExcel
-            excel.ExportC1Chart(cht, cht.Header.Content, "", Nothing)
-            excel.Close()
-        Else
-            Output(enumOutput.outputExcel)
-        End If
-    End Sub
-
     Private Sub mnuGraphOptions_Click(sender As Object, e As EventArgs) Handles mnuGraphOptions.Click
         SetGraphOptions()
     End Sub
 
     ''' <summary>
-    ''' Draws the table under the menu as a chart over it (ThisChart, named chtGrid so the menu
-    ''' then offers Return to Spreadsheet).
+    ''' Draws the table under the menu as a chart over it (ThisChart, named chtGrid so that its
+    ''' menu offers Return to Spreadsheet): each column with numbers right of the River Mile column
+    ''' becomes a series against river mile.
     ''' </summary>
     Private Sub mnuShowGraph_Click(sender As Object, e As EventArgs) Handles mnuShowGraph.Click
+        Try
+            Dim fg As MyFlexGrid = mnuPopup.SourceControl
+            Dim XCol As Integer = -1
+            For c As Integer = fg.Cols.Count - 1 To 0 Step -1
+                If CStr(fg.Item(0, c)) Like "*River*Mile*" Then XCol = c
+            Next
+            If XCol = -1 Then Exit Sub
+            HideChart()
+            ThisChart = New C1.Win.Chart.FlexChart
+            With ThisChart
+                .Name = "chtGrid"
+                .Bounds = fg.Bounds
+                .Anchor = fg.Anchor
+                .ContextMenuStrip = mnuPopup
+                .ChartType = C1.Chart.ChartType.LineSymbols
+            End With
+            SetupChart(ThisChart, TabMain.SelectedTab.Text, "River Mile", "")
+            ThisChart.AxisX.Reversed = True
+            For c As Integer = XCol + 1 To fg.Cols.Count - 1
+                Dim Points As New List(Of clsChartData)
+                For r As Integer = fg.Rows.Fixed To fg.Rows.Count - 1
+                    If IsNumeric(fg.Item(r, XCol)) AndAlso IsNumeric(fg.Item(r, c)) Then Points.Add(New clsChartData(fg.Item(r, XCol), fg.Item(r, c), fg.Item(r, 0)))
+                Next
+                If Points.Count > 0 Then
+                    ThisChart.Series.Add(New C1.Win.Chart.Series With {.Name = CStr(fg.Item(0, c)).Replace(vbCrLf, " "), .DataSource = Points, .BindingX = "X", .Binding = "Y"})
+                End If
+            Next
+            fg.Parent.Controls.Add(ThisChart)
+            ThisChart.BringToFront()
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
     End Sub
 #End Region
 
