@@ -571,7 +571,6 @@ Partial Class frmMain
         Me.tpGeneral.Controls.Add(Me.Label28)
         Me.tpGeneral.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point)
         Me.tpGeneral.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.ErrorProvider.SetIconAlignment(Me.tpGeneral, System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
         Me.tpGeneral.ImageIndex = 0
         Me.tpGeneral.Location = New System.Drawing.Point(4, 39)
         Me.tpGeneral.Name = "tpGeneral"
