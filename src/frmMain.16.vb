@@ -13,7 +13,7 @@ Partial Class frmMain
     ''' registration service at the update location and the program is marked as registered.
     ''' </summary>
     Private Sub HelpRegister()
-        Dim EMail As String = InputBox("Your e-mail address, so you can be told of updates to SolleMex:", "Register SolleMex", GetSetting("DOSAG", "Registration", "EMail", "")).Trim
+        Dim EMail As String = InputBox("Your e-mail address for update notices:", "Register SolleMex", GetSetting("DOSAG", "Registration", "EMail", "")).Trim
         ' Cancel or an empty answer leaves the program unregistered.
         If EMail = "" Then Exit Sub
         Try
@@ -27,9 +27,11 @@ Partial Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Offers registration once, at the first start while the program is not registered.
+    ''' Offers registration once, at the first start of the program while it is not registered.
+    ''' Only the program's main window offers it, not a frmMain made by other code.
     ''' </summary>
     Private Sub CheckRegistered()
+        If Me IsNot My.Application.MainForm Then Exit Sub
         If GetSetting("DOSAG", "Registration", "Registered", "False") OrElse GetSetting("DOSAG", "Registration", "Offered", "False") Then Exit Sub
         SaveSetting("DOSAG", "Registration", "Offered", "True")
         If MessageBox.Show("Register SolleMex so you can be kept up to date?", "Register SolleMex", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then HelpRegister()
