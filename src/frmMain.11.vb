@@ -139,14 +139,14 @@ Partial Public Class frmMain
     Private Sub fg_BeforeContextMenu(ByVal sender As Object, ByVal e As ContextMenuEventArgs) Handles fgDams.BeforeContextMenu, fgIntakes.BeforeContextMenu, fgStreams.BeforeContextMenu, fgTribs.BeforeContextMenu, fgKinetics.BeforeContextMenu, fgScaleFactors.BeforeContextMenu, fgHeadwaters.BeforeContextMenu, fgDischarges.BeforeContextMenu, fgStandards.BeforeContextMenu
         Select Case e.ContextMenuType
             ' Row counts in these tables cannot be changed through the context menu.
-            Case ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRow, ContextMenuEventArgs.ContextMenuTypeEnum.NewRow, ContextMenuEventArgs.ContextMenuTypeEnum.InsertRow
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRows, ContextMenuEventArgs.ContextMenuTypeEnum.AppendRows, ContextMenuEventArgs.ContextMenuTypeEnum.InsertRows
                 ErrorMsg("You cannot add or delete rows using the context menu.", Nothing)
                 e.Cancel = True
         End Select
     End Sub
     Private Sub fgBrRc_BeforeContextMenu(ByVal sender As Object, ByVal e As ContextMenuEventArgs) Handles fgReaches.BeforeContextMenu, fgGeneral.BeforeContextMenu
         Select Case e.ContextMenuType
-            Case ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRow, ContextMenuEventArgs.ContextMenuTypeEnum.NewRow, ContextMenuEventArgs.ContextMenuTypeEnum.InsertRow
+            Case ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRows, ContextMenuEventArgs.ContextMenuTypeEnum.AppendRows, ContextMenuEventArgs.ContextMenuTypeEnum.InsertRows
                 ErrorMsg("You cannot add or delete rows using the context menu; please use the provided 'Add...', 'Insert...' or 'Delete...' button for that purpose.", Nothing)
                 e.Cancel = True
         End Select
@@ -384,6 +384,12 @@ Partial Public Class frmMain
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         AppIcon = Icon
+        ' Typing and clicking in the controls now mark the project modified.
+        SetupEventHandler(Me)
+        mru = New clsMruStripMenu(msFileMru, AddressOf mnuFileMRU_Click)
+        GetWindowPos("DOSAG", Me)
+        ' Only New/Build, Open, Open Last, Recent Files and Help until a project is open.
+        EnableMenus(False)
 
     End Sub
 
