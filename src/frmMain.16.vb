@@ -28,10 +28,10 @@ Partial Class frmMain
 
     ''' <summary>
     ''' Offers registration once, at the first start of the program while it is not registered.
-    ''' Only a running program (its message loop started) offers it, not a frmMain shown by other code.
+    ''' Only the program's main window offers it, not a frmMain shown by other code.
     ''' </summary>
     Private Sub CheckRegistered()
-        If Not Application.MessageLoop Then Exit Sub
+        If My.Application.ApplicationContext Is Nothing OrElse My.Application.ApplicationContext.MainForm IsNot Me Then Exit Sub
         If GetSetting("DOSAG", "Registration", "Registered", "False") OrElse GetSetting("DOSAG", "Registration", "Offered", "False") Then Exit Sub
         SaveSetting("DOSAG", "Registration", "Offered", "True")
         If MessageBox.Show("Register SolleMex so you can be kept up to date?", "Register SolleMex", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then HelpRegister()

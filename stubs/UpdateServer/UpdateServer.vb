@@ -6,8 +6,8 @@
 Public Module UpdateServer
 
     Public Sub Main(ByVal Args() As String)
-        Dim Port As Integer = IIf(Args.Length > 0, Val(Args(0)), 8123)
-        Dim Folder As String = IIf(Args.Length > 1, Args(1), IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Download"))
+        Dim Port As Integer = If(Args.Length > 0, CInt(Args(0)), 8123)
+        Dim Folder As String = If(Args.Length > 1, Args(1), IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Download"))
         Dim Listener As Net.HttpListener = Start(Port, Folder)
         Console.WriteLine("Serving " & Folder & " at http://localhost:" & Port & "/Download/ - press Enter to stop.")
         Console.ReadLine()

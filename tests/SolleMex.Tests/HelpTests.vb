@@ -1,0 +1,102 @@
+''' <summary>
+''' Help menu: update checks and registration against the update server stand-in.
+''' </summary>
+Public Class HelpTests
+    Implements IDisposable
+
+    Private Folder As String = IO.Path.Combine(IO.Path.GetTempPath, "HelpTests" & Guid.NewGuid.ToString("N"))
+    Private Server As Net.HttpListener
+    Private Location As String
+
+    Public Sub New()
+        IO.Directory.CreateDirectory(Folder)
+        ' A free port on localhost for the stand-in.
+        Dim Probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Probe.Start()
+        Dim Port As Integer = CType(Probe.LocalEndpoint, Net.IPEndPoint).Port
+        Probe.Stop()
+        Server = UpdateServer.UpdateServer.Start(Port, Folder)
+        Location = "http://localhost:" & Port & "/Download/"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Server.Stop()
+        IO.Directory.Delete(Folder, True)
+    End Sub
+
+    ' The stand-in serves Version as the newest and an installer of 20000 bytes.
+    Private Sub Serve(ByVal Version As String)
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "SolleMexVersion.txt"), Version & vbCrLf & "SolleMexSetupTest.exe" & vbCrLf)
+        IO.File.WriteAllBytes(IO.Path.Combine(Folder, "SolleMexSetupTest.exe"), New Byte(19999) {})
+    End Sub
+
+    <Fact>
+    Public Sub NewerVersionIsDownloadedWithProgress()
+        Serve("99.0.0.0")
+        Dim Updates As New clsUpdates("SolleMex", "")
+        Dim Shown As Integer, Total As Integer
+        AddHandler Updates.Progress, Sub(Value, MaxValue, Text)
+                                         Shown = Value
+                                         Total = MaxValue
+                                     End Sub
+        Dim Commandline As String = ""
+        Assert.True(Updates.UpdatesInstalled(Location, False, Commandline))
+        Assert.Equal({20000, 20000}, {Shown, Total})
+        Dim Installer As String = Commandline.Trim(""""c)
+        Assert.Equal(20000, New IO.FileInfo(Installer).Length)
+        IO.File.Delete(Installer)
+    End Sub
+
+    ''' <summary>
+    ''' The same version served, or nothing listening at the location: no update and, when not
+    ''' interactive, no message.
+    ''' </summary>
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub NoUpdateWhenSameVersionOrUnreachable(ByVal Reachable As Boolean)
+        Serve(GetType(clsUpdates).Assembly.GetName.Version.ToString)
+        If Not Reachable Then Server.Stop()
+        Dim Commandline As String = ""
+        Assert.False(New clsUpdates("SolleMex", "").UpdatesInstalled(Location, False, Commandline))
+        Assert.Equal("", Commandline)
+    End Sub
+
+    <Fact>
+    Public Sub RegisterSendsTheAddressAndMarksTheProgramRegistered()
+        Dim Saved() As String = {GetSetting("DOSAG", "Updates", "Location"), GetSetting("DOSAG", "Registration", "Registered"), GetSetting("DOSAG", "Registration", "EMail")}
+        SaveSetting("DOSAG", "Updates", "Location", Location)
+        SaveSetting("DOSAG", "Registration", "Registered", "False")
+        Try
+            Using frm As New frmMain, Answer As New Timer With {.Interval = 200}
+                ' Answers the e-mail prompt, then the thank-you message.
+                AddHandler Answer.Tick, Sub()
+                                            For Each Dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot frm).ToList
+                                                Dim Controls = Dialog.Controls.Cast(Of Control)
+                                                For Each Box In Controls.OfType(Of TextBox)
+                                                    Box.Text = "user@mail.example"
+                                                Next
+                                                Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                            Next
+                                        End Sub
+                frm.Show()
+                Application.DoEvents()
+                Answer.Start()
+                frm.mnuHelpRegister.PerformClick()
+                Answer.Stop()
+            End Using
+            Assert.Equal("True", GetSetting("DOSAG", "Registration", "Registered"))
+            Assert.Contains("EMail=user@mail.example", IO.File.ReadAllText(IO.Path.Combine(Folder, "Registrations.txt")))
+        Finally
+            Restore("Updates", "Location", Saved(0))
+            Restore("Registration", "Registered", Saved(1))
+            Restore("Registration", "EMail", Saved(2))
+        End Try
+    End Sub
+
+    ' Puts a setting back as it was; "" was no setting.
+    Private Sub Restore(ByVal Section As String, ByVal Key As String, ByVal Value As String)
+        If Value = "" Then DeleteSetting("DOSAG", Section, Key) Else SaveSetting("DOSAG", Section, Key, Value)
+    End Sub
+
+End Class
