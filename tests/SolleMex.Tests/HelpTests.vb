@@ -96,7 +96,11 @@ Public Class HelpTests
 
     ' Puts a setting back as it was; "" was no setting.
     Private Sub Restore(ByVal Section As String, ByVal Key As String, ByVal Value As String)
-        If Value = "" Then DeleteSetting("DOSAG", Section, Key) Else SaveSetting("DOSAG", Section, Key, Value)
+        If Value <> "" Then
+            SaveSetting("DOSAG", Section, Key, Value)
+        ElseIf GetSetting("DOSAG", Section, Key) <> "" Then
+            DeleteSetting("DOSAG", Section, Key)
+        End If
     End Sub
 
 End Class
