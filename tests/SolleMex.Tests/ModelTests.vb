@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The model run on the sample project, the calibration no-data marker in the project file, the
-''' network drawing and the status-bar progress.
+''' network drawing, the check of grid edits and the status-bar progress.
 ''' </summary>
 Public Class ModelTests
 
@@ -80,6 +80,31 @@ Public Class ModelTests
                 ' North Fork joins at reach 3 (3 mi up) and is drawn on the next row down.
                 Assert.Equal(HalfInch + 4.0F * PerMile, .Reach(6).Pt.X, 1)
                 Assert.True(.Reach(6).Pt.Y > .Reach(1).Pt.Y)
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GridEditsAreChecked()
+        Using frm As New frmMain
+            frm.Show()
+            frm.mnuFileMRU_Click(0, SamplePath)
+            With frm.fgGeneral
+                ' The Dobbins coefficient (column 6) may not be negative nor text.
+                .StartEditing(1, 6, "-3")
+                Assert.False(.FinishEditing(False))
+                Assert.StartsWith("You must enter a non-negative number", frm.ErrorProvider.GetError(.Editor))
+                .FinishEditing(True)
+                .StartEditing(1, 6, "abc")
+                Assert.False(.FinishEditing(False))
+                .FinishEditing(True)
+                ' A branch name (column 1) may not be emptied.
+                .StartEditing(1, 1, " ")
+                Assert.False(.FinishEditing(False))
+                .FinishEditing(True)
+                .StartEditing(1, 6, "10")
+                Assert.True(.FinishEditing(False))
+                Assert.Equal("10", CStr(.Item(1, 6)))
             End With
         End Using
     End Sub
