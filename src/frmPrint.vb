@@ -467,8 +467,7 @@ Public Class frmPrint
     End Function
 
     ''' <summary>
-    ''' Measures a block's columns. A text line's last cell and an underlined cell (a branch
-    ''' heading) may run on across the page, so they do not widen their columns. A table wider
+    ''' Measures a block's columns (without the cells that run on). A table wider
     ''' than the page is printed in smaller type (with FitToPageWidth, down to MinScale), and
     ''' when even that is too wide, in bands of columns, each band led by the first two columns.
     ''' </summary>
@@ -486,8 +485,7 @@ Public Class frmPrint
             Dim Cells() As String = RowCells(r)
             Dim IsHeading As Boolean = r < First + Block.HeadingRows And Block.Kind = enumBlock.blkTable
             For c As Integer = 0 To Cells.Length - 1
-                If Block.Kind = enumBlock.blkText And c = Cells.Length - 1 Then Exit For
-                If Underlined.Contains(r & "," & c) Then Continue For
+                If RunsOn(Block, r, c, Cells.Length) Then Continue For
                 For Each Part As String In HeadingLines(CellText(r, c))
                     Widths(c) = Math.Max(Widths(c), PrintTextWidth(g, Part, IIf(IsHeading, BoldFont, TextFont)) + 8)
                 Next
@@ -514,6 +512,15 @@ Public Class frmPrint
         Next
         Block.Bands.Add(Columns.ToArray)
     End Sub
+
+    ''' <summary>
+    ''' The last cell of a text line, a table row of one cell (a note) and an underlined cell (a
+    ''' branch heading) run on past their column, so they are not measured for its width.
+    ''' </summary>
+    Private Function RunsOn(ByVal Block As clsBlock, ByVal Row As Integer, ByVal Col As Integer, ByVal NumCells As Integer) As Boolean
+        Dim DataRow As Integer = Block.FirstRow + IIf(Block.Title <> "", 1, 0) + Block.HeadingRows
+        Return (Block.Kind = enumBlock.blkText And Col = NumCells - 1) Or (Block.Kind = enumBlock.blkTable And NumCells = 1 And Row >= DataRow) Or Underlined.Contains(Row & "," & Col)
+    End Function
 
     Private Function ScaledFont(ByVal Font As Font, ByVal Block As clsBlock) As Font
         Return If(Block.Scale = 1, Font, New Font(Font.FontFamily, Font.Size * Block.Scale, Font.Style))
@@ -580,12 +587,10 @@ Public Class frmPrint
         Dim x As Single = Bounds.Left
         For Each c As Integer In BandColumns(Block, Cells.Length)
             If c >= Cells.Length Then Exit For
-            ' The last cell of a text line and an underlined cell run on past their column.
-            Dim RunsOn As Boolean = (Block.Kind = enumBlock.blkText And c = Cells.Length - 1) Or Underlined.Contains(Row & "," & c) Or c >= Block.Widths.Length
             ' Text is placed by a point, not a layout rectangle, which Mono's printing leaves out.
             Dim Width As Single = PrintTextWidth(g, Cells(c), Font)
             Dim TextX As Single = x + 3
-            If IsNumeric(Cells(c)) And Not RunsOn Then TextX = x + Block.Widths(c) - 3 - Width
+            If IsNumeric(Cells(c)) And Not RunsOn(Block, Row, c, Cells.Length) Then TextX = x + Block.Widths(c) - 3 - Width
             PrintText(g, Cells(c), Font, TextX, y)
             If Underlined.Contains(Row & "," & c) Then
                 ' The line is drawn here: Mono's text drawing leaves it out at some font sizes.

@@ -35,6 +35,8 @@ Public Class OutputTests
                              End Sub
         Tmr.Start()
         Main.Show()
+        ' The project a test before has changed is not to be saved.
+        ThisProject.ProjectData.Modified = False
         Main.mnuFileMRU_Click(1, SamplePath)
     End Sub
 
@@ -45,7 +47,7 @@ Public Class OutputTests
             f.Dispose()
         Next
         IO.Directory.Delete(TempDir, True)
-        Assert.Empty(Unexpected)
+        Assert.True(Unexpected.Count = 0, String.Join(vbLf, Unexpected))
     End Sub
 
     Private Sub Answer(Expected As Func(Of Form, Boolean), Act As Action(Of Form))
