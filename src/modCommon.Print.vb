@@ -184,7 +184,7 @@ Partial Module modCommon
     Private Sub ChartMenu_Click(ByVal sender As Object, ByVal e As EventArgs)
         Try
             Dim Item As ToolStripItem = sender
-            Dim Chart As C1.Win.Chart.FlexChart = CType(Item.Owner, ContextMenuStrip).SourceControl
+            Dim Chart As C1.Win.Chart.FlexChart = TryCast(CType(Item.Owner, ContextMenuStrip).SourceControl, C1.Win.Chart.FlexChart)
             If Chart Is Nothing Then Exit Sub
             Select Case Item.Text.Replace("&", "").Replace("...", "")
                 Case "Copy"
