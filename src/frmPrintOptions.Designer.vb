@@ -115,7 +115,7 @@ Partial Class frmPrintOptions
         Me.grpContents.Controls.Add(Me.chkAllGraphs)
         Me.grpContents.Location = New System.Drawing.Point(290, 10)
         Me.grpContents.Name = "grpContents"
-        Me.grpContents.Size = New System.Drawing.Size(270, 160)
+        Me.grpContents.Size = New System.Drawing.Size(300, 160)
         Me.grpContents.TabIndex = 1
         Me.grpContents.TabStop = False
         Me.grpContents.Text = "Contents"
@@ -169,7 +169,7 @@ Partial Class frmPrintOptions
         '
         Me.btnOK.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
-        Me.btnOK.Location = New System.Drawing.Point(374, 180)
+        Me.btnOK.Location = New System.Drawing.Point(404, 180)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(90, 28)
         Me.btnOK.TabIndex = 8
@@ -180,7 +180,7 @@ Partial Class frmPrintOptions
         '
         Me.btnCancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnCancel.Location = New System.Drawing.Point(470, 180)
+        Me.btnCancel.Location = New System.Drawing.Point(500, 180)
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.Size = New System.Drawing.Size(90, 28)
         Me.btnCancel.TabIndex = 9
@@ -193,7 +193,7 @@ Partial Class frmPrintOptions
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnCancel
-        Me.ClientSize = New System.Drawing.Size(570, 218)
+        Me.ClientSize = New System.Drawing.Size(600, 218)
         Me.Controls.Add(Me.grpOutput)
         Me.Controls.Add(Me.grpContents)
         Me.Controls.Add(Me.btnOK)
