@@ -145,6 +145,8 @@ Partial Module modCommon
             Doc.PrinterSettings = PrintPageSettings().PrinterSettings
             Doc.DefaultPageSettings = PrintPageSettings()
             Using dlg As New MyPrintPreviewDialog
+                ' The size until the user's own placement has been saved (read back on Load).
+                dlg.Size = New Size(Screen.PrimaryScreen.WorkingArea.Width * 2 \ 3, Screen.PrimaryScreen.WorkingArea.Height * 9 \ 10)
                 dlg.Document = Doc
                 Result = dlg.ShowDialog()
             End Using

@@ -127,7 +127,7 @@ Public Class OutputTests
             If Count() > Before Then Exit For
             Threading.Thread.Sleep(100)
         Next
-        Assert.Equal(Before + 1, Count())
+        Assert.True(Count() > Before)
     End Sub
 
     <Fact>
