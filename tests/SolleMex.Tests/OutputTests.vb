@@ -1,5 +1,8 @@
 Imports OfficeOpenXml
 
+' The forms of tests running side by side would answer each other's dialogs.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Reports of the sample project and their destinations. The dialogs the program shows are
 ''' answered by a timer, as a user would; any other dialog (an error message) fails the test.
@@ -15,7 +18,7 @@ Public Class OutputTests
 
     Public Sub New()
         AddHandler Tmr.Tick, Sub()
-                                 Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible And x IsNot Main And Not Answered.Contains(x) And Not TypeOf x Is frmReport)
+                                 Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) Not x.InvokeRequired AndAlso x.Visible And x IsNot Main And Not Answered.Contains(x) And Not TypeOf x Is frmReport)
                                  If f Is Nothing Then Exit Sub
                                  Answered.Add(f)
                                  If Answers.Count = 0 OrElse Not Answers.Peek.Key(f) Then
