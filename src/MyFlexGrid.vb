@@ -242,7 +242,8 @@ Public Class MyFlexGrid
                     Dim Cells() As String = Lines(i).Split(vbTab)
                     For j As Integer = 0 To Cells.Length - 1
                         c = Sel.c1 + j
-                        If c < Cols.Count AndAlso CanEdit(r, c) Then Item(r, c) = Cells(j)
+                        ' A number pasted over a number stays a number.
+                        If c < Cols.Count AndAlso CanEdit(r, c) Then Item(r, c) = If(IsNumeric(Item(r, c)) AndAlso IsNumeric(Cells(j)), CDbl(Cells(j)), Cells(j))
                     Next
                 Next
 

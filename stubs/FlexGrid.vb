@@ -510,9 +510,9 @@ Namespace C1.Win.FlexGrid
                         End If
                         Dim CellFont As Font = Font
                         Dim Style As CellStyle = GetCellStyle(r, c)
-                        If Style IsNot Nothing AndAlso Style.Font IsNot Nothing Then
+                        If Style IsNot Nothing Then
                             CellFont = Style.Font
-                        ElseIf mStyles.Normal.Font IsNot Nothing AndAlso r >= mRows.Fixed Then
+                        ElseIf r >= mRows.Fixed Then
                             CellFont = mStyles.Normal.Font
                         End If
                         If IsNode Then
@@ -927,7 +927,13 @@ Namespace C1.Win.FlexGrid
             Ed.Location = New Point(-1000, -1000)
             If HadFocus Then Focus()
             If Not cancel Then
-                Item(r, c) = Text
+                ' A number stays a number when the new text is one.
+                Dim Old As Object = mRows(r).Value(c)
+                If Old IsNot Nothing AndAlso Not TypeOf Old Is String AndAlso IsNumeric(Old) AndAlso IsNumeric(Text) Then
+                    Item(r, c) = CDbl(Text)
+                Else
+                    Item(r, c) = Text
+                End If
                 OnAfterEdit(New RowColEventArgs(r, c))
             End If
             Invalidate()

@@ -76,10 +76,24 @@ Namespace C1.Win.FlexGrid
     End Class
 
     Public Class CellStyle
+        Private ReadOnly Grid As C1FlexGrid
+        Private mFont As Font
+
         Public ReadOnly Property Name As String
-        ' Nothing means the grid's font.
+
+        ' The grid's font until one is set.
         Public Property Font As Font
-        Friend Sub New(ByVal name As String)
+            Get
+                Return If(mFont, Grid.Font)
+            End Get
+            Set(ByVal value As Font)
+                mFont = value
+                Grid.Invalidate()
+            End Set
+        End Property
+
+        Friend Sub New(ByVal grid As C1FlexGrid, ByVal name As String)
+            Me.Grid = grid
             Me.Name = name
         End Sub
     End Class
@@ -87,15 +101,18 @@ Namespace C1.Win.FlexGrid
     Public Class CellStyleCollection
         Private ReadOnly List As New Dictionary(Of String, CellStyle)(StringComparer.OrdinalIgnoreCase)
 
+        Private ReadOnly Grid As C1FlexGrid
+
         Friend Sub New(ByVal grid As C1FlexGrid)
-            Normal = New CellStyle("Normal")
+            Me.Grid = grid
+            Normal = New CellStyle(grid, "Normal")
             List.Add("Normal", Normal)
         End Sub
 
         Public ReadOnly Property Normal As CellStyle
 
         Public Function Add(ByVal name As String) As CellStyle
-            Dim s As New CellStyle(name)
+            Dim s As New CellStyle(Grid, name)
             List(name) = s
             Return s
         End Function
