@@ -33,6 +33,9 @@ Namespace C1.Win.FlexGrid
         ' Width of one outline level and of the +/- box of a node row.
         Private Const Indent As Integer = 12
 
+        ' Where the editors wait between edits.
+        Private Shared ReadOnly OutOfSight As New Point(-1000, -1000)
+
         Public Event AfterEdit As RowColEventHandler
         Public Event BeforeEdit As RowColEventHandler
         Public Event CellChanged As RowColEventHandler
@@ -477,15 +480,21 @@ Namespace C1.Win.FlexGrid
                         End If
                     Next
 
-                    ' Texts after the backgrounds, so that a long text runs on over the empty
-                    ' cells to its right.
+                    ' Texts after the backgrounds, so that a long left-aligned text runs on over
+                    ' the empty cells to its right. Headers are centred, numbers right-aligned.
                     For i As Integer = 0 To Columns.Count - 1
                         Dim c As Integer = Columns(i).Y
                         Dim Text As String = CellText(r, c)
                         If Text = "" Then Continue For
+                        Dim Flags As TextFormatFlags = TextFormatFlags.NoPrefix Or TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis
+                        If r < mRows.Fixed Then
+                            Flags = Flags Or TextFormatFlags.HorizontalCenter
+                        ElseIf IsNumeric(mRows(r).Value(c)) AndAlso Not IsNode Then
+                            Flags = Flags Or TextFormatFlags.Right
+                        End If
                         Dim Cell As New Rectangle(Columns(i).X, rp.Value, Columns(i).Width, h)
                         Dim j As Integer = i + 1
-                        Do While j < Columns.Count AndAlso CellText(r, Columns(j).Y) = "" AndAlso Not (mEditor IsNot Nothing AndAlso EditRow = r AndAlso EditCol = Columns(j).Y)
+                        Do While (Flags And (TextFormatFlags.HorizontalCenter Or TextFormatFlags.Right)) = 0 AndAlso j < Columns.Count AndAlso CellText(r, Columns(j).Y) = "" AndAlso Not (mEditor IsNot Nothing AndAlso EditRow = r AndAlso EditCol = Columns(j).Y)
                             Cell.Width += Columns(j).Width
                             j += 1
                         Loop
@@ -501,12 +510,6 @@ Namespace C1.Win.FlexGrid
                             End If
                             Cell.X += Box + Indent
                             Cell.Width -= Box + Indent
-                        End If
-                        Dim Flags As TextFormatFlags = TextFormatFlags.NoPrefix Or TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis
-                        If r < mRows.Fixed Then
-                            Flags = Flags Or TextFormatFlags.HorizontalCenter
-                        ElseIf IsNumeric(mRows(r).Value(c)) AndAlso Not IsNode Then
-                            Flags = Flags Or TextFormatFlags.Right
                         End If
                         Dim CellFont As Font = Font
                         Dim Style As CellStyle = GetCellStyle(r, c)
@@ -623,6 +626,11 @@ Namespace C1.Win.FlexGrid
             Return MyBase.IsInputKey(keyData)
         End Function
 
+        ' Typed characters are the grid's (they start an edit), not the form's mnemonics.
+        Protected Overrides Function IsInputChar(ByVal charCode As Char) As Boolean
+            Return Not Char.IsControl(charCode) OrElse MyBase.IsInputChar(charCode)
+        End Function
+
         Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
             MyBase.OnKeyDown(e)
             If e.Handled OrElse mRows.Count = 0 OrElse mCols.Count = 0 Then Exit Sub
@@ -711,7 +719,7 @@ Namespace C1.Win.FlexGrid
 
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
             MyBase.OnMouseDown(e)
-            If Not Focused AndAlso mEditor Is Nothing Then Focus()
+            If mEditor Is Nothing Then Focus()
             Dim r, c As Integer
             HitTest(e.Location, r, c)
             If r < 0 OrElse c < 0 Then Exit Sub
@@ -848,9 +856,11 @@ Namespace C1.Win.FlexGrid
             Return True
         End Function
 
-        ' The two editors are made once and hidden between edits.
+        ' The two editors are made once and kept out of sight between edits. They are moved
+        ' away rather than hidden: a hidden editor can pass the focus on to another control.
         Private Sub AddEditor(ByVal Ed As Control)
-            Ed.Visible = False
+            Ed.TabStop = False
+            Ed.Location = OutOfSight
             AddHandler Ed.KeyDown, AddressOf Editor_KeyDown
             AddHandler Ed.Leave, AddressOf Editor_Leave
             Controls.Add(Ed)
@@ -860,10 +870,9 @@ Namespace C1.Win.FlexGrid
             If mEditor Is Nothing Then Exit Sub
             Dim Cell As Rectangle = CellRect(EditRow, EditCol)
             If Cell.IsEmpty Then
-                mEditor.Visible = False
+                mEditor.Location = OutOfSight
             Else
                 mEditor.Bounds = New Rectangle(Cell.X + 1, Cell.Y + 1, Cell.Width - 2, Cell.Height - 2)
-                mEditor.Visible = True
             End If
         End Sub
 
@@ -920,12 +929,12 @@ Namespace C1.Win.FlexGrid
             Dim Ed As Control = mEditor
             Dim r As Integer = EditRow, c As Integer = EditCol
             mEditor = Nothing
-            Dim HadFocus As Boolean = Ed.ContainsFocus
             Dim Text As String = Ed.Text
-            ' Moved away as well as hidden, so that an error icon placed beside it goes too.
-            Ed.Visible = False
-            Ed.Location = New Point(-1000, -1000)
-            If HadFocus Then Focus()
+            ' The grid takes the focus back before the editor is moved away, so that it does not pass
+            ' on to another control.
+            If Ed.ContainsFocus Then Focus()
+            ' An error icon placed beside the editor goes with it.
+            Ed.Location = OutOfSight
             If Not cancel Then
                 ' A number stays a number when the new text is one.
                 Dim Old As Object = mRows(r).Value(c)

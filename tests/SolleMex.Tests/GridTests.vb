@@ -80,7 +80,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub ContextMenuCopiesPastesAndFills()
+    Public Sub ContextMenuCopiesPastesAndFillsButKeepsRows()
         Using frm = OpenBranch(1)
             With frm.fgCalibration
                 .Select(5, 2, 5, 2)
@@ -90,6 +90,16 @@ Public Class GridTests
                 .Select(1, 2, 3, 2)
                 ContextMenu(frm.fgCalibration, ContextMenuEventArgs.ContextMenuTypeEnum.Fill)
             End With
+            ' Rows of the branch tables come from the model, so the row commands are refused
+            ' (with a message, closed here).
+            Using tmr As New Timer With {.Interval = 100, .Enabled = True}
+                AddHandler tmr.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Text = "SolleMex Error").ToList.ForEach(Sub(f) f.Close())
+                frm.fgReaches.Select(1, 1, 2, 1)
+                ContextMenu(frm.fgReaches, ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRows)
+                ContextMenu(frm.fgDams, ContextMenuEventArgs.ContextMenuTypeEnum.AppendRows)
+            End Using
+            Assert.Equal(6, frm.fgReaches.Rows.Count)
+            Assert.Equal(2, frm.fgDams.Rows.Count)
             frm.cboBranch.SelectedIndex = 2
             For r = 1 To 3
                 Assert.Equal(6.8, ThisProject.ProjectData.Reach(r).Calibration.DOx)
