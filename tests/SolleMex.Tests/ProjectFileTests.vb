@@ -1,5 +1,9 @@
 Imports System.IO
 
+' The forms, the VB file numbers and the message boxes are shared by the whole program, so the
+' test classes run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The project file through the File and Model menus: Build New Model, Save, Close, Open Last
 ''' Project, Join Models, Exit, and a file that is not a project.
