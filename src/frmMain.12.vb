@@ -337,6 +337,7 @@ Partial Public Class frmMain
                 fgKinetics.Cols.Count = 3
                 fgKinetics.Cols.Fixed = 1
                 fgKinetics.SetReadOnlyColumn(1)
+                fgKinetics.Cols(1).WidthDisplay = CreateGraphics.MeasureString("Arbitrary Substance Rate Theta", fgKinetics.Font).Width * 1.1
                 fgKinetics.SetRow(Row, "Rate", "Description", "Theta")
                 With .Theta
                     fgKinetics.SetRow(Row, "K1d", "CBODu Rate Theta", .K1d)

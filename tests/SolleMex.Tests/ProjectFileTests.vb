@@ -47,7 +47,7 @@ Public Class ProjectFileTests
     <Fact>
     Public Sub SavedProjectOpensAgainWithItsVersionsAndValues()
         Dim Name As String = TempFile(Nothing)
-        Using frm As New frmMain
+        Using frm As New frmMain, Closer As New MessageBoxCloser
             frm.Show()
             frm.msModelBuild.PerformClick()
             Assert.True(frm.TabMain.Visible)
@@ -58,6 +58,8 @@ Public Class ProjectFileTests
             Second.ProjectData.Reach(1).Length = 3.25
             Project = {ThisProject, Second}
             NumProjects = 2
+            Dim OtherFile As String = TempFile("Notes")
+            frm.lvFileList.Items.Add("Notes").Tag = OtherFile
             ' As Save As does once the name is chosen.
             FileName = Name
             frm.msFileSave.PerformClick()
@@ -71,12 +73,14 @@ Public Class ProjectFileTests
             Assert.Equal(12.5, ThisProject.ProjectData.DSRMile)
             Assert.Equal("Second Version", Project(1).ProjectData.Name)
             Assert.Equal(3.25, Project(1).ProjectData.Reach(1).Length)
+            Assert.Equal(OtherFile, frm.lvFileList.Items(0).Tag)
+            Assert.Empty(Closer.Captions)
         End Using
     End Sub
 
     <Fact>
     Public Sub JoinModelsAppendsTheBranchesAndReaches()
-        Using frm As New frmMain
+        Using frm As New frmMain, Closer As New MessageBoxCloser
             frm.Show()
             frm.msModelBuild.PerformClick()
             Dim Example As String = AppDomain.CurrentDomain.BaseDirectory
@@ -93,6 +97,7 @@ Public Class ProjectFileTests
                 Assert.True(.Modified)
             End With
             Assert.Equal(4, frm.cboBranch.Items.Count)
+            Assert.Empty(Closer.Captions)
             ThisProject.ProjectData.Modified = False
         End Using
     End Sub
