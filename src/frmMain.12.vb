@@ -16,28 +16,23 @@ Partial Public Class frmMain
     ''' for editing. The project has no file name until it is saved.
     ''' </summary>
     Private Sub NewFile()
-        Try
-            If Not SaveIfModified() Then Exit Sub
+        If Not SaveIfModified() Then Exit Sub
 
-            ' A new clsProject starts from structProject.Initialize: one branch, one stream reach.
-            ReDim Project(0)
-            Project(0) = New clsProject
-            NumProjects = 1
-            ThisProject = Project(0)
-            FileName = ""
+        ' A new clsProject starts from structProject.Initialize: one branch, one stream reach.
+        ThisProject = New clsProject
+        Project = {ThisProject}
+        NumProjects = 1
+        FileName = ""
 
-            cboVersion.Items.Clear()
-            cboVersion.Items.Add(ThisProject.ProjectData.Name)
-            cboVersion.SelectedIndex = 0
+        cboVersion.Items.Clear()
+        cboVersion.Items.Add(ThisProject.ProjectData.Name)
+        cboVersion.SelectedIndex = 0
 
-            LoadForm(False)
-            TabBranch.SelectedIndex = 0
-            TabModel.SelectedIndex = 0
-            TabMain.SelectedIndex = 0
-            EnableMenus(True)
-        Catch ex As Exception
-            ErrorMsg("", ex)
-        End Try
+        LoadForm(False)
+        TabBranch.SelectedIndex = 0
+        TabModel.SelectedIndex = 0
+        TabMain.SelectedIndex = 0
+        EnableMenus(True)
     End Sub
 
     ''' <summary>
@@ -70,7 +65,7 @@ Partial Public Class frmMain
     ''' read; the open project is then left as it was. A and B are not used (both are False in the
     ''' only call).
     ''' </summary>
-    Friend Function ReadProject(ByVal FileName As String, ByVal A As Boolean, ByVal B As Boolean, ByRef Version As Integer) As Boolean
+    Private Function ReadProject(ByVal FileName As String, ByVal A As Boolean, ByVal B As Boolean, ByRef Version As Integer) As Boolean
         Dim fil As Integer = FreeFile()
         Dim NewProject() As clsProject = {}
         Dim OldFileName As String = modDosag.FileName
@@ -132,7 +127,7 @@ Partial Public Class frmMain
     ''' Version2, the 2.1 layout. Returns False after an error message when the file cannot be
     ''' written.
     ''' </summary>
-    Friend Function WriteProject(ByVal Version2 As Boolean) As Boolean
+    Private Function WriteProject(ByVal Version2 As Boolean) As Boolean
         Dim fil As Integer = FreeFile()
 
         Try
@@ -271,9 +266,8 @@ Partial Public Class frmMain
     ''' Fills the main window's controls from ThisProject.ProjectData, the counterpart of SaveForm,
     ''' and shows the tabs in place of the startup picture. A is not used (False in all calls).
     ''' </summary>
-    Friend Sub LoadForm(ByVal A As Boolean)
+    Private Sub LoadForm(ByVal A As Boolean)
         Try
-            If ThisProject Is Nothing Then Exit Sub
             With ThisProject.ProjectData
                 txtProjName.Text = .Name
                 txtProjDesc1.Text = .Description(0)
