@@ -631,7 +631,7 @@ Partial Public Class frmMain
     Private Sub InsertReach(ByVal Reach As Integer, ByVal After As Boolean, ByVal Count As Integer)
         Try
             Dim Title As String = IIf(After, "Append Reaches", "Insert Reach")
-            Dim ReachType As Integer = Val(InputBox(String.Format("Type of the new reach:{0}1 = {1}, 2 = {2}, 3 = {3}, 4 = {4}", vbCrLf,
+            Dim ReachType As Integer = Val(InputBox(String.Format("Type of the new reach (1 {0}, 2 {1}, 3 {2}, 4 {3}):",
                 ReachDesc(1), ReachDesc(2), ReachDesc(3), ReachDesc(4)), Title, "1"))
             If ReachType < enumReachType.rtStream Or ReachType > enumReachType.rtTributary Then Exit Sub
             Dim Name As String = InputBox("Name of the new reach:", Title, "New " & ReachDesc(ReachType))

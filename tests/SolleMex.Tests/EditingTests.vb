@@ -1,0 +1,228 @@
+''' <summary>
+''' Editing the model in the main window: tabs, branch grids, settings, network, structure edits,
+''' profiles and the F1 key, on the sample project.
+''' </summary>
+Public Class EditingTests
+
+    Private Shared ReadOnly SamplePath As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag")
+
+    Private Shared Function OpenSample() As frmMain
+        Dim frm As New frmMain
+        frm.Show()
+        Assert.True(frm.ReadProject(SamplePath, False, False, 0))
+        frm.LoadForm(False)
+        Return frm
+    End Function
+
+    ' Answers the dialogs shown next, in order: the text for an input box (then OK), or the
+    ' caption of the message box button to press.
+    Private Shared Sub Answer(ParamArray Answers() As String)
+        Dim Queue As New Queue(Of String)(Answers)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick,
+            Sub()
+                Dim dlg As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                If dlg Is Nothing Then Exit Sub
+                Dim a As String = Queue.Dequeue()
+                If Queue.Count = 0 Then t.Dispose()
+                For Each c As TextBox In dlg.Controls.OfType(Of TextBox)
+                    c.Text = a
+                Next
+                dlg.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = a OrElse b.Text = "OK").PerformClick()
+            End Sub
+        t.Start()
+    End Sub
+
+    <Fact>
+    Public Sub EnteringTabsLoadsThem()
+        Using frm = OpenSample()
+            frm.TabMain.SelectedIndex = 1
+            frm.TabModel.SelectedIndex = 2
+            Assert.StartsWith("1 branches perform depth calculations; 0 reaches use fixed K2 values, 3 use Tsivoglou", frm.lblDepthSummary.Text)
+            frm.TabMain.SelectedIndex = 2
+            Assert.Equal("North Fork", frm.fgGeneral(2, 1))
+            frm.TabMain.SelectedIndex = 3
+            Assert.Contains("Reach 6. North Fork", frm.cboReachProp.Items.Cast(Of String))
+            Assert.True(frm.picGreen.Visible)
+            frm.TabMain.SelectedIndex = 4
+            Assert.Equal(2, frm.chtProfile.Series.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeavingTheNetworkSavesThePropertyGridAndComesBackToIt()
+        Using frm = OpenSample()
+            frm.TabMain.SelectedIndex = 3
+            frm.cboReachProp.SelectedIndex = frm.cboReachProp.FindStringExact("Branch 2. North Fork")
+            frm.fgReachProp(frm.fgReachProp.FindRow("Branch Name", 0, 0, False, True, False), 1) = "South Fork"
+            frm.TabMain.SelectedIndex = 0
+            Assert.Equal("South Fork", ThisProject.ProjectData.Branch(2).Name)
+            frm.TabMain.SelectedIndex = 3
+            Assert.Equal("Branch 2. North Fork", frm.cboReachProp.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ValuesTypedSurviveABranchSwitch()
+        Using frm = OpenSample()
+            frm.TabMain.SelectedIndex = 2
+            frm.cboBranch.SelectedIndex = 2
+            frm.fgHeadwaters(1, 3) = 12         ' fixed flow
+            frm.fgCalibration(1, 2) = 7.1       ' DO at reach 6
+            frm.cboBranch.SelectedIndex = 1
+            frm.fgTribs(1, 3) = 3.5             ' fixed flow of Mill Creek
+            frm.cboBranch.SelectedIndex = 2
+            Assert.Equal(12.0, frm.fgHeadwaters(1, 3))
+            Assert.Equal(7.1, frm.fgCalibration(1, 2))
+            With ThisProject.ProjectData
+                Assert.Equal(3.5, .Reach(2).Flow.Flow)
+                ' Blank calibration cells stay without an observation.
+                Assert.True(Double.IsNaN(.Reach(6).Calibration.DODef))
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AllCategoriesViewSavesPastTheCalculatedColumns()
+        Using frm = OpenSample()
+            frm.TabMain.SelectedIndex = 2
+            frm.cboTribCat.SelectedIndex = 3
+            frm.fgTribs(1, 9) = 6.5             ' fixed DO, after the calculated flow
+            frm.fgTribs(1, 12) = 4              ' CBODu, after the calculated DO
+            frm.cboTribCat.SelectedIndex = 1
+            Assert.Equal(6.5, frm.fgTribs(1, 4))
+            Assert.Equal(4.0, ThisProject.ProjectData.Reach(2).CBOD)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SettingsEnableTheirEntriesAndReset()
+        Using frm = OpenSample()
+            frm.optStdNatural.Checked = True
+            Assert.True(frm.txtPctNat.Enabled)
+            Assert.False(frm.txtMinDO.Enabled)
+            frm.chkSubst1.Checked = True
+            Assert.True(frm.txtSubst1Units.Enabled)
+            ThisProject.ProjectData.ScaleFactor.Area = 2
+            frm.TabMain.SelectedIndex = 1
+            frm.TabModel.SelectedIndex = 4
+            frm.btnResetAll.PerformClick()
+            Assert.Equal(1.0, ThisProject.ProjectData.ScaleFactor.Area)
+            Assert.Equal("Note: no scale factors have non-default values.", frm.lblScaleFactorWarning.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NaturalDOIsImportedFromAnotherVersion()
+        Using frm = OpenSample()
+            Dim Other As New clsProject With {.ProjectData = ThisProject.ProjectData.Copy}
+            Other.ProjectData.Name = "Natural"
+            Project = {ThisProject, Other}
+            NumProjects = 2
+            ThisProject.ProjectData.DOStd.Type = enumDOStd.doNatural
+            frm.TabMain.SelectedIndex = 2
+            frm.TabBranch.SelectedIndex = 3
+            Answer("OK")
+            frm.btnImportStd.PerformClick()
+            Assert.InRange(ThisProject.ProjectData.Branch(1).DoStd.MinDO, 7.3, 8.3)
+            Assert.EndsWith("Natural DO imported from Natural", ThisProject.ProjectData.DOStd.Notes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CheckReportsABrokenAndASoundStructure()
+        Using frm = OpenSample()
+            frm.TabMain.SelectedIndex = 3
+            frm.btnDispAll.PerformClick()
+            Assert.True(frm.chkDispDams.Checked)
+            ThisProject.ProjectData.Branch(2).DSReach = 9999
+            Answer("OK")
+            frm.btnCheck.PerformClick()
+            Assert.True(frm.picRed.Visible)
+            ThisProject.ProjectData.Branch(2).DSReach = 3
+            Answer("OK")
+            frm.btnCheck.PerformClick()
+            Assert.True(frm.picGreen.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BranchesAndDamsAreAddedCopiedAndDeleted()
+        Using frm = OpenSample()
+            frm.TabMain.SelectedIndex = 2
+            frm.TabBranch.SelectedIndex = 2
+            Answer("East Fork", "5", "2")
+            frm.btnAddBranch.PerformClick()
+            frm.cboBranch.SelectedIndex = 2
+            frm.btnCopyBranch.PerformClick()
+            Answer("West Fork", "2")
+            frm.btnPasteBranch.PerformClick()
+            Assert.Equal({"(Display All Branches)", "1. Main Stem", "2. North Fork", "3. East Fork", "4. West Fork"}, frm.cboBranch.Items.Cast(Of String))
+            frm.cboBranch.SelectedIndex = 3
+            Answer("Yes", "Yes")
+            frm.btnDeleteBranch.PerformClick()
+            frm.cboBranch.SelectedIndex = 1
+            frm.fgReaches.Row = 3
+            frm.TabBranch.SelectedIndex = 1
+            Answer("New Dam")
+            frm.btnAddDam.PerformClick()
+            Assert.Equal("New Dam", frm.fgDams(2, 1))
+            frm.fgDams.Row = 2
+            Answer("Yes", "Yes")
+            frm.btnDeleteDam.PerformClick()
+            With ThisProject.ProjectData
+                Assert.Equal(3, .NumBranches)
+                Assert.Equal(1, .NumDams)
+                Assert.Equal(8, .NumReaches)
+            End With
+            Assert.True(ThisProject.CalcProcess(True))
+            Assert.Contains("Branch 3. West Fork", frm.cboReachProp.Items.Cast(Of String))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReachesAreInsertedAppendedAndDeletedOnTheNetwork()
+        Using frm = OpenSample()
+            frm.TabMain.SelectedIndex = 3
+            ' The name typed for reach 3 goes with it when a reach is inserted above it.
+            frm.cboReachProp.SelectedIndex = frm.cboReachProp.FindStringExact("Reach 3. Confluence with branch 2 (North Fork)")
+            frm.fgReachProp(frm.fgReachProp.FindRow("Reach Name", 0, 0, False, True, False), 1) = "Junction"
+            Answer("1", "New Stream")
+            frm.mnuNetworkInsertReach.PerformClick()
+            Assert.Equal("Junction", ThisProject.ProjectData.Reach(4).Name)
+            ' Appending to the main stem leaves the North Fork's first reach unlinked.
+            frm.cboReachProp.SelectedIndex = frm.cboReachProp.FindStringExact("Branch 1. Main Stem")
+            Answer("1", "Tail")
+            frm.mnuNetworkAppendReaches.PerformClick()
+            Assert.Equal(0, ThisProject.ProjectData.Reach(8).USReach)
+            frm.cboReachProp.SelectedIndex = frm.cboReachProp.FindStringExact("Reach 3. New Stream")
+            Answer("Yes")
+            frm.mnuNetworkDeleteReach.PerformClick()
+            Assert.Equal(7, ThisProject.ProjectData.NumReaches)
+            Assert.True(frm.picGreen.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProfileFollowsBranchCategoryAndLegend()
+        Using frm = OpenSample()
+            frm.TabMain.SelectedIndex = 4
+            frm.cboBranchProfile.SelectedIndex = 2
+            frm.cboProfileCat.SelectedIndex = 4
+            frm.chkLegend.Checked = True
+            Assert.Equal("North Fork", frm.chtProfile.Series(0).Name)
+            Assert.Equal(frm.cboProfileCat.Text, frm.chtProfile.AxisY.Title)
+            Assert.Equal(C1.Chart.Position.Right, frm.chtProfile.Legend.Position)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub F1TogglesContextHelp()
+        Using frm = OpenSample()
+            frm.GetType.GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {New KeyEventArgs(Keys.F1)})
+            Assert.True(frm.msHelpWhatsThis.Checked)
+            Assert.True(frm.HelpButton)
+        End Using
+    End Sub
+
+End Class
