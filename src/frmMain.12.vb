@@ -351,64 +351,10 @@ Partial Public Class frmMain
                     fgKinetics.SetRow(Row, "Ksub", "Arbitrary Substance Rate Theta", .Ksubstance)
                 End With
 
-                'Scale Factors: SaveForm reads column 1 of rows 1 to 26 in this order; the
-                'temperature row is found by the word "Temperature" (UpdateScaleFactorLabel)
-                fgScaleFactors.Rows.Count = 27
-                fgScaleFactors.Cols.Count = 2
-                fgScaleFactors.Cols.Fixed = 1
-                Row = 0
-                fgScaleFactors.SetRow(Row, "Scale Factor", "Value")
-                With .ScaleFactor
-                    fgScaleFactors.SetRow(Row, "Lateral Inflow", .Flow.Flow)
-                    fgScaleFactors.SetRow(Row, "Lateral Stream Yield", .Flow.Factor)
-                    fgScaleFactors.SetRow(Row, "Lateral Inflow Drainage Area", .Area)
-                    fgScaleFactors.SetRow(Row, "Lateral Inflow DO", .DOx.DOx)
-                    fgScaleFactors.SetRow(Row, "Lateral Inflow Percent Saturation", .DOx.PctSat)
-                    fgScaleFactors.SetRow(Row, "Lateral Inflow CBODu", .CBOD)
-                    fgScaleFactors.SetRow(Row, "Lateral Inflow CBODu2", .CBOD2)
-                    fgScaleFactors.SetRow(Row, "Lateral Inflow NBODu", .NBOD)
-                    fgScaleFactors.SetRow(Row, "Lateral Inflow TNH3", .NH3)
-                    fgScaleFactors.SetRow(Row, "Lateral Inflow Arbitrary Substance", .Substance)
-                    fgScaleFactors.SetRow(Row, "Water Temperature, +/- °C", .Temp)
-                    fgScaleFactors.SetRow(Row, "Lateral Inflow pH", .pH)
-                    fgScaleFactors.SetRow(Row, "Stream Water Depth", .Depth)
-                    fgScaleFactors.SetRow(Row, "Stream Velocity", .Velocity.Velocity)
-                    fgScaleFactors.SetRow(Row, "Stream Velocity Coefficient", .Velocity.Coefficient)
-                    fgScaleFactors.SetRow(Row, "Stream Velocity Exponent", .Velocity.Exponent)
-                    fgScaleFactors.SetRow(Row, "Reaeration Rate Factor", .K2.K2)
-                    fgScaleFactors.SetRow(Row, "Tsivoglou Esc Coefficient", .K2.EscCoefficient)
-                    fgScaleFactors.SetRow(Row, "SOD Rate Factor", .Ksod)
-                    fgScaleFactors.SetRow(Row, "Bottom Fraction", .BotFrac)
-                    fgScaleFactors.SetRow(Row, "Net P/R Rate Factor", .Kpr)
-                    fgScaleFactors.SetRow(Row, "CBODu Rate Factor", .K1d)
-                    fgScaleFactors.SetRow(Row, "CBODu2 Rate Factor", .Kcbod2)
-                    fgScaleFactors.SetRow(Row, "NBODu Rate Factor", .K3d)
-                    fgScaleFactors.SetRow(Row, "TNH3 Rate Factor", .KNH3)
-                    fgScaleFactors.SetRow(Row, "Arbitrary Substance Rate Factor", .KSubstance)
-                End With
+                LoadScaleFactors()
                 UpdateScaleFactorLabel()
 
-                'Bounds: SaveForm reads columns 2 and 3 of rows 1 to 5 in this order
-                fgBounds.Rows.Count = 6
-                fgBounds.Cols.Count = 4
-                fgBounds.Cols.Fixed = 1
-                fgBounds.SetReadOnlyColumn(1)
-                Row = 0
-                fgBounds.SetRow(Row, "Check", "Units", "Lower|Bound", "Upper|Bound")
-                With .Errors
-                    fgBounds.SetRow(Row, "Depth", "ft", .Depth.LBound, .Depth.UBound)
-                    fgBounds.SetRow(Row, "Velocity", "ft/s", .Velocity.LBound, .Velocity.UBound)
-                    fgBounds.SetRow(Row, "Reaeration Rate", "1/day", .Reaeration.LBound, .Reaeration.UBound)
-                    fgBounds.SetRow(Row, "SOD Rate", "g/m²/day", .SODRate.LBound, .SODRate.UBound)
-                    fgBounds.SetRow(Row, "SOD", "mg/L/day", .SOD.LBound, .SOD.UBound)
-
-                    'Checks: SaveForm reads items 0 to 3 as DONeg, DOHigh, DODef and Flow_Soil
-                    lstIntegrity.Items.Clear()
-                    lstIntegrity.Items.Add("Warn when DO is less than zero.", .DONeg.CheckIt)
-                    lstIntegrity.Items.Add("Warn when DO is more than 90% of saturation.", .DOHigh.CheckIt)
-                    lstIntegrity.Items.Add("Warn when DO deficit is less than zero (reach is supersaturated).", .DODef.CheckIt)
-                    lstIntegrity.Items.Add("Warn when flow ranges exceeded for Georgia Soil Equation method.", .Flow_Soil.CheckIt)
-                End With
+                LoadBounds()
 
                 'lists of branches and reaches
                 Dim Branches(.NumBranches) As String

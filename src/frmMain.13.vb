@@ -125,62 +125,78 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Fills fgBounds and lstIntegrity from ProjectData.Errors, in the rows and items SaveForm reads.
+    ''' Fills fgBounds and lstIntegrity from ProjectData.Errors (LoadForm and btnReset).
     ''' </summary>
     Private Sub LoadBounds()
-        Dim row As Integer = 0
+        Dim Row As Integer
 
-        With ThisProject.ProjectData.Errors
+        With ThisProject.ProjectData
+            'Bounds: SaveForm reads columns 2 and 3 of rows 1 to 5 in this order
             fgBounds.Rows.Count = 6
             fgBounds.Cols.Count = 4
-            fgBounds.SetRow(row, "Parameter", "Units", "Lower|Bound", "Upper|Bound")
-            fgBounds.SetRow(row, "Depth", "ft", .Depth.LBound, .Depth.UBound)
-            fgBounds.SetRow(row, "Velocity", "fps", .Velocity.LBound, .Velocity.UBound)
-            fgBounds.SetRow(row, "Reaeration", "1/day", .Reaeration.LBound, .Reaeration.UBound)
-            fgBounds.SetRow(row, "SOD Rate", "g/m2/day", .SODRate.LBound, .SODRate.UBound)
-            fgBounds.SetRow(row, "SOD", "mg/L/day", .SOD.LBound, .SOD.UBound)
-            lstIntegrity.SetItemChecked(0, .DODef.CheckIt)
-            lstIntegrity.SetItemChecked(1, .Flow_Soil.CheckIt)
+            fgBounds.Cols.Fixed = 1
+            fgBounds.SetReadOnlyColumn(1)
+            Row = 0
+            fgBounds.SetRow(Row, "Check", "Units", "Lower|Bound", "Upper|Bound")
+            With .Errors
+                fgBounds.SetRow(Row, "Depth", "ft", .Depth.LBound, .Depth.UBound)
+                fgBounds.SetRow(Row, "Velocity", "ft/s", .Velocity.LBound, .Velocity.UBound)
+                fgBounds.SetRow(Row, "Reaeration Rate", "1/day", .Reaeration.LBound, .Reaeration.UBound)
+                fgBounds.SetRow(Row, "SOD Rate", "g/m²/day", .SODRate.LBound, .SODRate.UBound)
+                fgBounds.SetRow(Row, "SOD", "mg/L/day", .SOD.LBound, .SOD.UBound)
+
+                'Checks: SaveForm reads items 0 to 3 as DONeg, DOHigh, DODef and Flow_Soil
+                lstIntegrity.Items.Clear()
+                lstIntegrity.Items.Add("Warn when DO is less than zero.", .DONeg.CheckIt)
+                lstIntegrity.Items.Add("Warn when DO is more than 90% of saturation.", .DOHigh.CheckIt)
+                lstIntegrity.Items.Add("Warn when DO deficit is less than zero (reach is supersaturated).", .DODef.CheckIt)
+                lstIntegrity.Items.Add("Warn when flow ranges exceeded for Georgia Soil Equation method.", .Flow_Soil.CheckIt)
+            End With
         End With
     End Sub
 
     ''' <summary>
-    ''' Fills fgScaleFactors from ProjectData.ScaleFactor, in the rows SaveForm reads.
+    ''' Fills fgScaleFactors from ProjectData.ScaleFactor (LoadForm and btnResetAll).
     ''' </summary>
     Private Sub LoadScaleFactors()
-        Dim row As Integer = 0
+        Dim Row As Integer
 
-        With ThisProject.ProjectData.ScaleFactor
+        With ThisProject.ProjectData
+            'Scale Factors: SaveForm reads column 1 of rows 1 to 26 in this order; the
+            'temperature row is found by the word "Temperature" (UpdateScaleFactorLabel)
             fgScaleFactors.Rows.Count = 27
             fgScaleFactors.Cols.Count = 2
-            fgScaleFactors.SetRow(row, "Parameter", "Scale|Factor")
-            fgScaleFactors.SetRow(row, "Lateral Inflow", .Flow.Flow)
-            fgScaleFactors.SetRow(row, "Lateral Stream Yield", .Flow.Factor)
-            fgScaleFactors.SetRow(row, "Lateral Inflow Drainage Area", .Area)
-            fgScaleFactors.SetRow(row, "Lateral Inflow DO", .DOx.DOx)
-            fgScaleFactors.SetRow(row, "Lateral Inflow Percent Saturation", .DOx.PctSat)
-            fgScaleFactors.SetRow(row, "Lateral Inflow CBODu", .CBOD)
-            fgScaleFactors.SetRow(row, "Lateral Inflow CBODu2", .CBOD2)
-            fgScaleFactors.SetRow(row, "Lateral Inflow NBODu", .NBOD)
-            fgScaleFactors.SetRow(row, "Lateral Inflow TNH3", .NH3)
-            fgScaleFactors.SetRow(row, "Lateral Inflow Arbitrary Substance", .Substance)
-            ' UpdateScaleFactorLabel and the validation know this row by "Temperature".
-            fgScaleFactors.SetRow(row, "Water Temperature, +/- °C", .Temp)
-            fgScaleFactors.SetRow(row, "Lateral Inflow pH", .pH)
-            fgScaleFactors.SetRow(row, "Stream Water Depth", .Depth)
-            fgScaleFactors.SetRow(row, "Stream Velocity", .Velocity.Velocity)
-            fgScaleFactors.SetRow(row, "Stream Velocity Coefficient", .Velocity.Coefficient)
-            fgScaleFactors.SetRow(row, "Stream Velocity Exponent", .Velocity.Exponent)
-            fgScaleFactors.SetRow(row, "Reaeration Rate Factor", .K2.K2)
-            fgScaleFactors.SetRow(row, "Tsivoglou Esc Coefficient", .K2.EscCoefficient)
-            fgScaleFactors.SetRow(row, "SOD Rate Factor", .Ksod)
-            fgScaleFactors.SetRow(row, "Bottom Fraction", .BotFrac)
-            fgScaleFactors.SetRow(row, "Net P/R Rate Factor", .Kpr)
-            fgScaleFactors.SetRow(row, "CBODu Rate Factor", .K1d)
-            fgScaleFactors.SetRow(row, "CBODu2 Rate Factor", .Kcbod2)
-            fgScaleFactors.SetRow(row, "NBODu Rate Factor", .K3d)
-            fgScaleFactors.SetRow(row, "TNH3 Rate Factor", .KNH3)
-            fgScaleFactors.SetRow(row, "Arbitrary Substance Rate Factor", .KSubstance)
+            fgScaleFactors.Cols.Fixed = 1
+            Row = 0
+            fgScaleFactors.SetRow(Row, "Scale Factor", "Value")
+            With .ScaleFactor
+                fgScaleFactors.SetRow(Row, "Lateral Inflow", .Flow.Flow)
+                fgScaleFactors.SetRow(Row, "Lateral Stream Yield", .Flow.Factor)
+                fgScaleFactors.SetRow(Row, "Lateral Inflow Drainage Area", .Area)
+                fgScaleFactors.SetRow(Row, "Lateral Inflow DO", .DOx.DOx)
+                fgScaleFactors.SetRow(Row, "Lateral Inflow Percent Saturation", .DOx.PctSat)
+                fgScaleFactors.SetRow(Row, "Lateral Inflow CBODu", .CBOD)
+                fgScaleFactors.SetRow(Row, "Lateral Inflow CBODu2", .CBOD2)
+                fgScaleFactors.SetRow(Row, "Lateral Inflow NBODu", .NBOD)
+                fgScaleFactors.SetRow(Row, "Lateral Inflow TNH3", .NH3)
+                fgScaleFactors.SetRow(Row, "Lateral Inflow Arbitrary Substance", .Substance)
+                fgScaleFactors.SetRow(Row, "Water Temperature, +/- °C", .Temp)
+                fgScaleFactors.SetRow(Row, "Lateral Inflow pH", .pH)
+                fgScaleFactors.SetRow(Row, "Stream Water Depth", .Depth)
+                fgScaleFactors.SetRow(Row, "Stream Velocity", .Velocity.Velocity)
+                fgScaleFactors.SetRow(Row, "Stream Velocity Coefficient", .Velocity.Coefficient)
+                fgScaleFactors.SetRow(Row, "Stream Velocity Exponent", .Velocity.Exponent)
+                fgScaleFactors.SetRow(Row, "Reaeration Rate Factor", .K2.K2)
+                fgScaleFactors.SetRow(Row, "Tsivoglou Esc Coefficient", .K2.EscCoefficient)
+                fgScaleFactors.SetRow(Row, "SOD Rate Factor", .Ksod)
+                fgScaleFactors.SetRow(Row, "Bottom Fraction", .BotFrac)
+                fgScaleFactors.SetRow(Row, "Net P/R Rate Factor", .Kpr)
+                fgScaleFactors.SetRow(Row, "CBODu Rate Factor", .K1d)
+                fgScaleFactors.SetRow(Row, "CBODu2 Rate Factor", .Kcbod2)
+                fgScaleFactors.SetRow(Row, "NBODu Rate Factor", .K3d)
+                fgScaleFactors.SetRow(Row, "TNH3 Rate Factor", .KNH3)
+                fgScaleFactors.SetRow(Row, "Arbitrary Substance Rate Factor", .KSubstance)
+            End With
         End With
     End Sub
 

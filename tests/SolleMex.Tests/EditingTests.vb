@@ -109,6 +109,10 @@ Public Class EditingTests
             frm.btnResetAll.PerformClick()
             Assert.Equal(1.0, ThisProject.ProjectData.ScaleFactor.Area)
             Assert.Equal("Note: no scale factors have non-default values.", frm.lblScaleFactorWarning.Text)
+            ThisProject.ProjectData.Errors.Depth.LBound = 3
+            frm.TabModel.SelectedIndex = 5
+            frm.btnReset.PerformClick()
+            Assert.Equal(0.5, frm.fgBounds(1, 2))
         End Using
     End Sub
 
