@@ -14,8 +14,8 @@ Public Class EditingTests
         Return frm
     End Function
 
-    ' Answers the dialogs shown next, in order: the text for an input box (then OK), or the
-    ' caption of the message box button to press.
+    ' Answers the dialogs shown next, in order: the text for an input box (then OK), the
+    ' caption of the button to press, or the name of the link to click.
     Private Shared Sub Answer(ParamArray Answers() As String)
         Dim Queue As New Queue(Of String)(Answers)
         Dim t As New Timer With {.Interval = 50}
@@ -25,6 +25,10 @@ Public Class EditingTests
                 If dlg Is Nothing Then Exit Sub
                 Dim a As String = Queue.Dequeue()
                 If Queue.Count = 0 Then t.Dispose()
+                For Each c As LinkLabel In dlg.Controls.OfType(Of LinkLabel).Where(Function(l) l.Name = a)
+                    c.GetType.GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New LinkLabelLinkClickedEventArgs(c.Links(0))})
+                    Exit Sub
+                Next
                 For Each c As TextBox In dlg.Controls.OfType(Of TextBox)
                     c.Text = a
                 Next
@@ -103,8 +107,12 @@ Public Class EditingTests
             Assert.False(frm.txtMinDO.Enabled)
             frm.chkSubst1.Checked = True
             Assert.True(frm.txtSubst1Units.Enabled)
-            ThisProject.ProjectData.ScaleFactor.Area = 2
             frm.TabMain.SelectedIndex = 1
+            frm.TabModel.SelectedIndex = 1
+            Answer("lbl3")
+            frm.btnMap.PerformClick()
+            Assert.Equal(2, frm.cboSoilType.SelectedIndex)
+            ThisProject.ProjectData.ScaleFactor.Area = 2
             frm.TabModel.SelectedIndex = 4
             frm.btnResetAll.PerformClick()
             Assert.Equal(1.0, ThisProject.ProjectData.ScaleFactor.Area)
@@ -139,6 +147,10 @@ Public Class EditingTests
             frm.TabMain.SelectedIndex = 3
             frm.btnDispAll.PerformClick()
             Assert.True(frm.chkDispDams.Checked)
+            ' The tooltip names the property row under the mouse.
+            Cursor.Position = frm.fgReachProp.PointToScreen(New Point(60, 28))
+            frm.fgReachProp.GetType.GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.fgReachProp, {New MouseEventArgs(MouseButtons.None, 0, 60, 28, 0)})
+            Assert.Equal("General", frm.ToolTip.GetToolTip(frm.fgReachProp))
             ThisProject.ProjectData.Branch(2).DSReach = 9999
             Answer("OK")
             frm.btnCheck.PerformClick()
