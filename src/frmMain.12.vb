@@ -331,14 +331,12 @@ Partial Public Class frmMain
                 End Select
                 txtC1Coef.Text = CStr(.VelocityExponent)
 
-                Dim Row As Integer
-
                 'kinetics: SaveForm reads column 2 of rows 1 to 8 in this order
+                Dim Row As Integer = 0
                 fgKinetics.Rows.Count = 9
                 fgKinetics.Cols.Count = 3
                 fgKinetics.Cols.Fixed = 1
                 fgKinetics.SetReadOnlyColumn(1)
-                Row = 0
                 fgKinetics.SetRow(Row, "Rate", "Description", "Theta")
                 With .Theta
                     fgKinetics.SetRow(Row, "K1d", "CBODu Rate Theta", .K1d)
@@ -350,50 +348,15 @@ Partial Public Class frmMain
                     fgKinetics.SetRow(Row, "Knh3", "TNH3 Rate Theta", .Knh3)
                     fgKinetics.SetRow(Row, "Ksub", "Arbitrary Substance Rate Theta", .Ksubstance)
                 End With
-
-                LoadScaleFactors()
-                UpdateScaleFactorLabel()
-
-                LoadBounds()
-
-                'lists of branches and reaches
-                Dim Branches(.NumBranches) As String
-                Branches(0) = "(Display All Branches)"
-                For i As Integer = 1 To .NumBranches
-                    Branches(i) = i & ". " & .Branch(i).Name
-                Next
-                ' An empty fgGeneral makes SaveBranch skip, so changing the branch list cannot
-                ' write the grids of a model shown before into this one.
-                fgGeneral.Cols.Count = 0
-                cboBranch.Items.Clear()
-                cboBranch.Items.AddRange(Branches)
-                cboBranch.SelectedIndex = 0
-                cboBranchProfile.Items.Clear()
-                cboBranchProfile.Items.AddRange(Branches)
-                cboBranchProfile.SelectedIndex = 0
-
-                ' The "Branch n." and "Reach n." forms are read back by Val after the word.
-                cboReachProp.Items.Clear()
-                cboReachProp.Items.Add("General Info")
-                cboReachProp.Items.Add("------------------------------")
-                For i As Integer = 1 To .NumBranches
-                    cboReachProp.Items.Add("Branch " & i & ". " & .Branch(i).Name)
-                Next
-                cboReachProp.Items.Add("------------------------------")
-                For i As Integer = 1 To .NumReaches
-                    cboReachProp.Items.Add("Reach " & i & ". " & .Reach(i).Name)
-                Next
-                cboReachProp.SelectedIndex = 0
-
-                ' The order follows the Choose in DrawGraph.
-                If cboProfileCat.Items.Count = 0 Then
-                    cboProfileCat.Items.AddRange(New Object() {"Elevation (ft msl)", "Slope (ft/mi)", "Water Temperature (°C)", "pH",
-                        "Cumulative Flow (cfs)", "Cumulative Travel Time (days)", "CBODu Decay Rate (1/day)", "CBODu2 Decay Rate (1/day)",
-                        "NBODu Decay Rate (1/day)", "TNH3 Decay Rate (1/day)", "Arbitrary Substance Decay Rate (1/day)",
-                        "Reaeration Rate (1/day)", "SOD Rate (1/day)", "Net P/R Rate (mg/L/day)", "Tsivoglou Escape Coefficient"})
-                    cboProfileCat.SelectedIndex = 0
-                End If
             End With
+            LoadScaleFactors()
+            UpdateScaleFactorLabel()
+            LoadBounds()
+
+            ' The lists of branches and network items; refilling them reloads the branch grids
+            ' and the property grid.
+            LoadBranchLists()
+            LoadReachPropList()
 
             'other project files
             lvFileList.Items.Clear()
