@@ -13,6 +13,11 @@ Partial Public Class frmMain
 
     Private Sub frmMain_Load_Profile(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lyrProfile = New AnnotationLayer(chtProfile)
+        ' The order follows the Choose in DrawGraph.
+        cboProfileCat.Items.AddRange(New Object() {"Elevation (ft msl)", "Slope (ft/mi)", "Water Temperature (°C)", "pH",
+            "Cumulative Flow (cfs)", "Cumulative Travel Time (days)", "CBODu Decay Rate (1/day)", "CBODu2 Decay Rate (1/day)",
+            "NBODu Decay Rate (1/day)", "TNH3 Decay Rate (1/day)", "Arbitrary Substance Decay Rate (1/day)",
+            "Reaeration Rate (1/day)", "SOD Rate (mg/L/day)", "Net P/R Rate (mg/L/day)", "Tsivoglou Escape Coefficient"})
     End Sub
 
     Private Sub frmMain_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyUp
