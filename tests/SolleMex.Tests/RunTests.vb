@@ -1,0 +1,194 @@
+''' <summary>
+''' The model run from the main window (toolbar Run, Model > Display Current Partition) and the
+''' results window it opens, on the sample project.
+''' </summary>
+Public Class RunTests
+
+    Private Shared ReadOnly SamplePath As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag")
+
+    ' Opens the sample in a new main window as the program opens a file.
+    Private Shared Function OpenSample() As frmMain
+        Dim frm As New frmMain
+        frm.Show()
+        Dim Version As Integer
+        Assert.True(frm.ReadProject(SamplePath, False, False, Version))
+        frm.LoadForm(False)
+        Return frm
+    End Function
+
+    ' Changes the open version's data and shows it in the main window, as the editing commands do.
+    Private Shared Sub Edit(frm As frmMain, Change As Action)
+        Change()
+        frm.LoadForm(False)
+    End Sub
+
+    Private Shared Function Reports() As List(Of frmReport)
+        Return Application.OpenForms.OfType(Of frmReport).ToList
+    End Function
+
+    Private Shared Sub CloseAll(frm As frmMain)
+        Reports.ForEach(Sub(r) r.Close())
+        frm.Close()
+        frm.Dispose()
+    End Sub
+
+    ' Runs Act; the caption of each modal box shown meanwhile is noted and the box closed.
+    Private Shared Function Boxes(Act As Action) As List(Of String)
+        Dim Seen As New List(Of String)
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
+                                       Seen.Add(f.Text)
+                                       f.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            Act()
+        End Using
+        Return Seen
+    End Function
+
+    ' The text of a table row, cells joined by "~".
+    Private Shared Function RowText(fg As MyFlexGrid, Row As Integer) As String
+        Return String.Join("~", Enumerable.Range(0, fg.Cols.Count).Select(Function(c) CStr(fg.Item(Row, c))))
+    End Function
+
+    Private Shared Function SeriesNamed(cht As C1.Win.Chart.FlexChart, Name As String) As C1.Win.Chart.Series
+        Return cht.Series.Cast(Of C1.Win.Chart.Series).FirstOrDefault(Function(s) s.Name = Name)
+    End Function
+
+    <Fact>
+    Public Sub RunOpensResultsWithEachBranchsMinimum()
+        Dim frm = OpenSample()
+        Try
+            Assert.Empty(Boxes(Sub() frm.tsBtnRun.PerformClick()))
+            Dim rpt = Reports.Single
+            With ThisProject.ProjectData
+                ' Main stem: reaches 1-5, the lowest DO in reach 5 below the dam; North Fork: reach 6.
+                Assert.Equal(String.Format("1~Main Stem~5~{0:0.00}~{1:0.00}", .Reach(5).DoMinRMile, .Reach(5).DoMin), RowText(rpt.fgSummary, 1))
+                Assert.Equal(String.Format("2~North Fork~6~{0:0.00}~{1:0.00}", .Reach(6).DoMinRMile, .Reach(6).DoMin), RowText(rpt.fgSummary, 2))
+            End With
+            ' Every Computed Results category fills the table.
+            For i As Integer = 0 To rpt.cboCategoryTable.Items.Count - 1
+                rpt.cboCategoryTable.SelectedIndex = i
+                Assert.True(rpt.fgDetails.Rows.Count > rpt.fgDetails.Rows.Fixed + 2, rpt.cboCategoryTable.Text)
+            Next
+            ' The DO graph has a series per branch: 5 main-stem reaches and the branch end.
+            Assert.Equal(6, CType(SeriesNamed(rpt.chtData, "Main Stem").DataSource, List(Of clsChartData)).Count)
+            Assert.NotNull(SeriesNamed(rpt.chtData, "North Fork"))
+        Finally
+            CloseAll(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BrokenStructureOpensNoWindow()
+        Dim frm = OpenSample()
+        Try
+            ' The North Fork joined to a stream reach instead of the junction.
+            Edit(frm, Sub() ThisProject.ProjectData.Branch(2).DSReach = 5)
+            Assert.Equal({"Warning"}, Boxes(Sub() frm.tsBtnRun.PerformClick()))
+            Assert.Empty(Reports)
+            Assert.Equal(0, ThisProject.NumPriorRuns)
+        Finally
+            CloseAll(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SecondRunIsComparedWithTheFirst()
+        Dim frm = OpenSample()
+        Try
+            Boxes(Sub() frm.tsBtnRun.PerformClick())
+            Dim FirstDO As Double = ThisProject.ProjectData.Reach(3).xDO
+            ' A heavier CBOD load from Mill Creek (reach 2) lowers the DO below it.
+            Edit(frm, Sub() ThisProject.ProjectData.Reach(2).CBOD = 40)
+            Boxes(Sub() frm.tsBtnRun.PerformClick())
+            Assert.True(ThisProject.ProjectData.Reach(3).xDO < FirstDO - 0.5)
+            Assert.Equal(FirstDO, ThisProject.LastProjectData.Reach(3).xDO)
+
+            ' Display Current Partition opens the comparison without running again.
+            frm.msModelPartition.PerformClick()
+            Dim rpt = Reports.Last
+            Assert.Same(rpt.tpPartitions, rpt.TabMain.SelectedTab)
+            Assert.Equal(2, ThisProject.NumPriorRuns)
+            ' Partitions, DO: reach 1 above the load is unchanged, reach 3 differs.
+            Assert.Equal(String.Format("1~Upper Main Stem~Stream~2.50~{0:0.00}~{0:0.00}~0.00", ThisProject.ProjectData.Reach(1).xDO), RowText(rpt.fgPartition, 1))
+            Assert.Equal(String.Format("{0:0.00}", ThisProject.ProjectData.Reach(3).xDO - FirstDO), rpt.fgPartition.Item(3, 6))
+        Finally
+            CloseAll(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NaturalDOFileKeepsTheComputedDO()
+        Dim prj As New clsProject
+        Dim fil As Integer = FreeFile()
+        FileOpen(fil, SamplePath, OpenMode.Input)
+        prj.ReadModelData(fil)
+        FileClose(fil)
+        Assert.True(prj.CalcProcess(True))
+        prj.CalcSag()
+        Dim NdoFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "RunTests.ndo")
+        Try
+            prj.WriteStdData(NdoFile, True)
+            Dim Copy As New clsProject With {.ProjectData = prj.ProjectData.Copy}
+            Assert.True(Copy.ReadStdData(NdoFile))
+            For r As Integer = 1 To 6
+                Assert.Equal(Math.Round(prj.ProjectData.Reach(r).xDO, 2), Copy.ProjectData.Reach(r).DoStd.MinDO)
+            Next
+            Assert.Equal(Math.Round(prj.ProjectData.Branch(2).DOx.CalcDO, 2), Copy.ProjectData.Branch(2).DoStd.MinDO)
+        Finally
+            IO.File.Delete(NdoFile)
+        End Try
+    End Sub
+
+    ' Slips 22 and 23: the summary reads each branch's own reaches, and the graph check boxes
+    ' keep their saved settings.
+    <Fact>
+    Public Sub SummaryAndCheckBoxesFollowTheData()
+        Dim frm = OpenSample()
+        SaveSetting("DOSAG", "GraphOptions", "Display_DO_standards", "True")
+        Try
+            ' Observed data only on the North Fork (reach 6).
+            Edit(frm, Sub()
+                          With ThisProject.ProjectData
+                              .Reach(6).Calibration = .Reach(5).Calibration
+                              .Reach(5).Calibration.Initialize()
+                          End With
+                      End Sub)
+            Boxes(Sub() frm.tsBtnRun.PerformClick())
+            Dim rpt = Reports.Single
+            Assert.True(rpt.chkCalData.Enabled)
+            Assert.True(rpt.chkStdData.Checked)
+        Finally
+            SaveSetting("DOSAG", "GraphOptions", "Display_DO_standards", "False")
+            CloseAll(frm)
+        End Try
+    End Sub
+
+    ' Slips 27, 28 and 31: axis titles, substance at every reach, DO standard on minimum DO.
+    <Fact>
+    Public Sub GraphsFollowTheirCategory()
+        Dim frm = OpenSample()
+        Try
+            Boxes(Sub() frm.tsBtnRun.PerformClick())
+            Dim rpt = Reports.Single
+            rpt.optRegressionCal.PerformClick()
+            Assert.Equal("Dissolved Oxygen (mg/L) (Observed)", rpt.chtCalibration.AxisX.Title)
+            Assert.Equal("Dissolved Oxygen (mg/L) (Computed)", rpt.chtCalibration.AxisY.Title)
+            Assert.Equal("Dissolved Oxygen (mg/L)", rpt.chtData.AxisY.Title)
+
+            ' Substance (index 9) has values at the tributary, junction and dam reaches too.
+            rpt.cboCategoryGraph.SelectedIndex = 9
+            Assert.Equal(6, CType(SeriesNamed(rpt.chtData, "Main Stem").DataSource, List(Of clsChartData)).Count)
+
+            rpt.chkStdData.Checked = True
+            rpt.cboCategoryGraph.SelectedIndex = 2
+            Assert.NotNull(SeriesNamed(rpt.chtData, "Main Stem - DO Std"))
+        Finally
+            CloseAll(frm)
+        End Try
+    End Sub
+
+End Class
