@@ -133,10 +133,6 @@ Partial Friend Class clsProject
         ''' </summary>
         Public Function Copy() As structProject
             Dim prj As structProject
-            ' Initialize also resets modDosag.NumOtherProjectFiles and OtherProjectFiles, so every
-            ' Copy clears those module-level values. The other fields it sets are overwritten by
-            ' the next line.
-            prj.Initialize()
             ' Assigning a structure copies value fields and strings, but array fields still point
             ' at this project's arrays until they are reallocated below.
             prj = Me
