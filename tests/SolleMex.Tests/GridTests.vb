@@ -6,14 +6,22 @@ Imports C1.Win.FlexGrid
 ''' property list.
 ''' </summary>
 Public Class GridTests
+    Implements IDisposable
 
     Private Shared ReadOnly SamplePath As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag")
 
-    ' Opens the sample project and shows branch Branch (0 = all) on the Branch/Reach tab.
-    Private Shared Function OpenBranch(Branch As Integer) As frmMain
-        ' No project is open: nothing to save or to ask about first.
+    ' Each test starts, and leaves the next one, with no project open (nothing to save first).
+    Public Sub New()
+        Dispose()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
         FileName = ""
         ThisProject.ProjectData.Modified = False
+    End Sub
+
+    ' Opens the sample project and shows branch Branch (0 = all) on the Branch/Reach tab.
+    Private Shared Function OpenBranch(Branch As Integer) As frmMain
         Dim frm As New frmMain
         frm.Show()
         frm.mnuFileMRU_Click(0, SamplePath)
@@ -63,14 +71,17 @@ Public Class GridTests
     <Fact>
     Public Sub BadEditsAreRefused()
         Using frm = OpenBranch(1)
-            With frm.fgDams
-                ' A letter in a number cell keeps the editor open and the old value.
-                Assert.False(Edit(frm.fgDams, 1, 3, "x"))
+            With frm.fgScaleFactors
+                ' A negative scale factor keeps the editor open and the old value.
+                Assert.False(Edit(frm.fgScaleFactors, 1, 1, "-2"))
                 Assert.NotNull(.Editor)
-                Assert.Equal(6.0, .Item(1, 3))
+                Assert.Equal(1.0, .Item(1, 1))
                 .FinishEditing(True)
                 Assert.Null(.Editor)
-                Assert.Equal(6.0, .Item(1, 3))
+                Assert.Equal(1.0, .Item(1, 1))
+                ' The temperature shift may be negative; the note counts it as changed.
+                Assert.True(Edit(frm.fgScaleFactors, 11, 1, "-2"))
+                Assert.Equal("Warning: 1 scale factors have non-default values.", frm.lblScaleFactorWarning.Text)
             End With
             ' The reach type and the calculated dam coefficient are read-only.
             Assert.False(frm.fgReaches.StartEditing(1, 2))
