@@ -141,4 +141,20 @@ Public Class GridTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ReportTableHasHeadingsAndARowPerLine()
+        Using frm = OpenBranch(0), fg As New MyFlexGrid
+            ' Built twice: the second build replaces the first.
+            For i = 1 To 2
+                ThisProject.BuildReport({enumReports.GeometryInput}, fg, enumOutput.outputNone, 0)
+            Next
+            Assert.Equal(15, fg.Rows.Count)
+            Assert.Equal(12, fg.Cols.Count)
+            Assert.Equal("Length" & vbCrLf & "mi", fg(0, 3))
+            Assert.Equal("_Branch 1:  Main Stem", fg(2, 1))
+            Assert.Equal({"1", "Upper Main Stem", "S", "2.500"}, Enumerable.Range(0, 4).Select(Function(c) fg(4, c)))
+            Assert.Equal("EOB", fg(14, 0))
+        End Using
+    End Sub
+
 End Class
