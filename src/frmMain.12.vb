@@ -65,7 +65,7 @@ Partial Public Class frmMain
     ''' read; the open project is then left as it was. A and B are not used (both are False in the
     ''' only call).
     ''' </summary>
-    Private Function ReadProject(ByVal FileName As String, ByVal A As Boolean, ByVal B As Boolean, ByRef Version As Integer) As Boolean
+    Friend Function ReadProject(ByVal FileName As String, ByVal A As Boolean, ByVal B As Boolean, ByRef Version As Integer) As Boolean
         Dim fil As Integer = FreeFile()
         Dim NewProject() As clsProject = {}
         Dim OldFileName As String = modDosag.FileName
@@ -127,7 +127,7 @@ Partial Public Class frmMain
     ''' Version2, the 2.1 layout. Returns False after an error message when the file cannot be
     ''' written.
     ''' </summary>
-    Private Function WriteProject(ByVal Version2 As Boolean) As Boolean
+    Friend Function WriteProject(ByVal Version2 As Boolean) As Boolean
         Dim fil As Integer = FreeFile()
 
         Try
