@@ -266,7 +266,7 @@ Partial Public Class frmMain
     ''' Fills the main window's controls from ThisProject.ProjectData, the counterpart of SaveForm,
     ''' and shows the tabs in place of the startup picture. A is not used (False in all calls).
     ''' </summary>
-    Private Sub LoadForm(ByVal A As Boolean)
+    Friend Sub LoadForm(ByVal A As Boolean)
         Try
             With ThisProject.ProjectData
                 txtProjName.Text = .Name
