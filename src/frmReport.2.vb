@@ -150,12 +150,10 @@ Partial Public Class frmReport
 
         With TabMain
             'Set tab order
-            .TabPages(0) = tpDOSummary
-            .TabPages(1) = tpComputedResults
-            .TabPages(2) = tpErrors
-            .TabPages(3) = tpGraphs
-            .TabPages(4) = tpPartitions
-            .TabPages(5) = tpCalibration
+            ' Mono cannot put a page that is already in the list at another index, so the list is
+            ' rebuilt.
+            .TabPages.Clear()
+            .TabPages.AddRange(New TabPage() {tpDOSummary, tpComputedResults, tpErrors, tpGraphs, tpPartitions, tpCalibration})
         End With
 
         With cboCategoryTable

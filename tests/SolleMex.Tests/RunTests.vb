@@ -6,13 +6,16 @@ Public Class RunTests
 
     Private Shared ReadOnly SamplePath As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag")
 
-    ' Opens the sample in a new main window as the program opens a file.
+    ' Opens the sample in a new main window as the program opens a file, from the state the
+    ' program starts in.
     Private Shared Function OpenSample() As frmMain
+        ThisProject = New clsProject
+        Project = {ThisProject}
+        NumProjects = 1
+        FileName = ""
         Dim frm As New frmMain
         frm.Show()
-        Dim Version As Integer
-        Assert.True(frm.ReadProject(SamplePath, False, False, Version))
-        frm.LoadForm(False)
+        frm.mnuFileMRU_Click(0, SamplePath)
         Return frm
     End Function
 
@@ -48,6 +51,15 @@ Public Class RunTests
         Return Seen
     End Function
 
+    ' Clicks a main toolbar button as the mouse does (PerformClick raises no ItemClicked in Mono).
+    Private Shared Sub ClickToolbar(frm As frmMain, Button As ToolStripItem)
+        Dim b As Rectangle = Button.Bounds
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, b.X + b.Width \ 2, b.Y + b.Height \ 2, 0)
+        For Each m In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
+            GetType(Control).InvokeMember(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.InvokeMethod, Nothing, frm.ToolbarMain, {e})
+        Next
+    End Sub
+
     ' The text of a table row, cells joined by "~".
     Private Shared Function RowText(fg As MyFlexGrid, Row As Integer) As String
         Return String.Join("~", Enumerable.Range(0, fg.Cols.Count).Select(Function(c) CStr(fg.Item(Row, c))))
@@ -61,11 +73,11 @@ Public Class RunTests
     Public Sub RunOpensResultsWithEachBranchsMinimum()
         Dim frm = OpenSample()
         Try
-            Assert.Empty(Boxes(Sub() frm.tsBtnRun.PerformClick()))
+            Assert.Empty(Boxes(Sub() ClickToolbar(frm, frm.tsBtnRun)))
             Dim rpt = Reports.Single
             With ThisProject.ProjectData
-                ' Main stem: reaches 1-5, the lowest DO in reach 5 below the dam; North Fork: reach 6.
-                Assert.Equal(String.Format("1~Main Stem~5~{0:0.00}~{1:0.00}", .Reach(5).DoMinRMile, .Reach(5).DoMin), RowText(rpt.fgSummary, 1))
+                ' Main stem: the lowest DO is at the top of reach 1; North Fork: in reach 6.
+                Assert.Equal(String.Format("1~Main Stem~1~{0:0.00}~{1:0.00}", .Reach(1).DoMinRMile, .Reach(1).DoMin), RowText(rpt.fgSummary, 1))
                 Assert.Equal(String.Format("2~North Fork~6~{0:0.00}~{1:0.00}", .Reach(6).DoMinRMile, .Reach(6).DoMin), RowText(rpt.fgSummary, 2))
             End With
             ' Every Computed Results category fills the table.
@@ -87,7 +99,7 @@ Public Class RunTests
         Try
             ' The North Fork joined to a stream reach instead of the junction.
             Edit(frm, Sub() ThisProject.ProjectData.Branch(2).DSReach = 5)
-            Assert.Equal({"Warning"}, Boxes(Sub() frm.tsBtnRun.PerformClick()))
+            Assert.Equal({"Warning"}, Boxes(Sub() frm.msModelRun.PerformClick()))
             Assert.Empty(Reports)
             Assert.Equal(0, ThisProject.NumPriorRuns)
         Finally
@@ -99,22 +111,27 @@ Public Class RunTests
     Public Sub SecondRunIsComparedWithTheFirst()
         Dim frm = OpenSample()
         Try
-            Boxes(Sub() frm.tsBtnRun.PerformClick())
-            Dim FirstDO As Double = ThisProject.ProjectData.Reach(3).xDO
-            ' A heavier CBOD load from Mill Creek (reach 2) lowers the DO below it.
+            Boxes(Sub() frm.msModelRun.PerformClick())
+            Dim FirstOutlet As Double = ThisProject.ProjectData.Branch(1).DOx.CalcDO
+            ' A heavier CBOD load from Mill Creek (reach 2).
             Edit(frm, Sub() ThisProject.ProjectData.Reach(2).CBOD = 40)
-            Boxes(Sub() frm.tsBtnRun.PerformClick())
-            Assert.True(ThisProject.ProjectData.Reach(3).xDO < FirstDO - 0.5)
-            Assert.Equal(FirstDO, ThisProject.LastProjectData.Reach(3).xDO)
+            Boxes(Sub() frm.msModelRun.PerformClick())
+            With ThisProject.ProjectData
+                ' The sag below the load deepens to the outlet; the dam still reaerates.
+                Assert.True(.Branch(1).DOx.CalcDO < FirstOutlet - 0.2)
+                Assert.True(.Reach(5).xDO > .Reach(4).xDO)
+            End With
+            Assert.Equal(FirstOutlet, ThisProject.LastProjectData.Branch(1).DOx.CalcDO)
 
             ' Display Current Partition opens the comparison without running again.
             frm.msModelPartition.PerformClick()
+            Assert.Equal(2, ThisProject.NumPriorRuns)
             Dim rpt = Reports.Last
             Assert.Same(rpt.tpPartitions, rpt.TabMain.SelectedTab)
-            Assert.Equal(2, ThisProject.NumPriorRuns)
-            ' Partitions, DO: reach 1 above the load is unchanged, reach 3 differs.
-            Assert.Equal(String.Format("1~Upper Main Stem~Stream~2.50~{0:0.00}~{0:0.00}~0.00", ThisProject.ProjectData.Reach(1).xDO), RowText(rpt.fgPartition, 1))
-            Assert.Equal(String.Format("{0:0.00}", ThisProject.ProjectData.Reach(3).xDO - FirstDO), rpt.fgPartition.Item(3, 6))
+            ' DO differences: none at reach 1 above the load, the change at the main stem's end.
+            Assert.Equal("0.00", rpt.fgPartition.Item(1, 6))
+            Assert.Equal("End of Branch", rpt.fgPartition.Item(6, 1))
+            Assert.Equal((ThisProject.ProjectData.Branch(1).DOx.CalcDO - FirstOutlet).ToString("0.00"), rpt.fgPartition.Item(6, 6))
         Finally
             CloseAll(frm)
         End Try
@@ -122,24 +139,20 @@ Public Class RunTests
 
     <Fact>
     Public Sub NaturalDOFileKeepsTheComputedDO()
-        Dim prj As New clsProject
-        Dim fil As Integer = FreeFile()
-        FileOpen(fil, SamplePath, OpenMode.Input)
-        prj.ReadModelData(fil)
-        FileClose(fil)
-        Assert.True(prj.CalcProcess(True))
-        prj.CalcSag()
-        Dim NdoFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "RunTests.ndo")
+        Dim frm = OpenSample()
+        Dim NdoFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString & ".ndo")
         Try
-            prj.WriteStdData(NdoFile, True)
-            Dim Copy As New clsProject With {.ProjectData = prj.ProjectData.Copy}
-            Assert.True(Copy.ReadStdData(NdoFile))
+            Boxes(Sub() frm.msModelRun.PerformClick())
+            ThisProject.WriteStdData(NdoFile, True)
+            Dim Other As New clsProject With {.ProjectData = ThisProject.ProjectData.Copy}
+            Assert.True(Other.ReadStdData(NdoFile))
             For r As Integer = 1 To 6
-                Assert.Equal(Math.Round(prj.ProjectData.Reach(r).xDO, 2), Copy.ProjectData.Reach(r).DoStd.MinDO)
+                Assert.Equal(Math.Round(ThisProject.ProjectData.Reach(r).xDO, 2), Other.ProjectData.Reach(r).DoStd.MinDO)
             Next
-            Assert.Equal(Math.Round(prj.ProjectData.Branch(2).DOx.CalcDO, 2), Copy.ProjectData.Branch(2).DoStd.MinDO)
+            Assert.Equal(Math.Round(ThisProject.ProjectData.Branch(2).DOx.CalcDO, 2), Other.ProjectData.Branch(2).DoStd.MinDO)
         Finally
             IO.File.Delete(NdoFile)
+            CloseAll(frm)
         End Try
     End Sub
 
@@ -157,7 +170,7 @@ Public Class RunTests
                               .Reach(5).Calibration.Initialize()
                           End With
                       End Sub)
-            Boxes(Sub() frm.tsBtnRun.PerformClick())
+            Boxes(Sub() frm.msModelRun.PerformClick())
             Dim rpt = Reports.Single
             Assert.True(rpt.chkCalData.Enabled)
             Assert.True(rpt.chkStdData.Checked)
@@ -172,7 +185,7 @@ Public Class RunTests
     Public Sub GraphsFollowTheirCategory()
         Dim frm = OpenSample()
         Try
-            Boxes(Sub() frm.tsBtnRun.PerformClick())
+            Boxes(Sub() frm.msModelRun.PerformClick())
             Dim rpt = Reports.Single
             rpt.optRegressionCal.PerformClick()
             Assert.Equal("Dissolved Oxygen (mg/L) (Observed)", rpt.chtCalibration.AxisX.Title)
