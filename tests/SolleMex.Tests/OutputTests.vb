@@ -1,8 +1,5 @@
 Imports OfficeOpenXml
 
-' The forms of tests running side by side would answer each other's dialogs.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
 ''' Reports of the sample project and their destinations. The dialogs the program shows are
 ''' answered by a timer, as a user would; any other dialog (an error message) fails the test.
