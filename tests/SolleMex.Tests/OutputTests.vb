@@ -29,7 +29,9 @@ Public Class OutputTests
                              End Sub
         Tmr.Start()
         Main.Show()
+        ' As at the program's start: no project open (a test before has left one).
         ThisProject.ProjectData.Modified = False
+        modDosag.FileName = ""
         Main.mnuFileMRU_Click(1, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag"))
     End Sub
 
