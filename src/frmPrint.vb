@@ -61,7 +61,8 @@ Public Class frmPrint
     '**********************************************************************
     '*  Initialize	()
     '*		Empties the document. With FitToPageWidth a table wider than the page is printed
-    '*		in smaller type so that it fits.
+    '*		in smaller type so that it fits (down to MinScale; a wider one goes in bands of
+    '*		columns).
     '**********************************************************************
     Public Sub Initialize(ByVal FitToPageWidth As Boolean)
         FitWidth = FitToPageWidth
