@@ -19,7 +19,7 @@ Public Class ChartTests
                 Assert.Equal(ThisProject.ProjectData.NumBranches, .Series.Count)
                 Dim MainStem = .Series(0)
                 Assert.Equal(ThisProject.ProjectData.Branch(1).Name, MainStem.Name)
-                ' One point per stream reach plus the branch end, at its river mile.
+                ' Points are (river mile, value), from the branch's upstream reach down.
                 Dim Points = CType(MainStem.DataSource, List(Of clsChartData))
                 With ThisProject.ProjectData.Reach(ThisProject.ProjectData.Branch(1).USReach)
                     Assert.Equal(.RMile, Points(0).X, 2)
