@@ -773,6 +773,8 @@ Namespace C1.Win.FlexGrid
 
         Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
             MyBase.OnGotFocus(e)
+            ' Without a cursor yet, it goes to the first cell that is not fixed.
+            If mRow < 0 OrElse mCol < 0 Then MoveTo(NextRow(-1, 1), NextCol(-1, 1), False)
             Invalidate()
         End Sub
 
@@ -849,9 +851,11 @@ Namespace C1.Win.FlexGrid
             mEditor.Font = Font
             PlaceEditor()
             OnSetupEditor(New RowColEventArgs(row, col))
-            ' Below the grid's other children, so that an error icon over it stays in sight.
-            If mEditor IsNot Nothing Then mEditor.SendToBack()
-            If mEditor IsNot Nothing Then mEditor.Focus()
+            If mEditor IsNot Nothing Then
+                ' Below the grid's other children, so that an error icon over it stays in sight.
+                mEditor.SendToBack()
+                mEditor.Focus()
+            End If
             Invalidate()
             Return True
         End Function
@@ -930,8 +934,8 @@ Namespace C1.Win.FlexGrid
             Dim r As Integer = EditRow, c As Integer = EditCol
             mEditor = Nothing
             Dim Text As String = Ed.Text
-            ' The grid takes the focus back before the editor is moved away, so that it does not pass
-            ' on to another control.
+            ' The grid takes the focus back before the editor is moved away, so that the focus
+            ' does not pass on to another control.
             If Ed.ContainsFocus Then Focus()
             ' An error icon placed beside the editor goes with it.
             Ed.Location = OutOfSight
