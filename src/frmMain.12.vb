@@ -16,28 +16,23 @@ Partial Public Class frmMain
     ''' for editing. The project has no file name until it is saved.
     ''' </summary>
     Private Sub NewFile()
-        Try
-            If Not SaveIfModified() Then Exit Sub
+        If Not SaveIfModified() Then Exit Sub
 
-            ' A new clsProject starts from structProject.Initialize: one branch, one stream reach.
-            ReDim Project(0)
-            Project(0) = New clsProject
-            NumProjects = 1
-            ThisProject = Project(0)
-            FileName = ""
+        ' A new clsProject starts from structProject.Initialize: one branch, one stream reach.
+        ThisProject = New clsProject
+        Project = {ThisProject}
+        NumProjects = 1
+        FileName = ""
 
-            cboVersion.Items.Clear()
-            cboVersion.Items.Add(ThisProject.ProjectData.Name)
-            cboVersion.SelectedIndex = 0
+        cboVersion.Items.Clear()
+        cboVersion.Items.Add(ThisProject.ProjectData.Name)
+        cboVersion.SelectedIndex = 0
 
-            LoadForm(False)
-            TabBranch.SelectedIndex = 0
-            TabModel.SelectedIndex = 0
-            TabMain.SelectedIndex = 0
-            EnableMenus(True)
-        Catch ex As Exception
-            ErrorMsg("", ex)
-        End Try
+        LoadForm(False)
+        TabBranch.SelectedIndex = 0
+        TabModel.SelectedIndex = 0
+        TabMain.SelectedIndex = 0
+        EnableMenus(True)
     End Sub
 
     ''' <summary>
@@ -273,7 +268,6 @@ Partial Public Class frmMain
     ''' </summary>
     Friend Sub LoadForm(ByVal A As Boolean)
         Try
-            If ThisProject Is Nothing Then Exit Sub
             With ThisProject.ProjectData
                 txtProjName.Text = .Name
                 txtProjDesc1.Text = .Description(0)
@@ -337,6 +331,7 @@ Partial Public Class frmMain
                 fgKinetics.Cols.Count = 3
                 fgKinetics.Cols.Fixed = 1
                 fgKinetics.SetReadOnlyColumn(1)
+                fgKinetics.Cols(1).WidthDisplay = CreateGraphics.MeasureString("Arbitrary Substance Rate Theta", fgKinetics.Font).Width * 1.1
                 fgKinetics.SetRow(Row, "Rate", "Description", "Theta")
                 With .Theta
                     fgKinetics.SetRow(Row, "K1d", "CBODu Rate Theta", .K1d)

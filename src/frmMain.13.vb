@@ -13,6 +13,11 @@ Partial Public Class frmMain
 
     Private Sub frmMain_Load_Profile(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lyrProfile = New AnnotationLayer(chtProfile)
+        ' The order follows the Choose in DrawGraph.
+        cboProfileCat.Items.AddRange(New Object() {"Elevation (ft msl)", "Slope (ft/mi)", "Water Temperature (°C)", "pH",
+            "Cumulative Flow (cfs)", "Cumulative Travel Time (days)", "CBODu Decay Rate (1/day)", "CBODu2 Decay Rate (1/day)",
+            "NBODu Decay Rate (1/day)", "TNH3 Decay Rate (1/day)", "Arbitrary Substance Decay Rate (1/day)",
+            "Reaeration Rate (1/day)", "SOD Rate (mg/L/day)", "Net P/R Rate (mg/L/day)", "Tsivoglou Escape Coefficient"})
     End Sub
 
     Private Sub frmMain_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyUp
@@ -631,7 +636,7 @@ Partial Public Class frmMain
     Private Sub InsertReach(ByVal Reach As Integer, ByVal After As Boolean, ByVal Count As Integer)
         Try
             Dim Title As String = IIf(After, "Append Reaches", "Insert Reach")
-            Dim ReachType As Integer = Val(InputBox(String.Format("Type of the new reach:{0}1 = {1}, 2 = {2}, 3 = {3}, 4 = {4}", vbCrLf,
+            Dim ReachType As Integer = Val(InputBox(String.Format("Type of the new reach (1 {0}, 2 {1}, 3 {2}, 4 {3}):",
                 ReachDesc(1), ReachDesc(2), ReachDesc(3), ReachDesc(4)), Title, "1"))
             If ReachType < enumReachType.rtStream Or ReachType > enumReachType.rtTributary Then Exit Sub
             Dim Name As String = InputBox("Name of the new reach:", Title, "New " & ReachDesc(ReachType))
