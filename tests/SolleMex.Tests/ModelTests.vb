@@ -6,6 +6,12 @@ Public Class ModelTests
 
     Private Shared ReadOnly SamplePath As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag")
 
+    ' Each test starts as the program does, with no project open.
+    Public Sub New()
+        FileName = ""
+        ThisProject.ProjectData.Modified = False
+    End Sub
+
     ' Opens a project file as File|Open does; the program opens the file itself, as VB file
     ' numbers belong to the assembly that opens them.
     Private Shared Sub OpenProject(frm As frmMain, Path As String)
