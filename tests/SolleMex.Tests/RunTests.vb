@@ -35,14 +35,16 @@ Public Class RunTests
         frm.Dispose()
     End Sub
 
-    ' Runs Act; the caption of each modal box shown meanwhile is noted and the box closed.
-    Private Shared Function Boxes(Act As Action) As List(Of String)
-        Dim Seen As New List(Of String)
+    ' Runs Act; the caption of each modal box shown meanwhile is noted and the box answered by
+    ' Answer, or closed.
+    Private Shared Function Boxes(Act As Action, Optional Answer As Action(Of Form) = Nothing) As List(Of String)
+        Dim Seen As New List(Of String), Answered As New List(Of Form)
         Using t As New Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
+                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal And Not Answered.Contains(x)).ToList
+                                       Answered.Add(f)
                                        Seen.Add(f.Text)
-                                       f.Close()
+                                       If Answer Is Nothing Then f.Close() Else Answer(f)
                                    Next
                                End Sub
             t.Start()
@@ -175,8 +177,8 @@ Public Class RunTests
             Assert.True(rpt.chkCalData.Enabled)
             Assert.True(rpt.chkStdData.Checked)
         Finally
-            SaveSetting("DOSAG", "GraphOptions", "Display_DO_standards", "False")
             CloseAll(frm)
+            SaveSetting("DOSAG", "GraphOptions", "Display_DO_standards", "False")
         End Try
     End Sub
 
@@ -200,6 +202,37 @@ Public Class RunTests
             rpt.cboCategoryGraph.SelectedIndex = 2
             Assert.NotNull(SeriesNamed(rpt.chtData, "Main Stem - DO Std"))
         Finally
+            CloseAll(frm)
+        End Try
+    End Sub
+
+    ' Slips 24, 25 and 26: all tabs to a text file hold every calibration table and partition
+    ' graph, titled without ":".
+    <Fact>
+    Public Sub TextFileHoldsEveryCategory()
+        Dim frm = OpenSample()
+        Dim TextFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString & ".txt")
+        Try
+            Boxes(Sub() frm.msModelRun.PerformClick())
+            Boxes(Sub() Reports.Single.msFileSendToTextFile.PerformClick(),
+                  Sub(f)
+                      If TypeOf f Is frmPrintOptions Then
+                          With CType(f, frmPrintOptions)
+                              .optAllTabs.Checked = True
+                              .chkAllGraphs.Checked = True
+                              .btnOK.PerformClick()
+                          End With
+                      Else
+                          ' The save dialog: the file name typed and Save pressed.
+                          f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = TextFile
+                          f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                      End If
+                  End Sub)
+            Dim Lines = IO.File.ReadAllLines(TextFile)
+            Assert.Equal(2, Lines.Count(Function(l) l = "Calibration--All Branches_ Stream Depth (ft)"))
+            Assert.Equal(2, Lines.Count(Function(l) l = "Partition--All Branches_ Stream Depth (ft)"))
+        Finally
+            IO.File.Delete(TextFile)
             CloseAll(frm)
         End Try
     End Sub
