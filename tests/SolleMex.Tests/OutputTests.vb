@@ -15,7 +15,7 @@ Public Class OutputTests
 
     Public Sub New()
         AddHandler Tmr.Tick, Sub()
-                                 Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible And x IsNot Main And Not Answered.Contains(x) And Not TypeOf x Is frmReport)
+                                 Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) Not x.InvokeRequired AndAlso x.Visible And x IsNot Main And Not Answered.Contains(x) And Not TypeOf x Is frmReport)
                                  If f Is Nothing Then Exit Sub
                                  Answered.Add(f)
                                  If Answers.Count = 0 OrElse Not Answers.Peek.Key(f) Then
@@ -29,7 +29,9 @@ Public Class OutputTests
                              End Sub
         Tmr.Start()
         Main.Show()
+        ' As at the program's start: no project open (a test before has left one).
         ThisProject.ProjectData.Modified = False
+        modDosag.FileName = ""
         Main.mnuFileMRU_Click(1, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag"))
     End Sub
 
