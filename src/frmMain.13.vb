@@ -39,7 +39,6 @@ Partial Public Class frmMain
 
     Private Sub TabMain_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TabMain.SelectedIndexChanged
         '-- entering a tab loads it from the model
-        If ThisProject Is Nothing Then Exit Sub
         Select Case TabMain.SelectedIndex
             Case 2
                 LoadBranch()
@@ -58,7 +57,6 @@ Partial Public Class frmMain
         '-- the pages' summaries count the branches and reaches using each method
         Dim nSoil, nDepth, nFixedK2, nTsivoglou, nDobbins As Integer
 
-        If ThisProject Is Nothing Then Exit Sub
         UpdateScaleFactorLabel()
         With ThisProject.ProjectData
             For b As Integer = 1 To .NumBranches
@@ -308,7 +306,7 @@ Partial Public Class frmMain
             Dim br As Integer = cboBranch.SelectedIndex
             Dim cat As Integer = IIf(IsTrib, cboTribCat.SelectedIndex, cboHeadwaterCat.SelectedIndex)
             Dim fg As MyFlexGrid = IIf(IsTrib, fgTribs, fgHeadwaters)
-            Dim row As Integer = 0
+            Dim row As Integer = 1
 
             With ThisProject.ProjectData
                 Dim Head As New List(Of Object) From {IIf(IsTrib, "Reach|No.", "Branch|No."), IIf(IsTrib, "Reach|Name", "Branch|Name")}
@@ -316,7 +314,6 @@ Partial Public Class frmMain
                 If cat = 1 Or cat = 3 Then Head.AddRange({"Water Temp|°C", "DO|Option", "Fixed DO|mg/L", "Percent|Saturation", "DO|mg/L"})
                 If cat = 2 Or cat = 3 Then Head.AddRange({"CBODu|mg/L", "CBODu2|mg/L", "NBODu|mg/L", "TNH3|mg/L", .Substance.Name & "|" & .Substance.Units})
                 SetCatHeader(fg, Head, "Streamflow|cfs", "DO|mg/L")
-                row = 1
 
                 'refresh calculated values
                 ThisProject.CalcFlow()
@@ -437,14 +434,13 @@ Partial Public Class frmMain
         Try
             Dim br As Integer = cboBranch.SelectedIndex
             Dim cat As Integer = cboCalCat.SelectedIndex
-            Dim row As Integer = 0
+            Dim row As Integer = 1
 
             With ThisProject.ProjectData
                 Dim Head As New List(Of Object) From {"Reach|No.", "Reach|Name"}
                 If cat = 0 Or cat = 2 Then Head.AddRange({"DO|mg/L", "DO Deficit|mg/L", "CBODu|mg/L", "CBODu2|mg/L", "NBODu|mg/L", "TNH3|mg/L", .Substance.Name & "|" & .Substance.Units})
                 If cat = 1 Or cat = 2 Then Head.AddRange({"DO Saturation|mg/L", "Flow|cfs", "Velocity|fps", "Depth|ft", "Water Temp|°C", "pH|std units"})
                 SetCatHeader(fgCalibration, Head)
-                row = 1
 
                 For b As Integer = 1 To .NumBranches
                     If br = 0 Or br = b Then
