@@ -6,9 +6,7 @@ Public Class ChartTests
 
     <Fact>
     Public Sub ProfileTabPlotsEachBranch()
-        Using frm As New frmMain
-            frm.Show()
-            frm.mnuFileMRU_Click(0, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag"))
+        Using frm As frmMain = OpenSample()
             frm.chkReachNumbers.Checked = True
             ' Entering the tab shows the first category, elevation, for all branches.
             frm.TabMain.SelectedIndex = 4
