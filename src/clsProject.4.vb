@@ -285,7 +285,7 @@ Partial Friend Class clsProject
                             Next j
                             ' The EOB row's last field is read back into the branch's DoStd.MinDO
                             ' by ReadStdData for version 300 or later.
-                            WriteLine(FN, "EOB", "End of Branch", 0, .RMile, IIf(NaturalDO, Math.Round(.DOx.CalcDO, 2), .DoStd.MinDO))
+                            WriteLine(FN, "EOB", "End of Branch", 0, .RMile, Math.Round(.DOx.CalcDO, 2))
                         End If
                     End With
                 Next rchnum

@@ -609,7 +609,7 @@ Partial Friend Class clsProject
                 'Above values reflect the adjusted coldwater and warm water pollutant criteria.
 
                 .xReach.pH = .Reach(f).pH * ProjectData.ScaleFactor.pH
-                .xReach.Temp = .Reach(f).Temp + ProjectData.ScaleFactor.Temp
+                .xReach.Temp = .Reach(f).Temp * ProjectData.ScaleFactor.Temp
 
                 'Set the unionized ammonia NH3 proportion based on the rchpH and temp; from
                 'Thurston et al. (1974)
