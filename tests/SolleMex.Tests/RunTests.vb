@@ -35,24 +35,6 @@ Public Class RunTests
         frm.Dispose()
     End Sub
 
-    ' Runs Act; the caption of each modal box shown meanwhile is noted and the box answered by
-    ' Answer, or closed.
-    Private Shared Function Boxes(Act As Action, Optional Answer As Action(Of Form) = Nothing) As List(Of String)
-        Dim Seen As New List(Of String), Answered As New List(Of Form)
-        Using t As New Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal And Not Answered.Contains(x)).ToList
-                                       Answered.Add(f)
-                                       Seen.Add(f.Text)
-                                       If Answer Is Nothing Then f.Close() Else Answer(f)
-                                   Next
-                               End Sub
-            t.Start()
-            Act()
-        End Using
-        Return Seen
-    End Function
-
     ' Clicks a main toolbar button as the mouse does (PerformClick raises no ItemClicked in Mono).
     Private Shared Sub ClickToolbar(frm As frmMain, Button As ToolStripItem)
         Dim b As Rectangle = Button.Bounds
