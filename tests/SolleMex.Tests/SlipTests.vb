@@ -16,10 +16,13 @@ Public Class SlipTests
         Return Target.GetType.GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, Args)
     End Function
 
-    ' Shows the property page whose list item starts with Item and returns the value of row Caption.
-    Private Shared Function PropValue(frm As frmMain, Item As String, Caption As String) As String
+    ' Shows the property page whose list item starts with Item, returns the value of row Caption
+    ' and types NewValue there.
+    Private Shared Function PropValue(frm As frmMain, Item As String, Caption As String, Optional NewValue As String = Nothing) As String
         frm.cboReachProp.SelectedIndex = frm.cboReachProp.Items.Cast(Of String).ToList.FindIndex(Function(s) s.StartsWith(Item))
-        Return CStr(frm.fgReachProp(frm.fgReachProp.FindRow(Caption, 0, 0, False, True, False), 1))
+        Dim Row As Integer = frm.fgReachProp.FindRow(Caption, 0, 0, False, True, False)
+        PropValue = CStr(frm.fgReachProp(Row, 1))
+        If NewValue IsNot Nothing Then frm.fgReachProp(Row, 1) = NewValue
     End Function
 
     <Fact>
@@ -47,12 +50,13 @@ Public Class SlipTests
                 .Reach(2).Type = enumReachType.rtDischarge
                 .Reach(2).NH3 = 17.4
                 .Reach(1).KSubstance = 0.25
+                .Reach(1).Substance = 4
                 Subst = .Substance.Name
             End With
             frm.TabMain.SelectedIndex = 3
             Assert.Equal("0.7", PropValue(frm, "Branch 1.", "Stream Yield, cfs/sq mi"))
-            Assert.Equal("17.4", PropValue(frm, "Reach 2.", "TNH3, mg/L"))
-            Assert.Equal("0.25", PropValue(frm, "Reach 1.", Subst & ", 1/day"))
+            Assert.Equal("17.4", PropValue(frm, "Reach 2.", "TNH3, mg/L", "20"))
+            Assert.Equal("0.25", PropValue(frm, "Reach 1.", Subst & ", 1/day", "0.3"))
             ' A reach's DO standard is a number; only the project row offers the standard types.
             frm.fgReachProp.Row = frm.fgReachProp.FindRow("DO Standard, mg/L", 0, 0, False, True, False)
             Calls(frm, "fgReachProp_BeforeEdit", frm.fgReachProp, New C1.Win.FlexGrid.RowColEventArgs(frm.fgReachProp.Row, 1))
@@ -62,7 +66,8 @@ Public Class SlipTests
             With ThisProject.ProjectData
                 Assert.Equal(0.7, .Branch(1).Headwater.Flow.Factor)
                 Assert.Equal(0.5, .Reach(1).K1r)
-                Assert.Equal(17.4, .Reach(2).NH3)
+                Assert.Equal(20.0, .Reach(2).NH3)
+                Assert.Equal(0.3, .Reach(1).KSubstance)
             End With
         End Using
     End Sub
