@@ -398,6 +398,9 @@ Partial Public Class frmMain
 #Region "Form closing"
 
     Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        ' A box whose check failed (an empty project name) does not keep the program open; only
+        ' SaveIfModified can.
+        e.Cancel = False
         SaveForm()
         ' Cancel keeps the program open.
         If Not SaveIfModified() Then e.Cancel = True
