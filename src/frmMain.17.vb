@@ -194,8 +194,8 @@ Partial Public Class frmMain
                 Else
                     ' A table row, under the last single text as its header: "Reach No. 5, Length".
                     For j As Integer = 1 To Line.Length - 1
-                        Fields("T" & Texts & "|" & Line(0) & "|" & j) = {IIf(Line(0) Like "No. *" Or Line(0) Like "EOM*", Header(0).Split(" "c)(0) & " ", "") & Line(0).TrimEnd(":"c) &
-                            IIf(Header.Length = Line.Length, ", " & Header(j).Trim, IIf(Line.Length > 2, ", value " & j, "")), Line(j)}
+                        Fields("T" & Texts & "|" & Line(0) & "|" & j) = {If(Line(0) Like "No. *" Or Line(0) Like "EOM*", Header(0).Split(" "c)(0) & " ", "") & Line(0).TrimEnd(":"c) &
+                            If(Header.Length = Line.Length, ", " & Header(j).Trim, If(Line.Length > 2, ", value " & j, "")), Line(j)}
                     Next
                 End If
             Loop

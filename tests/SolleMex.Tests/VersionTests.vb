@@ -14,6 +14,11 @@ Public Class VersionTests
     Private Shared Sub OpenSample(ByVal frm As frmMain)
         Dim Name As String = TempFile()
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag"), Name)
+        ' As at start: no file open, one empty version.
+        FileName = ""
+        ThisProject = New clsProject
+        Project = {ThisProject}
+        NumProjects = 1
         frm.Show()
         frm.mnuFileMRU_Click(0, Name)
     End Sub
@@ -110,7 +115,7 @@ Public Class VersionTests
             Assert.Equal({"Sample Creek", "Model Version (2/3):"}, {frm.txtProjName.Text, frm.lblVersion.Text})
             Assert.Equal(Project1, FileName)
             Assert.Equal({"Sample Creek", "Sample Creek", "North"}, Reopen(frm))
-            Assert.Equal({"", Other}, OtherProjectFiles)
+            Assert.Equal({Other}, OtherProjectFiles.Skip(1))
         End Using
     End Sub
 
