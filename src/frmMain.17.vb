@@ -9,16 +9,14 @@ Partial Public Class frmMain
     ' another in the project file in that order. cboVersion lists their names in the same order and
     ' ThisProject is the one shown.
 
-    Private Sub cboVersion_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboVersion.Click
-        ' The form goes into the version still shown before the user picks another.
-        SaveForm()
-    End Sub
-
     Private Sub cboVersion_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboVersion.SelectedIndexChanged
         ' Clearing the list selects nothing.
         If cboVersion.SelectedIndex < 0 Then Exit Sub
         ' Rebuilding the list selects the version shown again, which is not reloaded.
         If Project(cboVersion.SelectedIndex) IsNot ThisProject Then
+            ' The form goes into the version still shown. (Here rather than on a click of the box:
+            ' Mono raises no Click for it, and the keys change the version without one.)
+            SaveForm()
             ThisProject = Project(cboVersion.SelectedIndex)
             LoadForm(False)
         End If
@@ -65,7 +63,7 @@ Partial Public Class frmMain
     End Function
 
     Private Sub msVersionNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles msVersionNew.Click
-        Dim Name As String = InputBox("Name of the new version (a copy of the version shown):", "Create New Version", txtProjName.Text & " (copy)")
+        Dim Name As String = InputBox("Name of the new version:", "Create New Version", txtProjName.Text & " (copy)")
 
         ' Cancel gives an empty name.
         If Name.Trim <> "" Then NewVersion(Name)

@@ -51,8 +51,7 @@ Public Class VersionTests
             Assert.Equal("Model Version (2/2):", frm.lblVersion.Text)
             Assert.Equal("Higher DO", frm.txtProjName.Text)
             frm.txtMinDO.Text = "6"
-            ' Clicking the box keeps the edit in the version shown before another is picked.
-            frm.cboVersion.PerformClick()
+            ' Picking another version keeps the edit in the version shown.
             frm.cboVersion.SelectedIndex = 0
             Assert.Equal({"Sample Creek", "5", "Model Version (1/2):"}, {frm.txtProjName.Text, frm.txtMinDO.Text, frm.lblVersion.Text})
             frm.cboVersion.SelectedIndex = 1
