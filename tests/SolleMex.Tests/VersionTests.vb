@@ -10,10 +10,10 @@ Public Class VersionTests
         Return Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString & ".sag")
     End Function
 
-    ' Opens a copy of the sample project (one version, "Sample Creek") in frm.
+    ' Opens a copy of the sample project (one version, "Sample Creek") in frm, as the tests save it.
     Private Shared Sub OpenSample(ByVal frm As frmMain)
         Dim Name As String = TempFile()
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag"), Name)
+        File.Copy(SamplePath, Name)
         ' As at start: no file open, one empty version.
         FileName = ""
         ThisProject = New clsProject
@@ -104,7 +104,7 @@ Public Class VersionTests
     <Fact>
     Public Sub AddFromOtherFileKeepsTheProjectsOtherFiles()
         Dim Other As String = TempFile()
-        Dim Sample As String = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag"))
+        Dim Sample As String = File.ReadAllText(SamplePath)
         File.WriteAllText(Other, Sample & Sample.Replace("""PROJ: "",""Sample Creek""", """PROJ: "",""North"""))
         Using frm As New frmMain
             OpenSample(frm)
