@@ -4,7 +4,9 @@
 Public Class StartTests
 
     <Fact>
-    Public Sub MainFormShowsItsMenus()
+    Public Sub MainFormShowsItsMenusAndExits()
+        FileName = ""
+        ThisProject.ProjectData.Modified = False
         Using frm As New frmMain
             frm.Show()
             Application.DoEvents()
@@ -12,6 +14,10 @@ Public Class StartTests
             Dim Captions = frm.MenuMain.Items.Cast(Of ToolStripItem).Select(Function(m) m.Text.Replace("&", "")).ToList
             Assert.Equal({"File", "Version", "Model", "Reports", "Help"}, Captions.Take(5))
             Assert.True(frm.ToolbarMain.Items.Count > 0)
+            ' With no project open, File > Exit closes the program.
+            frm.msFileExit.PerformClick()
+            Application.DoEvents()
+            Assert.True(frm.IsDisposed)
         End Using
     End Sub
 
