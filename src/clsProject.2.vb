@@ -24,6 +24,7 @@ Partial Class clsProject 'storage for all project data
                             Dim f As Integer = FreeFile()
                             FileOpen(f, ProjectData.FileName, OpenMode.Output)
                             If WriteModelData(f, False) = False Then
+                                FileClose(f)
                                 Return False
                             End If
                             FileClose(f)
