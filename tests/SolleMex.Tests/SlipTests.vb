@@ -62,7 +62,7 @@ Public Class SlipTests
             Calls(frm, "fgReachProp_BeforeEdit", frm.fgReachProp, New C1.Win.FlexGrid.RowColEventArgs(frm.fgReachProp.Row, 1))
             Assert.Equal("", frm.fgReachProp.ComboList)
             frm.fgReachProp(frm.fgReachProp.FindRow("CBODu, 1/day", 0, 0, False, True, False), 1) = "0.5"
-            PropValue(frm, "Branch 1.", "Stream Yield, cfs/sq mi")
+            Assert.Empty(Boxes(Sub() PropValue(frm, "Branch 1.", "Stream Yield, cfs/sq mi")))
             With ThisProject.ProjectData
                 Assert.Equal(0.7, .Branch(1).Headwater.Flow.Factor)
                 Assert.Equal(0.5, .Reach(1).K1r)
