@@ -4,16 +4,6 @@
 ''' </summary>
 Public Class EditingTests
 
-    Private Shared ReadOnly SamplePath As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag")
-
-    Private Shared Function OpenSample() As frmMain
-        Dim frm As New frmMain
-        frm.Show()
-        Assert.True(frm.ReadProject(SamplePath, False, False, 0))
-        frm.LoadForm(False)
-        Return frm
-    End Function
-
     ' Answers the dialogs shown next, in order: the text for an input box (then OK), the
     ' caption of the button to press, or the name of the link to click.
     Private Shared Sub Answer(ParamArray Answers() As String)

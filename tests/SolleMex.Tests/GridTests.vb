@@ -8,8 +8,6 @@ Imports C1.Win.FlexGrid
 Public Class GridTests
     Implements IDisposable
 
-    Private Shared ReadOnly SamplePath As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag")
-
     ' Each test starts, and leaves the next one, with no project open (nothing to save first).
     Public Sub New()
         Dispose()

@@ -4,8 +4,6 @@
 ''' </summary>
 Public Class ModelTests
 
-    Private Shared ReadOnly SamplePath As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag")
-
     ' Each test starts as the program does, with no project open.
     Public Sub New()
         FileName = ""

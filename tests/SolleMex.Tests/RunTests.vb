@@ -4,21 +4,6 @@
 ''' </summary>
 Public Class RunTests
 
-    Private Shared ReadOnly SamplePath As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "sample.sag")
-
-    ' Opens the sample in a new main window as the program opens a file, from the state the
-    ' program starts in.
-    Private Shared Function OpenSample() As frmMain
-        ThisProject = New clsProject
-        Project = {ThisProject}
-        NumProjects = 1
-        FileName = ""
-        Dim frm As New frmMain
-        frm.Show()
-        frm.mnuFileMRU_Click(0, SamplePath)
-        Return frm
-    End Function
-
     ' Changes the open version's data and shows it in the main window, as the editing commands do.
     Private Shared Sub Edit(frm As frmMain, Change As Action)
         Change()

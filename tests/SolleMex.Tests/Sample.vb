@@ -9,8 +9,10 @@ Friend Module Sample
     ''' Shows a new main window and opens the sample project in it as File > Open does.
     ''' </summary>
     Friend Function OpenSample() As frmMain
+        ThisProject = New clsProject
+        Project = {ThisProject}
+        NumProjects = 1
         FileName = ""
-        ThisProject.ProjectData.Modified = False
         Dim frm As New frmMain
         frm.Show()
         frm.mnuFileMRU_Click(0, SamplePath)
