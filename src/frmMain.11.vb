@@ -136,7 +136,7 @@ Partial Public Class frmMain
             .SetError(DirectCast(sender, C1.Win.FlexGrid.C1FlexGrid).Editor, "")
         End With
     End Sub
-    Private Sub fg_BeforeContextMenu(ByVal sender As Object, ByVal e As ContextMenuEventArgs) Handles fgDams.BeforeContextMenu, fgIntakes.BeforeContextMenu, fgStreams.BeforeContextMenu, fgTribs.BeforeContextMenu, fgKinetics.BeforeContextMenu, fgScaleFactors.BeforeContextMenu, fgHeadwaters.BeforeContextMenu, fgDischarges.BeforeContextMenu, fgStandards.BeforeContextMenu
+    Private Sub fg_BeforeContextMenu(ByVal sender As Object, ByVal e As ContextMenuEventArgs) Handles fgDams.BeforeContextMenu, fgIntakes.BeforeContextMenu, fgStreams.BeforeContextMenu, fgTribs.BeforeContextMenu, fgKinetics.BeforeContextMenu, fgScaleFactors.BeforeContextMenu, fgHeadwaters.BeforeContextMenu, fgDischarges.BeforeContextMenu, fgStandards.BeforeContextMenu, fgCalibration.BeforeContextMenu
         Select Case e.ContextMenuType
             ' Row counts in these tables cannot be changed through the context menu.
             Case ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRows, ContextMenuEventArgs.ContextMenuTypeEnum.AppendRows, ContextMenuEventArgs.ContextMenuTypeEnum.InsertRows

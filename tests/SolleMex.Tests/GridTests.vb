@@ -106,9 +106,11 @@ Public Class GridTests
                 frm.fgReaches.Select(1, 1, 2, 1)
                 ContextMenu(frm.fgReaches, ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRows)
                 ContextMenu(frm.fgDams, ContextMenuEventArgs.ContextMenuTypeEnum.AppendRows)
+                ContextMenu(frm.fgCalibration, ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRows)
             End Using
             Assert.Equal(6, frm.fgReaches.Rows.Count)
             Assert.Equal(2, frm.fgDams.Rows.Count)
+            Assert.Equal(7, frm.fgCalibration.Rows.Count)
             frm.cboBranch.SelectedIndex = 2
             For r = 1 To 3
                 Assert.Equal(6.8, ThisProject.ProjectData.Reach(r).Calibration.DOx)
