@@ -309,17 +309,18 @@ Public Class MyFlexGrid
                 Next
 
             Case ContextMenuEventArgs.ContextMenuTypeEnum.AppendRows
-                Rows.Add()
+                ' A table that cannot be edited keeps its rows.
+                If AllowEditing Then Rows.Add()
 
             Case ContextMenuEventArgs.ContextMenuTypeEnum.InsertRows
                 ' As many rows as are selected go in above the selection.
                 For r = Sel.r1 To Sel.r2
-                    Rows.Insert(Sel.r1)
+                    If AllowEditing Then Rows.Insert(Sel.r1)
                 Next
 
             Case ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRows
                 For r = Sel.r2 To Math.Max(Sel.r1, Rows.Fixed) Step -1
-                    Rows.Remove(r)
+                    If AllowEditing Then Rows.Remove(r)
                 Next
 
             Case ContextMenuEventArgs.ContextMenuTypeEnum.Print, ContextMenuEventArgs.ContextMenuTypeEnum.Excel

@@ -119,6 +119,23 @@ Public Class GridTests
         End Using
     End Sub
 
+    ' The results tables cannot be edited, so their rows stay.
+    <Fact>
+    Public Sub ResultsTableKeepsItsRows()
+        Dim frm = OpenSample()
+        Boxes(Sub() frm.msModelRun.PerformClick())
+        Using rpt = Application.OpenForms.OfType(Of frmReport).Single
+            Dim Rows = rpt.fgSummary.Rows.Count
+            rpt.fgSummary.Select(1, 1, 1, 1)
+            ContextMenu(rpt.fgSummary, ContextMenuEventArgs.ContextMenuTypeEnum.DeleteRows)
+            ContextMenu(rpt.fgSummary, ContextMenuEventArgs.ContextMenuTypeEnum.AppendRows)
+            Assert.Equal("Main Stem", rpt.fgSummary(1, 1))
+            Assert.Equal(Rows, rpt.fgSummary.Rows.Count)
+        End Using
+        frm.Close()
+        frm.Dispose()
+    End Sub
+
     <Fact>
     Public Sub PropertyListEditsAreSaved()
         Using frm = OpenBranch(1)
