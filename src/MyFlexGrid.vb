@@ -204,6 +204,17 @@ Public Class MyFlexGrid
         End Try
     End Sub
 
+    ' A command's value goes into a cell as a typed one does, through BeforeEdit and ValidateEdit:
+    ' a cell that cannot be edited or a refused value keeps the cell as it was. The selection stays.
+    Private Sub SetCell(ByVal Row As Integer, ByVal Col As Integer, ByVal Value As Object)
+        Dim Sel As CellRange = Selection
+        If StartEditing(Row, Col) Then
+            Editor.Text = CStr(Value)
+            If Not FinishEditing(False) Then FinishEditing(True)
+        End If
+        [Select](Sel.r1, Sel.c1, Sel.r2, Sel.c2)
+    End Sub
+
     ' Runs a context-menu command on the selected cells; only editable cells are changed.
     Private Sub DoCommand(ByVal Type As ContextMenuEventArgs.ContextMenuTypeEnum)
         Dim Sel As CellRange = Selection
@@ -215,7 +226,7 @@ Public Class MyFlexGrid
                 ' The first row's values are copied down the selection.
                 For c = Sel.c1 To Sel.c2
                     For r = Sel.r1 + 1 To Sel.r2
-                        If CanEdit(r, c) Then Item(r, c) = Item(Sel.r1, c)
+                        SetCell(r, c, Item(Sel.r1, c))
                     Next
                 Next
 
@@ -242,15 +253,14 @@ Public Class MyFlexGrid
                     Dim Cells() As String = Lines(i).Split(vbTab)
                     For j As Integer = 0 To Cells.Length - 1
                         c = Sel.c1 + j
-                        ' A number pasted over a number stays a number.
-                        If c < Cols.Count AndAlso CanEdit(r, c) Then Item(r, c) = If(IsNumeric(Item(r, c)) AndAlso IsNumeric(Cells(j)), CDbl(Cells(j)), Cells(j))
+                        If c < Cols.Count Then SetCell(r, c, Cells(j))
                     Next
                 Next
 
             Case ContextMenuEventArgs.ContextMenuTypeEnum.Delete
                 For r = Sel.r1 To Sel.r2
                     For c = Sel.c1 To Sel.c2
-                        If CanEdit(r, c) Then Item(r, c) = ""
+                        SetCell(r, c, "")
                     Next
                 Next
 
@@ -279,7 +289,7 @@ Public Class MyFlexGrid
                 Dim ReplaceWith As String = InputBox("Replace '" & Find & "' with:", "Replace")
                 For r = Sel.r1 To Sel.r2
                     For c = Sel.c1 To Sel.c2
-                        If CanEdit(r, c) AndAlso CellText(r, c).Contains(Find) Then Item(r, c) = CellText(r, c).Replace(Find, ReplaceWith)
+                        If CellText(r, c).Contains(Find) Then SetCell(r, c, CellText(r, c).Replace(Find, ReplaceWith))
                     Next
                 Next
 
@@ -290,8 +300,8 @@ Public Class MyFlexGrid
                 Number = CDbl(Answer)
                 For r = Sel.r1 To Sel.r2
                     For c = Sel.c1 To Sel.c2
-                        If CanEdit(r, c) AndAlso IsNumeric(Item(r, c)) Then
-                            Item(r, c) = If(Type = ContextMenuEventArgs.ContextMenuTypeEnum.Add, CDbl(Item(r, c)) + Number, CDbl(Item(r, c)) * Number)
+                        If IsNumeric(Item(r, c)) Then
+                            SetCell(r, c, If(Type = ContextMenuEventArgs.ContextMenuTypeEnum.Add, CDbl(Item(r, c)) + Number, CDbl(Item(r, c)) * Number))
                         End If
                     Next
                 Next
@@ -303,7 +313,7 @@ Public Class MyFlexGrid
                     If IsNumeric(Item(Sel.r1, c)) AndAlso IsNumeric(Item(Sel.r2, c)) Then
                         Number = (CDbl(Item(Sel.r2, c)) - CDbl(Item(Sel.r1, c))) / (Sel.r2 - Sel.r1)
                         For r = Sel.r1 + 1 To Sel.r2 - 1
-                            If CanEdit(r, c) Then Item(r, c) = CDbl(Item(Sel.r1, c)) + Number * (r - Sel.r1)
+                            SetCell(r, c, CDbl(Item(Sel.r1, c)) + Number * (r - Sel.r1))
                         Next
                     End If
                 Next

@@ -119,6 +119,22 @@ Public Class GridTests
         End Using
     End Sub
 
+    ' Delete and a pasted entry go through the check a typed entry gets: refused, the cell keeps
+    ' its value.
+    <Fact>
+    Public Sub ContextMenuChangesAreCheckedAsTypedOnes()
+        Using frm = OpenBranch(1)
+            With frm.fgDams
+                Dim Was = {.Item(1, 3), .Item(1, 4)}
+                .Select(1, 3, 1, 4)
+                ContextMenu(frm.fgDams, ContextMenuEventArgs.ContextMenuTypeEnum.Delete)
+                Clipboard.SetText("x" & vbTab & "-1")
+                ContextMenu(frm.fgDams, ContextMenuEventArgs.ContextMenuTypeEnum.Paste)
+                Assert.Equal(Was, {.Item(1, 3), .Item(1, 4)})
+            End With
+        End Using
+    End Sub
+
     ' The results tables cannot be edited, so their rows stay.
     <Fact>
     Public Sub ResultsTableKeepsItsRows()
