@@ -38,6 +38,9 @@ Public Class MyPrintPreviewDialog
         ' removed, so "&Page Setup..." becomes "Page Setup". Renaming a caption changes which
         ' branch runs.
         strAction = CType(sender, ToolStripMenuItem).Text.Replace("...", "").Replace("&", "")
+        ' Under Mono the preview leaves the document drawing into its own pages: Print and the
+        ' preview shown again after Page Setup need a plain print controller.
+        Document.PrintController = New Printing.StandardPrintController
         Select Case strAction
             Case "Print"
                 Document.Print()

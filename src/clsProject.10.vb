@@ -500,9 +500,9 @@ Partial Friend Class clsProject
                                     Case 0 To 11, 52 To 109
                                         ' Each choice is stored under the heading text from
                                         ' GetReportHdg, so renaming a heading makes older saved
-                                        ' choices fall back to "False". The stored string is
-                                        ' converted to Boolean on assignment.
-                                        Show(I) = GetSetting("DOSAG", "CustomReportVars", GetReportHdg(I), "False")
+                                        ' choices fall back to "True", as the list shows. The
+                                        ' stored string is converted to Boolean on assignment.
+                                        Show(I) = GetSetting("DOSAG", "CustomReportVars", GetReportHdg(I), "True")
                                 End Select
                             Next I
 
@@ -727,21 +727,21 @@ Partial Friend Class clsProject
                                     Case enumReports.DecayInput
                                         'Decay Rates
 
-                                        Call Print.AddGridContents("", "Theta" & "~" & "Rate Thetas" & "~" & "- - -" & .K1d.ToString("~0.000") & IIf(ProjectData.CBOD2Flag, .Kcbod2.ToString("~0.000"), "") & .K3d.ToString("~0.000") & IIf(ProjectData.ToxicFlag, .Knh3.ToString("~0.000"), "") & IIf(ProjectData.Substance.Flag, .Ksubstance.ToString("~0.000"), ""), 1, 8, 0)
+                                        Call Print.AddGridContents("", "Theta" & "~" & "Rate Thetas" & "~" & "- - -~- - -" & .K1d.ToString("~0.000") & IIf(ProjectData.CBOD2Flag, .Kcbod2.ToString("~0.000"), "") & .K3d.ToString("~0.000") & IIf(ProjectData.ToxicFlag, .Knh3.ToString("~0.000"), "") & IIf(ProjectData.Substance.Flag, .Ksubstance.ToString("~0.000"), ""), 1, 8, 0)
                                     Case enumReports.DecayRatesRpt
                                         ' One format string can yield several cells. For example,
                                         ' Knh3 = 1.08 with "~- - -~0.000" gives "~- - -~1.080": a
                                         ' dash cell and then the value, for the two columns this
                                         ' report turns on with ToxicFlag.
-                                        Call Print.AddGridContents("", "Theta" & "~" & "Rate Thetas" & "~" & "- - -" & .K1d.ToString("~0.000") & IIf(ProjectData.CBOD2Flag, .Kcbod2.ToString("~0.000"), "") & .K3d.ToString("~0.000") & IIf(ProjectData.ToxicFlag, .Knh3.ToString("~- - -~0.000"), "") & IIf(ProjectData.Substance.Flag, .Ksubstance.ToString("~0.000"), ""), 1, 9, 0)
+                                        Call Print.AddGridContents("", "Theta" & "~" & "Rate Thetas" & "~" & "- - -~- - -" & .K1d.ToString("~0.000") & IIf(ProjectData.CBOD2Flag, .Kcbod2.ToString("~0.000"), "") & .K3d.ToString("~0.000") & IIf(ProjectData.ToxicFlag, .Knh3.ToString("~- - -~0.000"), "") & IIf(ProjectData.Substance.Flag, .Ksubstance.ToString("~0.000"), ""), 1, 9, 0)
                                     Case enumReports.ReaerationInput
 
-                                        ' SOD supplies three cells here (dash, value, dash), and
-                                        ' K2 comes last after a Dashes cell. The ReaerationRpt
-                                        ' line below puts K2 before the SOD cells instead.
-                                        Call Print.AddGridContents("", "Theta" & "~" & "Rate Thetas" & "~- - -~- - -~- - -" & IIf(ProjectData.SODFlag, .Ksod.ToString("~- - -~0.000") & "~- - -", "") & IIf(ProjectData.NetPRFlag, .Kpr.ToString("~0.000"), "") & "~" & Dashes & .K2.ToString("~0.000"), 1, 11, 0)
+                                        ' K2 sits under Reaeration Used, after a Dashes cell for
+                                        ' the coefficient; a Dashes cell for Depth On/Off comes
+                                        ' before the SOD and net P/R thetas, as their columns do.
+                                        Call Print.AddGridContents("", "Theta" & "~" & "Rate Thetas" & "~- - -~- - -~- - -~- - -" & "~" & Dashes & .K2.ToString("~0.000") & "~" & Dashes & IIf(ProjectData.SODFlag, .Ksod.ToString("~0.000") & "~- - -", "") & IIf(ProjectData.NetPRFlag, .Kpr.ToString("~0.000"), ""), 1, 11, 0)
                                     Case enumReports.ReaerationRpt
-                                        Call Print.AddGridContents("", "Theta" & "~" & "Rate Thetas" & "~- - -~- - -~- - -" & .K2.ToString("~0.000") & IIf(ProjectData.SODFlag, .Ksod.ToString("~- - -~0.000") & "~- - -", "") & IIf(ProjectData.NetPRFlag, .Kpr.ToString("~0.000"), ""), 1, 10, 0)
+                                        Call Print.AddGridContents("", "Theta" & "~" & "Rate Thetas" & "~- - -~- - -~- - -~- - -" & .K2.ToString("~0.000") & IIf(ProjectData.SODFlag, .Ksod.ToString("~0.000") & "~- - -~- - -", "") & IIf(ProjectData.NetPRFlag, .Kpr.ToString("~0.000"), ""), 1, 10, 0)
                                 End Select
                             End With
 

@@ -53,7 +53,7 @@ Partial Public Class frmMain
     ''' combined, to the destination chosen. As frmReport's Multiple Reports, the check states are
     ''' kept in the registry (DOSAG\Input Reports\&lt;caption&gt;).
     ''' </summary>
-    Private Sub msReportsMultiple_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles msReportsMultiple.Click, tsBtnMult.Click
+    Private Sub msReportsMultiple_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles msReportsMultiple.Click
         Dim frm As New frmMultipleReports
         Try
             Dim Items() As ToolStripMenuItem = {msReportsGeneral, msReportsBranch, msReportsReach, msReportsGeometry, msReportsFlow, msReportsWQ, msReportsIntakes, msReportsDecay, msReportsReaer, msReportsAll}

@@ -152,13 +152,34 @@ Public Class OutputTests
                                           f.btnOK.PerformClick()
                                       End Sub)
         Dim TextFile = AnswerSave("multiple.txt")
-        Main.tsBtnMult.PerformClick()
+        Main.msReportsMultiple.PerformClick()
 
         Dim Lines = IO.File.ReadAllLines(TextFile)
         ' Blank headings are left out.
         Assert.Equal({"Upper Creek study", "Draft", "", "Model Reach Structure"}, Lines.Take(4))
         Assert.Contains("Water Intake & Wastewater Discharge Summary", Lines)
         Assert.Single(Lines, Function(l) l.StartsWith("Filename: "))
+    End Sub
+
+    <Fact>
+    Public Sub ToolbarMultipleReportsOpensOneDialog()
+        Answer(Of frmMultipleReports)(Sub(f) f.btnCancel.PerformClick())
+        ClickToolbar(Main, Main.tsBtnMult)
+        Assert.Empty(Unexpected)
+    End Sub
+
+    <Fact>
+    Public Sub RateThetasSitUnderTheirRates()
+        Dim TextFile = AnswerSave("input.txt")
+        Main.msFileText.PerformClick()
+        Dim Rows = IO.File.ReadAllLines(TextFile).Select(Function(l) l.Split(vbTab)).ToList
+        With ThisProject.ProjectData.Theta
+            For Each Pair In {("K-NBOD 1/day", .K3d), ("Reaeration Used, 1/day", .K2)}
+                Dim Heading = Rows.FindIndex(Function(r) r.Contains(Pair.Item1))
+                Dim Theta = Rows.FindIndex(Heading, Function(r) r(0) = "Theta")
+                Assert.Equal(Array.IndexOf(Rows(Heading), Pair.Item1), Array.IndexOf(Rows(Theta), Pair.Item2.ToString("0.000")))
+            Next
+        End With
     End Sub
 
     <Fact>
@@ -199,6 +220,18 @@ Public Class OutputTests
             Dim Graph = Pkg.Workbook.Worksheets.First(Function(w) w.Name.StartsWith("All Branches--"))
             Assert.IsType(Of Double)(Graph.Cells(3, 1).Value)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub CustomTableOnAFreshSetupShowsTheTickedColumns()
+        Try
+            DeleteSetting("DOSAG", "CustomReportVars")
+        Catch ex As ArgumentException
+        End Try
+        Dim Pages As New List(Of String)
+        AnswerPreview(Pages)
+        Results().msReportCustom.PerformClick()
+        Assert.Equal("Custom Table", Pages.Single.Split("|")(0))
     End Sub
 
     <Fact>

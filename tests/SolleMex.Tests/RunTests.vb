@@ -20,15 +20,6 @@ Public Class RunTests
         frm.Dispose()
     End Sub
 
-    ' Clicks a main toolbar button as the mouse does (PerformClick raises no ItemClicked in Mono).
-    Private Shared Sub ClickToolbar(frm As frmMain, Button As ToolStripItem)
-        Dim b As Rectangle = Button.Bounds
-        Dim e As New MouseEventArgs(MouseButtons.Left, 1, b.X + b.Width \ 2, b.Y + b.Height \ 2, 0)
-        For Each m In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
-            GetType(Control).InvokeMember(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.InvokeMethod, Nothing, frm.ToolbarMain, {e})
-        Next
-    End Sub
-
     ' The text of a table row, cells joined by "~".
     Private Shared Function RowText(fg As MyFlexGrid, Row As Integer) As String
         Return String.Join("~", Enumerable.Range(0, fg.Cols.Count).Select(Function(c) CStr(fg.Item(Row, c))))

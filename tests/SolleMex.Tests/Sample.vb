@@ -19,6 +19,15 @@ Friend Module Sample
         Return frm
     End Function
 
+    ' Clicks a main toolbar button as the mouse does (PerformClick raises no ItemClicked in Mono).
+    Friend Sub ClickToolbar(frm As frmMain, Button As ToolStripItem)
+        Dim b As Rectangle = Button.Bounds
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, b.X + b.Width \ 2, b.Y + b.Height \ 2, 0)
+        For Each m In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
+            GetType(Control).InvokeMember(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.InvokeMethod, Nothing, frm.ToolbarMain, {e})
+        Next
+    End Sub
+
     ' Runs Act; the caption of each modal box shown meanwhile is noted and the box answered by
     ' Answer, or closed.
     Friend Function Boxes(Act As Action, Optional Answer As Action(Of Form) = Nothing) As List(Of String)
