@@ -43,6 +43,7 @@ Public Class MyPrintPreviewDialog
         Document.PrintController = New Printing.StandardPrintController
         Select Case strAction
             Case "Print"
+                Document.DefaultPageSettings = PrintPageSettings()
                 Document.Print()
                 Me.Close()
 

@@ -143,7 +143,13 @@ Partial Module modCommon
         Dim Result As DialogResult
         Do
             Doc.PrinterSettings = PrintPageSettings().PrinterSettings
-            Doc.DefaultPageSettings = PrintPageSettings()
+            Doc.DefaultPageSettings = PrintPageSettings().Clone()
+            ' Mono's preview draws each page on a bitmap of the paper's portrait size, so a
+            ' landscape page is shown on the paper turned instead; the preview's Print puts the
+            ' page settings back.
+            With Doc.DefaultPageSettings
+                If .Landscape Then .PaperSize = New PaperSize(.PaperSize.PaperName, .PaperSize.Height, .PaperSize.Width) : .Landscape = False
+            End With
             Using dlg As New MyPrintPreviewDialog
                 ' The size until the user's own placement has been saved (read back on Load).
                 dlg.Size = New Size(Screen.PrimaryScreen.WorkingArea.Width * 2 \ 3, Screen.PrimaryScreen.WorkingArea.Height * 9 \ 10)
