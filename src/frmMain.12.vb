@@ -218,17 +218,39 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Appends the first model version of JoinFileName to the current model and shows the result.
+    ''' Asks for the reach of the current model that the joined model flows into, appends the first
+    ''' model version of JoinFileName and shows the result. Cancel leaves the model as it was.
     ''' </summary>
     Friend Sub JoinFile(ByVal JoinFileName As String)
         Dim fil As Integer = FreeFile()
 
         Try
             SaveForm()
+            Dim DSReach As Integer = Val(InputBox("Number of the reach the joined model flows into (a branch junction is inserted above it):", "Join Models"))
+            If DSReach < 1 Or DSReach > ThisProject.ProjectData.NumReaches Then Exit Sub
+            ' ReadModelData clears the other files (structProject.Initialize); they are put back.
+            Dim NumFiles As Integer = NumOtherProjectFiles
+            Dim Files() As String = OtherProjectFiles
+            ' The joined main stem is the first branch after the current ones.
+            Dim b As Integer = ThisProject.ProjectData.NumBranches + 1
             FileOpen(fil, JoinFileName, OpenMode.Input)
             ' On a read error ReadModelData has shown the message and the model is unchanged.
             If ThisProject.ReadModelData(fil, Append:=True) Then
-                ThisProject.ProjectData.Modified = True
+                NumOtherProjectFiles = NumFiles
+                OtherProjectFiles = Files
+                With ThisProject.ProjectData
+                    ' As Add Branch: the joined main stem and its last reach flow into a junction
+                    ' inserted above DSReach, and the joined branches' types go one level below
+                    ' the junction's branch, so each is one more than the branch it flows into.
+                    ThisProject.InsertReaches(DSReach, False, 1, enumReachType.rtBranch, $"Confluence with branch {b} ({.Branch(b).Name})")
+                    .Branch(b).DSReach = DSReach
+                    .Reach(.Branch(b).USReach + .Branch(b).NumReaches - 1).DSReach = DSReach
+                    Dim Level As Integer = .Branch(ThisProject.CalcBN(DSReach)).Type + 1
+                    For i As Integer = b To .NumBranches
+                        .Branch(i).Type += Level
+                    Next
+                    .Modified = True
+                End With
                 LoadForm(False)
             End If
             FileClose(fil)

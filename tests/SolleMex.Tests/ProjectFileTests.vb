@@ -79,25 +79,24 @@ Public Class ProjectFileTests
     End Sub
 
     <Fact>
-    Public Sub JoinModelsAppendsTheBranchesAndReaches()
-        Using frm As New frmMain, Closer As New MessageBoxCloser
-            frm.Show()
-            frm.msModelBuild.PerformClick()
-            Dim Example As String = AppDomain.CurrentDomain.BaseDirectory
-            While Not File.Exists(Path.Combine(Example, "examples", "sample.sag"))
-                Example = Path.GetDirectoryName(Example.TrimEnd(Path.DirectorySeparatorChar))
-            End While
-            frm.JoinFile(Path.Combine(Example, "examples", "sample.sag"))
+    Public Sub JoinModelsConnectsTheJoinedModelAndKeepsTheOtherFiles()
+        ' Model A: the sample, with two other files.
+        Dim Others() As String = {TempFile("a"), TempFile("b")}
+        Dim A As String = TempFile(File.ReadAllText(SamplePath) & String.Format("""OTHER FILES: "",2{0}""{1}""{0}""{2}""{0}", vbCrLf, Others(0), Others(1)))
+        Using frm = OpenSample()
+            frm.mnuFileMRU_Click(0, A)
+            ' Model B, the sample again, flows into reach 5 of A's main stem, a stream reach.
+            Assert.Equal({"Join Models"}, Boxes(Sub() frm.JoinFile(SamplePath), Sub(f)
+                                                                                 f.Controls.OfType(Of TextBox).Single.Text = "5"
+                                                                                 f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                                                             End Sub))
+            Assert.Equal(Others, frm.lvFileList.Items.Cast(Of ListViewItem).Select(Function(i) CStr(i.Tag)))
             With ThisProject.ProjectData
-                Assert.Equal(3, .NumBranches)
-                Assert.Equal(7, .NumReaches)
-                Assert.Equal("North Fork", .Branch(3).Name)
-                ' The North Fork joined reach 3 of the sample, now reach 4.
-                Assert.Equal(4, .Reach(7).DSReach)
-                Assert.True(.Modified)
+                Assert.Equal(enumReachType.rtBranch, .Reach(5).Type)
+                Assert.Equal({5, 10, 5}, {.Branch(3).DSReach, .Branch(4).DSReach, .Reach(12).DSReach})
+                Assert.Equal({enumBranchType.btBranch, enumBranchType.btSubBranch}, {.Branch(3).Type, .Branch(4).Type})
             End With
-            Assert.Equal(4, frm.cboBranch.Items.Count)
-            Assert.Empty(Closer.Captions)
+            Assert.True(ThisProject.CalcProcess(True))
             ThisProject.ProjectData.Modified = False
         End Using
     End Sub
