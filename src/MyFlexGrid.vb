@@ -17,6 +17,8 @@ Public Class MyFlexGrid
     ' column or row when the grid is resized.
     Private ReadOnly ReadOnlyCols As New HashSet(Of Column)
     Private ReadOnly ReadOnlyRows As New HashSet(Of Row)
+    ' The property row each caption was last read from (GetPropRow).
+    Private ReadOnly PropRowsRead As New Dictionary(Of String, Integer)
 
     Public Sub New()
         Dim mnuContext As New ContextMenuStrip
@@ -132,6 +134,7 @@ Public Class MyFlexGrid
             Rows.Count = Rows.Fixed
             Cols.Count = 2
             ReadOnlyRows.Clear()
+            PropRowsRead.Clear()
         End If
         Dim r As Row = Rows.Add()
         Item(r.Index, 0) = Caption
@@ -148,14 +151,18 @@ Public Class MyFlexGrid
     ''' <summary>
     ''' Reads back the value of the property row captioned Caption (below the heading Heading when
     ''' one is given): the index in List, the text when IsText, else True/False for Yes/No or the
-    ''' number. Value is left alone when there is no such row.
+    ''' number. A caption that appears again is read from its next row after the one read last
+    ''' (after its last row, from its first again). Value is left alone when there is no such row.
     ''' </summary>
     Public Sub GetPropRow(ByVal Caption As String, ByRef Value As Object, ByVal List() As String, ByVal IsText As Boolean, ByVal Heading As String)
         Dim r As Integer = Rows.Fixed
         If Heading <> "" Then r = FindRow(Heading, r, 0, False, True, False) + 1
         If r <= 0 Then Exit Sub
-        r = FindRow(Caption, r, 0, False, True, False)
+        Dim Last As Integer
+        If PropRowsRead.TryGetValue(Caption, Last) Then r = Last + 1
+        r = FindRow(Caption, r, 0, False, True, Last > 0)
         If r < 0 Then Exit Sub
+        PropRowsRead(Caption) = r
         Dim Text As String = If(Item(r, 1) Is Nothing, "", Item(r, 1).ToString)
         If List IsNot Nothing Then
             Value = Array.IndexOf(List, Text)
