@@ -263,10 +263,10 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' Fills the main window's controls from ThisProject.ProjectData, the counterpart of SaveForm,
-    ''' and shows the tabs in place of the startup picture. A is not used (False in all calls).
+    ''' Fills the Description and Settings tabs (boxes, rate thetas, scale factors) from
+    ''' ThisProject.ProjectData: the model's general data, which the property grid edits too.
     ''' </summary>
-    Friend Sub LoadForm(ByVal A As Boolean)
+    Private Sub LoadGeneralInfo()
         Try
             With ThisProject.ProjectData
                 txtProjName.Text = .Name
@@ -346,6 +346,18 @@ Partial Public Class frmMain
             End With
             LoadScaleFactors()
             UpdateScaleFactorLabel()
+        Catch ex As Exception
+            ErrorMsg("", ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Fills the main window's controls from ThisProject.ProjectData, the counterpart of SaveForm,
+    ''' and shows the tabs in place of the startup picture. A is not used (False in all calls).
+    ''' </summary>
+    Friend Sub LoadForm(ByVal A As Boolean)
+        Try
+            LoadGeneralInfo()
             LoadBounds()
 
             ' The lists of branches and network items; refilling them reloads the branch grids

@@ -43,7 +43,9 @@ Partial Public Class frmMain
             Case 2
                 LoadBranch()
             Case 3
-                ' The grid shows "General Info" as left, then the item shown last time.
+                ' The grid shows "General Info" as left, then the item shown last time; the
+                ' general data is first taken from the Description and Settings tabs.
+                SaveForm()
                 LoadProperties()
                 Dim i As Integer = cboReachProp.FindStringExact(ReachPropText)
                 If i > 0 Then cboReachProp.SelectedIndex = i

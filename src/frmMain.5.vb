@@ -94,6 +94,8 @@ Partial Public Class frmMain
                         fgReachProp.GetPropRow("Lateral Inflow Arbitrary Substance", .Substance, Nothing, False, "")
                     End With
                 End With
+                ' The Description and Settings tabs show this data too; SaveForm copies them back.
+                LoadGeneralInfo()
             ElseIf cboReachProp.Items(LastSelectedIndex) Like "Branch*" Then
                 Dim B As Integer
                 ' "Branch" is 6 characters, so "Branch 3" leaves " 3" and Val gives 3. Val skips

@@ -45,6 +45,7 @@ Public Class SlipTests
     Public Sub PropertyGridShowsAndKeepsTheRightFields()
         Using frm = OpenSample()
             Dim Subst As String
+            frm.TabMain.SelectedIndex = 3
             With ThisProject.ProjectData
                 .Branch(1).Headwater.Flow.Factor = 0.7
                 .Reach(2).Type = enumReachType.rtDischarge
@@ -53,7 +54,6 @@ Public Class SlipTests
                 .Reach(1).Substance = 4
                 Subst = .Substance.Name
             End With
-            frm.TabMain.SelectedIndex = 3
             Assert.Equal("0.7", PropValue(frm, "Branch 1.", "Stream Yield, cfs/sq mi"))
             Assert.Equal("17.4", PropValue(frm, "Reach 2.", "TNH3, mg/L", "20"))
             Assert.Equal("0.25", PropValue(frm, "Reach 1.", Subst & ", 1/day", "0.3"))
