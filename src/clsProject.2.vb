@@ -496,6 +496,9 @@ Partial Class clsProject 'storage for all project data
                                 If WriteProgress(n, 100, "", Nothing) = False Then Return False
                             End With
                         Next
+                        ' Row 0, "EOM", is the end of the model, which the grids, the run and the
+                        ' reports keep with branch 1, the main stem.
+                        .Branch(1).Calibration = .Reach(0).Calibration
 
                         Input(fil, file)
                         Input(fil, dum) 'head dostd
@@ -509,6 +512,7 @@ Partial Class clsProject 'storage for all project data
                                 If WriteProgress(n, 100, "", Nothing) = False Then Return False
                             End With
                         Next
+                        .Branch(1).DoStd.MinDO = .Reach(0).DoStd.MinDO
 
                         Input(fil, file)
                         Input(fil, dum) 'head errors

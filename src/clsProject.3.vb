@@ -249,10 +249,10 @@ Partial Friend Class clsProject
                 If Not Version2 Then
                     WriteLine(fil, "")
                     WriteLine(fil, "Reach No.,  CALIBRATION: CBODu, CBODu2, NBODu, DEF, DO, NH3, " & .Substance.Name & ", Flow, Velocity, Depth, Temp, DOSat, pH")
-                    ' Index 0 is written first, under the label "EOM", so Reach must hold an
-                    ' element at 0 as well as reaches 1 to NumReaches.
+                    ' Row 0 is written first, under the label "EOM": the end of the model, which
+                    ' the grids, the run and the reports keep with branch 1, the main stem.
                     For i = 0 To .NumReaches
-                        With .Reach(i).Calibration
+                        With If(i = 0, .Branch(1).Calibration, .Reach(i).Calibration)
                             WriteLine(fil, IIf(i = 0, "EOM", "No. " & i) & ": ", FromNaN(.CBOD), FromNaN(.CBOD2), FromNaN(.NBOD), FromNaN(.DODef), FromNaN(.DOx), FromNaN(.NH3), FromNaN(.Substance), FromNaN(.Flow), FromNaN(.Velocity), FromNaN(.Depth), FromNaN(.Temp), FromNaN(.DOSat), FromNaN(.pH))
                         End With
                         nRow += 1
@@ -261,7 +261,7 @@ Partial Friend Class clsProject
                     WriteLine(fil, "")
                     WriteLine(fil, "Reach No., DO Std")
                     For i = 0 To .NumReaches
-                        With .Reach(i).DoStd
+                        With If(i = 0, .Branch(1).DoStd, .Reach(i).DoStd)
                             WriteLine(fil, IIf(i = 0, "EOM", "No. " & i) & ": ", .MinDO)
                         End With
                         nRow += 1

@@ -238,8 +238,9 @@ Partial Public Class frmReport
                         Dim CurEOB As Double = Choose(cbo.SelectedIndex + 1, .Flow, .DOx.CalcDO, Double.NaN, .DoDef, .DoSat, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, Double.NaN, Double.NaN, Double.NaN, Double.NaN)
                         Dim CmpEOB As Double
                         If IsCalibration Then
-                            ' A DSReach of 9999 reads the calibration of reach 0 instead.
-                            With ThisProject.ProjectData.Reach(IIf(.DSReach = 9999, 0, .DSReach)).Calibration
+                            ' The end of the model is the branch's own EOM row; a branch junction
+                            ' reads the junction reach's calibration.
+                            With If(.DSReach = 9999, .Calibration, ThisProject.ProjectData.Reach(.DSReach).Calibration)
                                 CmpEOB = Choose(cbo.SelectedIndex + 1, .Flow, .DOx, Double.NaN, .DODef, .DOSat, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, .Velocity, .Depth, .Temp, .pH)
                             End With
                         Else
