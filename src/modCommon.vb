@@ -362,7 +362,7 @@ Module modCommon
                         msg = ""
                     ElseIf Not IsNumeric(NewText) Then
                         msg = "You must enter a numeric value"
-                    ElseIf Val(NewText) < 0 AndAlso Not IsCalibration AndAlso Not Caption Like "*Temp*" Then
+                    ElseIf Val(NewText) < 0 AndAlso Not IsCalibration AndAlso Not Caption Like "*Temp*" AndAlso Not Caption Like "*+/-*" Then
                         msg = "You must enter a non-negative number"
                     End If
                 ElseIf OldValue.Trim <> "" AndAlso NewText = "" Then
