@@ -404,6 +404,17 @@ Partial Friend Class clsProject
                     End With
                 Next
 
+                'A dam on this reach goes with it
+                For d As Integer = 1 To .NumDams
+                    If .Dam(d).ReachNum = r Then
+                        For cnt As Integer = d To .NumDams - 1
+                            .Dam(cnt) = .Dam(cnt + 1)
+                        Next
+                        .NumDams -= 1
+                        Exit For
+                    End If
+                Next
+
                 'Adjust the dam number pointers
                 For cnt As Integer = 1 To .NumDams
                     With .Dam(cnt)
@@ -472,16 +483,8 @@ Partial Friend Class clsProject
                 Exit Sub
             End If
 
-            'Delete the dam reach
+            'Delete the dam reach, and the dam with it
             If Not DeleteReach(.Dam(d).ReachNum) Then Exit Sub
-
-            'Shift the dams down
-            For cnt As Integer = d To .NumDams - 1
-                .Dam(cnt) = .Dam(cnt + 1)
-            Next
-
-            'Decrement the number of dams by one
-            .NumDams -= 1
 
             .Modified = True
         End With
