@@ -177,7 +177,8 @@ Partial Friend Class clsProject
 
             With ProjectData
 
-                If Not ReadHeader(ProjectData, FN, versions, False) Then
+                ' This model keeps its own name and date, not those of the model that wrote the file.
+                If Not ReadHeader(New structProject, FN, versions, False) Then
                     FileClose(FN)
                     Return False
                 End If
