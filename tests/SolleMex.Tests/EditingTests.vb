@@ -210,6 +210,84 @@ Public Class EditingTests
     End Sub
 
     <Fact>
+    Public Sub PropertyGridRowsGoToTheirOwnFieldsAndGeneralDataToTheTabs()
+        Using frm = OpenSample()
+            frm.txtDeltaX.Text = "0.3"          ' typed on the Settings tab, then the Network tab
+            frm.TabMain.SelectedIndex = 3
+            frm.fgReachProp(frm.fgReachProp.FindRow("Project Name", 0, 0, False, True, False), 1) = "Rho Prop"
+            frm.cboReachProp.SelectedIndex = frm.cboReachProp.FindStringExact("Reach 5. Lower Main Stem")
+            Assert.Equal("Rho Prop", frm.txtProjName.Text)
+            Assert.Equal("0.3", frm.txtDeltaX.Text)
+            ' The calibration group repeats the lateral inflow's captions.
+            Dim Cal As Integer = frm.fgReachProp.FindRow("Measured Calibration Data", 0, 0, False, True, False)
+            frm.fgReachProp(frm.fgReachProp.FindRow("CBODu, mg/L", Cal, 0, False, True, False), 1) = "4.5"
+            frm.TabMain.SelectedIndex = 0
+            With ThisProject.ProjectData.Reach(5)
+                Assert.Equal(2.0, .CBOD)
+                Assert.Equal(4.5, .Calibration.CBOD)
+                Assert.True(Double.IsNaN(.Calibration.NBOD))
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PlusMinusColumnsTakeNegativeNumbers()
+        Using frm = OpenSample()
+            frm.TabMain.SelectedIndex = 2
+            frm.cboStreamCat.SelectedIndex = 4  ' inflows
+            frm.fgStreams.StartEditing(1, 3, "-0.5")
+            Assert.True(frm.fgStreams.FinishEditing(False))
+            frm.TabMain.SelectedIndex = 3
+            Assert.Equal(-0.5, ThisProject.ProjectData.Reach(1).Flow.Flow)
+            frm.cboReachProp.SelectedIndex = frm.cboReachProp.FindStringExact("Reach 1. Upper Main Stem")
+            frm.fgReachProp.StartEditing(frm.fgReachProp.FindRow("Fixed Flow, cfs, +/-", 0, 0, False, True, False), 1, "-1")
+            Assert.True(frm.fgReachProp.FinishEditing(False))
+            ThisProject.ProjectData.Modified = False
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeletingTheDamReachDeletesTheDam()
+        Using frm = OpenSample()
+            frm.TabMain.SelectedIndex = 2
+            frm.TabBranch.SelectedIndex = 8
+            frm.fgReaches.Row = frm.fgReaches.FindRow("4", 1, 0, False, True, False)
+            Answer("Yes")
+            frm.btnDeleteReach.PerformClick()
+            Assert.Equal(0, ThisProject.ProjectData.NumDams)
+            Assert.Equal(1, frm.fgDams.Rows.Count)
+            ThisProject.ProjectData.Modified = False
+        End Using
+    End Sub
+
+    ' The end of the model typed in the calibration grid, and imported with natural DO standards,
+    ' is saved and read again; the import leaves the model's name.
+    <Fact>
+    Public Sub EndOfModelRowsAndImportedStandardsAreSaved()
+        Dim Ndo As String = IO.Path.GetTempFileName, Saved As String = IO.Path.GetTempFileName & ".sag"
+        Dim R As String = """Rch"",""Stream"",1,0,7"
+        IO.File.WriteAllLines(Ndo, {"""PROJ: "",""Some Other Study""", """DATE: "",""01-02-2020""", """4.00"",""""", """""",
+            "6,""""", "2,""""", """""", """Natural DO""", """Reach"",""TypeNm"",""TypeNo"",""RivMi"",""NatDO""",
+            """""", """Branch 1""", R, R, R, R, R, """EOB"",""End of Branch"",0,0,7.2", """""", """Branch 2""", R, """EOB"",""End of Branch"",0,0,7"})
+        Using frm = OpenSample()
+            ThisProject.ProjectData.DOStd.Type = enumDOStd.doNatural
+            frm.TabMain.SelectedIndex = 2
+            frm.TabBranch.SelectedIndex = 3
+            Answer(Ndo)
+            frm.btnImportStd.PerformClick()
+            Assert.Equal("Sample Creek", frm.txtProjName.Text)
+            frm.fgCalibration(6, 2) = 6.1       ' DO at the end of the model
+            FileName = Saved
+            frm.msFileSave.PerformClick()
+            frm.mnuFileMRU_Click(0, Saved)
+            Assert.Equal("Sample Creek", ThisProject.ProjectData.Name)
+            Assert.Equal("EOM", frm.fgCalibration(6, 0))
+            Assert.Equal(6.1, frm.fgCalibration(6, 2))
+            Assert.Equal(7.2, frm.fgStandards(6, 2))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ProfileFollowsBranchCategoryAndLegend()
         Using frm = OpenSample()
             frm.TabMain.SelectedIndex = 4
