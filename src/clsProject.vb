@@ -27,6 +27,7 @@ Partial Friend Class clsProject
 
     Public ProjectData As structProject
     Public LastProjectData As structProject
+    Friend RunProjectData As structProject 'what the last run computed, LastProjectData at the next run
     Friend NumPriorRuns As Integer
 
     Private xmin, ymin, xmax, ymax As Double

@@ -13,13 +13,14 @@ Partial Public Class frmMain
          If ThisProject Is Nothing Then Exit Sub
          SaveForm()
          With ThisProject
-            ' The results still held are those of the previous run, kept for the Partitions tab.
-            ' Before the first run there are none, so that run is compared with itself.
-            If .NumPriorRuns > 0 Then .LastProjectData = .ProjectData.Copy
+            ' Partitions compares the run with what the previous run computed, kept apart since the
+            ' grids recompute ProjectData from the inputs. The first run is compared with itself.
+            If .NumPriorRuns > 0 Then .LastProjectData = .RunProjectData.Copy
             ' CalcProcess has shown the structure errors itself; no results window is opened.
             If Not .CalcProcess(False) Then Exit Sub
             .CalcSag()
             .CalcDoStd()
+            .RunProjectData = .ProjectData.Copy
             If .NumPriorRuns = 0 Then .LastProjectData = .ProjectData.Copy
             .NumPriorRuns += 1
          End With

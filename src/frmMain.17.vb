@@ -82,6 +82,7 @@ Partial Public Class frmMain
             .ProjectData = ThisProject.ProjectData.Copy
             .ProjectData.Name = Name
             .LastProjectData = ThisProject.LastProjectData.Copy
+            .RunProjectData = ThisProject.RunProjectData
             .NumPriorRuns = ThisProject.NumPriorRuns
         End With
         Project = Project.Concat({Version}).ToArray

@@ -106,6 +106,31 @@ Public Class RunTests
         End Try
     End Sub
 
+    ' Issue 18.1: Previous Run holds what the first run computed, although the grids recompute
+    ' the flows from the new inputs before the second run.
+    <Fact>
+    Public Sub PreviousRunIsWhatTheFirstRunComputed()
+        Dim frm = OpenSample()
+        Try
+            Boxes(Sub() frm.msModelRun.PerformClick())
+            Reports.Single.Close()
+            ' The main stem's headwater flow 10 -> 20 cfs, typed on Branch/Reach > Headwaters.
+            frm.TabMain.SelectedIndex = 2
+            Assert.True(frm.fgHeadwaters.StartEditing(1, 3))
+            frm.fgHeadwaters.Editor.Text = "20"
+            Assert.True(frm.fgHeadwaters.FinishEditing(False))
+            Boxes(Sub() frm.msModelRun.PerformClick())
+            Dim rpt = Reports.Single
+            rpt.TabMain.SelectedTab = rpt.tpPartitions
+            rpt.cboCategoryPart.SelectedIndex = 0
+            Assert.Equal("Cumulative Flow (cfs)", rpt.cboCategoryPart.Text)
+            Assert.Equal("1~Upper Main Stem~Stream~5.50~20.00~10.00~10.00", RowText(rpt.fgPartition, 1))
+        Finally
+            ThisProject.ProjectData.Modified = False
+            CloseAll(frm)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub NaturalDOFileKeepsTheComputedDO()
         Dim frm = OpenSample()
