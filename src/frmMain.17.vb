@@ -52,8 +52,10 @@ Partial Public Class frmMain
             frm.Checks = Checks
             frm.btnUp.Visible = (Checks < 0)
             frm.btnDown.Visible = (Checks < 0)
+            ' Mono's CheckedListBox checks equal items together, so each name goes in with its index.
+            frm.clbVersions.DisplayMember = "Value"
             For i As Integer = 0 To NumProjects - 1
-                frm.clbVersions.Items.Add(Project(i).ProjectData.Name, Checked.Contains(i))
+                frm.clbVersions.Items.Add(New KeyValuePair(Of Integer, String)(i, Project(i).ProjectData.Name), Checked.Contains(i))
                 frm.Order.Add(i)
             Next
             If frm.ShowDialog(Me) <> DialogResult.OK Then Return Nothing

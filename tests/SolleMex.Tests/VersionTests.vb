@@ -101,6 +101,32 @@ Public Class VersionTests
         End Using
     End Sub
 
+    ' Issue 18.6: of two versions named B, Save to New Sag File writes the one checked.
+    <Fact>
+    Public Sub VersionsOfOneNameArePickedApart()
+        Dim NewFile As String = TempFile()
+        Using frm As New frmMain
+            OpenSample(frm)
+            frm.NewVersion("B")
+            frm.NewVersion("B")
+            frm.txtMinDO.Text = "6"
+            ' The B shown comes checked; Sample Creek is checked too.
+            Boxes(Sub() frm.msVersionSave.PerformClick(),
+                  Sub(f)
+                      If TypeOf f Is frmVersions Then
+                          CType(f, frmVersions).clbVersions.SetItemChecked(0, True)
+                          CType(f, frmVersions).btnOK.PerformClick()
+                      Else
+                          f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = NewFile
+                          f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                      End If
+                  End Sub)
+            frm.msFileSave.PerformClick()
+            frm.mnuFileMRU_Click(0, NewFile)
+            Assert.Equal({"Sample Creek|5", "B|6"}, Project.Select(Function(p) p.ProjectData.Name & "|" & p.ProjectData.DOStd.MinDO))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub AddFromOtherFileKeepsTheProjectsOtherFiles()
         Dim Other As String = TempFile()
