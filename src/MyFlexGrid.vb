@@ -41,7 +41,7 @@ Public Class MyFlexGrid
             .Add(New ToolStripSeparator)
             .Add(MenuItem("P&rint...", My.Resources.PrintHS, ContextMenuEventArgs.ContextMenuTypeEnum.Print))
             .Add(MenuItem("Send to &Excel", My.Resources.Excel, ContextMenuEventArgs.ContextMenuTypeEnum.Excel))
-            ' Graph is not offered: nothing in the program plots a grid selection.
+            .Add(MenuItem("&Graph", My.Resources.Graph.ToBitmap, ContextMenuEventArgs.ContextMenuTypeEnum.Graph))
         End With
         Me.ContextMenuStrip = mnuContext
     End Sub
@@ -329,7 +329,7 @@ Public Class MyFlexGrid
                 f.Print(If(Type = ContextMenuEventArgs.ContextMenuTypeEnum.Print, enumOutput.outputPrint, enumOutput.outputExcel))
 
             Case ContextMenuEventArgs.ContextMenuTypeEnum.Graph
-                ' Not offered in the menu: no caller plots a grid selection.
+                ' The form's BeforeContextMenu handler draws the grid.
         End Select
     End Sub
 

@@ -95,4 +95,31 @@ Partial Public Class frmMain
         frm.Dispose() : frm = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Graph on a grid's right-click menu: chtGrid covers the grid with a series for each shown
+    ''' column of numbers, against the number in the first column (or the row), until Return to
+    ''' Spreadsheet or until the grid's cells change.
+    ''' </summary>
+    Private Sub fg_Graph(ByVal sender As Object, ByVal e As ContextMenuEventArgs) Handles fgDams.BeforeContextMenu, fgIntakes.BeforeContextMenu, fgStreams.BeforeContextMenu, fgTribs.BeforeContextMenu, fgKinetics.BeforeContextMenu, fgScaleFactors.BeforeContextMenu, fgHeadwaters.BeforeContextMenu, fgDischarges.BeforeContextMenu, fgStandards.BeforeContextMenu, fgReaches.BeforeContextMenu, fgGeneral.BeforeContextMenu, fgCalibration.BeforeContextMenu, fgBounds.BeforeContextMenu, fgReachProp.BeforeContextMenu
+        If e.ContextMenuType <> ContextMenuEventArgs.ContextMenuTypeEnum.Graph Then Exit Sub
+        Dim fg As MyFlexGrid = sender
+        chtGrid.Series.Clear()
+        For c As Integer = 1 To fg.Cols.Count - 1
+            Dim Points As New List(Of clsChartData)
+            For r As Integer = fg.Rows.Fixed To fg.Rows.Count - 1
+                If IsNumeric(fg.Item(r, c)) Then Points.Add(New clsChartData(If(IsNumeric(fg.Item(r, 0)), fg.Item(r, 0), r), fg.Item(r, c), fg.Item(r, 0)))
+            Next
+            If Points.Count > 0 And fg.Cols(c).Visible Then chtGrid.Series.Add(New C1.Win.Chart.Series With {.Name = CStr(fg.Item(0, c)).Replace(vbCrLf, " "), .DataSource = Points, .BindingX = "X", .Binding = "Y"})
+        Next
+        chtGrid.Parent = fg
+        chtGrid.Dock = DockStyle.Fill
+        chtGrid.Visible = True
+        chtGrid.BringToFront()
+        SetupChartContextMenu(chtGrid, False, True)
+    End Sub
+
+    Private Sub mnuReturn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuReturn.Click, fgDams.CellChanged, fgIntakes.CellChanged, fgStreams.CellChanged, fgTribs.CellChanged, fgKinetics.CellChanged, fgScaleFactors.CellChanged, fgHeadwaters.CellChanged, fgDischarges.CellChanged, fgStandards.CellChanged, fgReaches.CellChanged, fgGeneral.CellChanged, fgCalibration.CellChanged, fgBounds.CellChanged, fgReachProp.CellChanged
+        chtGrid.Visible = False
+    End Sub
+
 End Class

@@ -31,7 +31,7 @@ Partial Public Class frmReport
     ''' </summary>
     Private Sub mnuShowGraph_Click(sender As Object, e As EventArgs) Handles mnuShowGraph.Click
         Try
-            Dim fg As MyFlexGrid = mnuPopup.SourceControl
+            Dim fg As MyFlexGrid = If(TypeOf sender Is MyFlexGrid, sender, mnuPopup.SourceControl)
             Dim XCol As Integer = -1
             For c As Integer = fg.Cols.Count - 1 To 0 Step -1
                 If CStr(fg.Item(0, c)) Like "*River*Mile*" Then XCol = c
@@ -47,6 +47,7 @@ Partial Public Class frmReport
                 .ChartType = C1.Chart.ChartType.LineSymbols
             End With
             SetupChart(ThisChart, TabMain.SelectedTab.Text, "River Mile", "")
+            SetupChartContextMenu(ThisChart, False, False)
             ThisChart.AxisX.Reversed = True
             For c As Integer = XCol + 1 To fg.Cols.Count - 1
                 Dim Points As New List(Of clsChartData)
@@ -62,6 +63,11 @@ Partial Public Class frmReport
         Catch ex As Exception
             ErrorMsg("", ex)
         End Try
+    End Sub
+
+    ' Graph on a table's own right-click menu.
+    Private Sub fg_BeforeContextMenu(sender As Object, e As ContextMenuEventArgs) Handles fgSummary.BeforeContextMenu, fgDetails.BeforeContextMenu, fgPartition.BeforeContextMenu, fgCalibration.BeforeContextMenu
+        If e.ContextMenuType = ContextMenuEventArgs.ContextMenuTypeEnum.Graph Then mnuShowGraph_Click(sender, EventArgs.Empty)
     End Sub
 #End Region
 

@@ -216,4 +216,17 @@ Public Class OutputTests
         End Using
     End Sub
 
+    ' Issue 18.5: Graph on a results table's menu draws it over the table; Return shows the table.
+    <Fact>
+    Public Sub TableGraphAndReturn()
+        Dim Table = Results().fgSummary
+        Table.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).First(Function(m) m.Text = "&Graph").PerformClick()
+        Dim Chart = Table.Parent.Controls.OfType(Of C1.Win.Chart.FlexChart).Single
+        Assert.Equal({"Minimum DO (mg/L)"}, Chart.Series.Cast(Of C1.Win.Chart.Series).Select(Function(x) x.Name))
+        Assert.Same(Chart, Table.Parent.Controls(0))
+        Chart.ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(m) m.Text = "&Return to Spreadsheet").PerformClick()
+        Assert.Empty(Table.Parent.Controls.OfType(Of C1.Win.Chart.FlexChart))
+        Assert.True(Table.Visible)
+    End Sub
+
 End Class
