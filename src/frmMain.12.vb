@@ -10,10 +10,13 @@ Partial Public Class frmMain
     ' file holding a single version and no other files is a plain model file.
     Private Const ProjectFilter As String = "SolleMex project files (*.sag)|*.sag|All files (*.*)|*.*"
     Private Const OtherFilesLabel As String = "OTHER FILES: "
+    ' The file name of a new project until it is saved; SaveForm copies the controls only while
+    ' FileName is not empty.
+    Private Const NewProjectFile As String = "New Model.sag"
 
     ''' <summary>
     ''' Starts a new project holding one model version of one branch and one reach, and shows it
-    ''' for editing. The project has no file name until it is saved.
+    ''' for editing. FileName is NewProjectFile until the project is saved.
     ''' </summary>
     Private Sub NewFile()
         If Not SaveIfModified() Then Exit Sub
@@ -22,7 +25,7 @@ Partial Public Class frmMain
         ThisProject = New clsProject
         Project = {ThisProject}
         NumProjects = 1
-        FileName = ""
+        FileName = NewProjectFile
 
         cboVersion.Items.Clear()
         cboVersion.Items.Add(ThisProject.ProjectData.Name)
@@ -153,11 +156,10 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' Saves the project to its file in the 4.00 layout; a project without a file name is saved
-    ''' through Save As.
+    ''' Saves the project to its file in the 4.00 layout; a new project is saved through Save As.
     ''' </summary>
     Private Sub SaveFile()
-        If FileName = "" Then
+        If FileName = NewProjectFile Then
             SaveFileAs()
         Else
             SaveForm()
@@ -176,11 +178,11 @@ Partial Public Class frmMain
             .DefaultExt = "sag"
             .FileName = FileName
             If .ShowDialog(Me) <> DialogResult.OK Then Exit Sub
-            ' SaveForm copies the controls only once the project has a file name, so a new project
-            ' keeps its edits.
-            FileName = .FileName
             SaveForm()
-            WriteProject(.FilterIndex = 2)
+            ' A failed write leaves the project with its own file name.
+            Dim ProjectFile As String = FileName
+            FileName = .FileName
+            If Not WriteProject(.FilterIndex = 2) Then FileName = ProjectFile
         End With
     End Sub
 

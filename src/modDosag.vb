@@ -22,7 +22,8 @@ Module modDosag
     Friend OtherProjectFiles() As String = {""}
 
     ''' <summary>
-    ''' Path of the open project file; "" while no file is open.
+    ''' Path of the open project file; "" while no project is open, and frmMain's NewProjectFile for
+    ''' a new project until it is saved.
     ''' </summary>
     Friend FileName As String = ""
 

@@ -79,6 +79,21 @@ Public Class ProjectFileTests
     End Sub
 
     <Fact>
+    Public Sub NewModelRunsWithItsEditsBeforeItsFirstSave()
+        Using frm As New frmMain, Closer As New MessageBoxCloser
+            frm.Show()
+            frm.msModelBuild.PerformClick()
+            frm.txtProjName.Text = "Zeta Unsaved"
+            frm.msModelRun.PerformClick()
+            Dim Results As frmReport = Application.OpenForms.OfType(Of frmReport).Single
+            Assert.Equal("Dosag Results - [Zeta Unsaved]", Results.Text)
+            Results.Close()
+            Assert.Empty(Closer.Captions)
+            ThisProject.ProjectData.Modified = False
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub JoinModelsAppendsTheBranchesAndReaches()
         Using frm As New frmMain, Closer As New MessageBoxCloser
             frm.Show()
@@ -108,12 +123,12 @@ Public Class ProjectFileTests
         Using frm As New frmMain, Closer As New MessageBoxCloser
             frm.Show()
             frm.msModelBuild.PerformClick()
-            Dim Shown As clsProject = ThisProject
+            Dim Shown As clsProject = ThisProject, ShownFile As String = FileName
             frm.mnuFileMRU_Click(1, Name)
             Assert.NotEmpty(Closer.Captions)
             Assert.Same(Shown, ThisProject)
             Assert.Equal(1, NumProjects)
-            Assert.Equal("", FileName)
+            Assert.Equal(ShownFile, FileName)
         End Using
     End Sub
 
