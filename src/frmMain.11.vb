@@ -373,6 +373,7 @@ Partial Public Class frmMain
             ' When updates were installed, the main form is closed.
             If Updates.UpdatesInstalled(UpdateLocation, False, ShutdownCommandline) Then
                 Close()
+                Exit Sub
             End If
         End If
 

@@ -411,6 +411,8 @@ Partial Public Class frmMain
     Private Sub frmMain_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         mru.SaveToRegistry()
         SaveWindowPos("DOSAG", Me)
+        ' Set only when an update check downloaded an installer: it runs once the program has closed.
+        If ShutdownCommandline <> "" Then Shell(ShutdownCommandline, AppWinStyle.NormalFocus)
     End Sub
 
 #End Region

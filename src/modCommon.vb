@@ -165,11 +165,16 @@ Module modCommon
 
     ''' <summary>
     ''' Opens FileName with the program the system associates with it. Throws when the file is
-    ''' missing or cannot be opened.
+    ''' missing or cannot be opened. Outside Windows, where Mono starts only executable files with
+    ''' the shell, xdg-open is handed the file and Arguments are not used.
     ''' </summary>
     Friend Sub StartProcess(ByVal FileName As String, ByVal Arguments As String)
         If Not IO.File.Exists(FileName) Then Throw New IO.FileNotFoundException("The file " & FileName & " could not be found.", FileName)
-        Process.Start(New ProcessStartInfo(FileName, Arguments) With {.UseShellExecute = True})
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+            Process.Start(New ProcessStartInfo(FileName, Arguments) With {.UseShellExecute = True})
+        Else
+            Process.Start(New ProcessStartInfo("xdg-open", """" & FileName & """") With {.UseShellExecute = False})
+        End If
     End Sub
 
 #End Region

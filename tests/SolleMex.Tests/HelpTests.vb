@@ -94,6 +94,73 @@ Public Class HelpTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub HelpDocumentIsHandedToXdgOpen()
+        ' A stand-in xdg-open, first on the PATH, notes the file it is handed.
+        Dim Opened As String = IO.Path.Combine(Folder, "opened.txt"), SavedPath As String = Environment.GetEnvironmentVariable("PATH")
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > " & Opened & vbLf)
+        Process.Start("chmod", "+x " & IO.Path.Combine(Folder, "xdg-open")).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", Folder & ":" & SavedPath)
+        ' The documents lie beside the tests, not beside the test runner.
+        Dim SavedFile As String = IntroductionFile
+        IntroductionFile = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Introduction to SolleMex.pdf")
+        Try
+            Using frm As New frmMain
+                frm.Show()
+                Assert.Empty(Boxes(Sub() frm.msHelpIntroduction.PerformClick()))
+            End Using
+            For i As Integer = 1 To 50
+                If IO.File.Exists(Opened) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.Equal(IntroductionFile & vbLf, IO.File.ReadAllText(Opened))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", SavedPath)
+            IntroductionFile = SavedFile
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DownloadedInstallerRunsWhenTheProgramCloses()
+        ' The installer served is a .NET program that leaves a file behind: Mono starts it though
+        ' the downloaded file has no run bit.
+        Dim Installed As String = IO.Path.Combine(Folder, "installed.txt")
+        Serve("99.0.0.0")
+        Dim Setup = AppDomain.CurrentDomain.DefineDynamicAssembly(New Reflection.AssemblyName("Setup"), Reflection.Emit.AssemblyBuilderAccess.Save, Folder)
+        Dim Main = Setup.DefineDynamicModule("Setup", "SolleMexSetupTest.exe").DefineType("Setup").DefineMethod("Main", Reflection.MethodAttributes.Public Or Reflection.MethodAttributes.Static)
+        With Main.GetILGenerator
+            .Emit(Reflection.Emit.OpCodes.Ldstr, Installed)
+            .Emit(Reflection.Emit.OpCodes.Ldstr, "installed")
+            .Emit(Reflection.Emit.OpCodes.Call, GetType(IO.File).GetMethod("WriteAllText", {GetType(String), GetType(String)}))
+            .Emit(Reflection.Emit.OpCodes.Ret)
+        End With
+        CType(Main.DeclaringType, Reflection.Emit.TypeBuilder).CreateType()
+        Setup.SetEntryPoint(Main)
+        Setup.Save("SolleMexSetupTest.exe")
+        Dim Saved As String = GetSetting("DOSAG", "Updates", "Location")
+        SaveSetting("DOSAG", "Updates", "Location", Location)
+        ' No project open, as at the start.
+        FileName = ""
+        ThisProject.ProjectData.Modified = False
+        Try
+            Using frm As New frmMain
+                frm.Show()
+                Application.DoEvents()
+                ' Yes to the download; the program closes.
+                Assert.Equal({"Check for Updates"}, Boxes(Sub() frm.mnuHelpUpdates.PerformClick(), Sub(f) f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick()))
+                Assert.False(frm.Visible)
+            End Using
+            For i As Integer = 1 To 100
+                If IO.File.Exists(Installed) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.True(IO.File.Exists(Installed))
+        Finally
+            Restore("Updates", "Location", Saved)
+            IO.File.Delete(IO.Path.Combine(IO.Path.GetTempPath, "SolleMexSetupTest.exe"))
+        End Try
+    End Sub
+
     ' Puts a setting back as it was; "" was no setting.
     Private Sub Restore(ByVal Section As String, ByVal Key As String, ByVal Value As String)
         If Value <> "" Then
