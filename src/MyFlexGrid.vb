@@ -19,6 +19,8 @@ Public Class MyFlexGrid
     Private ReadOnly ReadOnlyRows As New HashSet(Of Row)
     ' The property row each caption was last read from (GetPropRow).
     Private ReadOnly PropRowsRead As New Dictionary(Of String, Integer)
+    ' The text each property row was filled with (AddPropRow).
+    Private ReadOnly PropRowsFilled As New Dictionary(Of Row, String)
 
     Public Sub New()
         Dim mnuContext As New ContextMenuStrip
@@ -135,6 +137,7 @@ Public Class MyFlexGrid
             Cols.Count = 2
             ReadOnlyRows.Clear()
             PropRowsRead.Clear()
+            PropRowsFilled.Clear()
         End If
         Dim r As Row = Rows.Add()
         Item(r.Index, 0) = Caption
@@ -144,6 +147,7 @@ Public Class MyFlexGrid
             ReadOnlyRows.Add(r)
         Else
             Item(r.Index, 1) = Value
+            PropRowsFilled(r) = Value
             If IsReadOnly Then ReadOnlyRows.Add(r)
         End If
     End Sub
@@ -152,7 +156,8 @@ Public Class MyFlexGrid
     ''' Reads back the value of the property row captioned Caption (below the heading Heading when
     ''' one is given): the index in List, the text when IsText, else True/False for Yes/No or the
     ''' number. A caption that appears again is read from its next row after the one read last
-    ''' (after its last row, from its first again). Value is left alone when there is no such row.
+    ''' (after its last row, from its first again). Value is left alone when there is no such row,
+    ''' and when that next row still shows the text it was filled with.
     ''' </summary>
     Public Sub GetPropRow(ByVal Caption As String, ByRef Value As Object, ByVal List() As String, ByVal IsText As Boolean, ByVal Heading As String)
         Dim r As Integer = Rows.Fixed
@@ -164,6 +169,8 @@ Public Class MyFlexGrid
         If r < 0 Then Exit Sub
         PropRowsRead(Caption) = r
         Dim Text As String = If(Item(r, 1) Is Nothing, "", Item(r, 1).ToString)
+        Dim Filled As String = Nothing
+        If Last > 0 AndAlso PropRowsFilled.TryGetValue(Rows(r), Filled) AndAlso Text = Filled Then Exit Sub
         If List IsNot Nothing Then
             Value = Array.IndexOf(List, Text)
         ElseIf IsText Then

@@ -96,6 +96,8 @@ Partial Public Class frmMain
                 End With
                 ' The Description and Settings tabs show this data too; SaveForm copies them back.
                 LoadGeneralInfo()
+                ' The version box shows the name too.
+                cboVersion.Items(cboVersion.SelectedIndex) = ThisProject.ProjectData.Name
             ElseIf cboReachProp.Items(LastSelectedIndex) Like "Branch*" Then
                 Dim B As Integer
                 ' "Branch" is 6 characters, so "Branch 3" leaves " 3" and Val gives 3. Val skips

@@ -217,13 +217,17 @@ Public Class EditingTests
             frm.fgReachProp(frm.fgReachProp.FindRow("Project Name", 0, 0, False, True, False), 1) = "Rho Prop"
             frm.cboReachProp.SelectedIndex = frm.cboReachProp.FindStringExact("Reach 5. Lower Main Stem")
             Assert.Equal("Rho Prop", frm.txtProjName.Text)
+            Assert.Equal("Rho Prop", frm.cboVersion.Text)
             Assert.Equal("0.3", frm.txtDeltaX.Text)
+            ' The area's first row, under Stream Geometry; its second, under Lateral Inflow, is left.
+            frm.fgReachProp(frm.fgReachProp.FindRow("Lateral Drainage Area, sq mi", 0, 0, False, True, False), 1) = "6.5"
             ' The calibration group repeats the lateral inflow's captions.
             Dim Cal As Integer = frm.fgReachProp.FindRow("Measured Calibration Data", 0, 0, False, True, False)
             frm.fgReachProp(frm.fgReachProp.FindRow("CBODu, mg/L", Cal, 0, False, True, False), 1) = "4.5"
             frm.TabMain.SelectedIndex = 0
             With ThisProject.ProjectData.Reach(5)
                 Assert.Equal(2.0, .CBOD)
+                Assert.Equal(6.5, .Area)
                 Assert.Equal(4.5, .Calibration.CBOD)
                 Assert.True(Double.IsNaN(.Calibration.NBOD))
             End With
