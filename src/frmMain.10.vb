@@ -221,6 +221,7 @@ Partial Public Class frmMain
                ' AutoUpdates is stored as the text CStr gives for a Boolean.
                SaveSetting("DOSAG", "Updates", "AutoUpdates", CStr(AutoUpdates))
             End If
+            frmConfig.Dispose()
             frmConfig = Nothing
          ElseIf itemText Like "*Updates*" Then
             ' The main form closes only when the update check returns True.

@@ -465,8 +465,11 @@ Partial Public Class frmMain
                     ' above Pt.Y. It is measured with this font, so it fits the drawn label only
                     ' if the same font is used for drawing.
                     Dim o As Font = New Font("Arial", 10, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point)  ' Create font.
-                    nWidth = picNetwork.CreateGraphics.MeasureString(.Name, o).Width    ' Width of string
-                    nHeight = picNetwork.CreateGraphics.MeasureString(.Name, o).Height  ' Height of string
+                    Dim g As Graphics = picNetwork.CreateGraphics
+                    nWidth = g.MeasureString(.Name, o).Width    ' Width of string
+                    nHeight = g.MeasureString(.Name, o).Height  ' Height of string
+                    g.Dispose()
+                    o.Dispose()
 
                     If .Pt.X - (nWidth / 2) < e.X AndAlso e.X < .Pt.X + (nWidth / 2) AndAlso .Pt.Y - nHeight < e.Y AndAlso e.Y < .Pt.Y Then
                         s = "Branch " & i & ". " & .Name
@@ -504,8 +507,11 @@ Partial Public Class frmMain
                         Dim nWidth As Integer, nHeight As Integer
 
                         Dim o As Font = New Font("Arial", 10, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point)  ' Create font.
-                        nWidth = picNetwork.CreateGraphics.MeasureString(.Name, o).Width    ' Width of string
-                        nHeight = picNetwork.CreateGraphics.MeasureString(.Name, o).Height  ' Height of string
+                        Dim g As Graphics = picNetwork.CreateGraphics
+                        nWidth = g.MeasureString(.Name, o).Width    ' Width of string
+                        nHeight = g.MeasureString(.Name, o).Height  ' Height of string
+                        g.Dispose()
+                        o.Dispose()
 
                         If .Pt.X - (nWidth / 2) < e.X AndAlso e.X < .Pt.X + (nWidth / 2) AndAlso .Pt.Y - nHeight < e.Y AndAlso e.Y < .Pt.Y Then
                             For j As Integer = 0 To cboReachProp.Items.Count - 1    '-- go to this reach's statistics

@@ -67,11 +67,13 @@ Partial Public Class frmMain
                 'Size the columns
                 With fg
                     .Cols.Fixed = 1
+                    Dim gr As Graphics = CreateGraphics()
                     For I = 0 To 7
                         ' Widths come from sample strings measured in the grid font, plus 10
                         ' percent.
-                        .Cols(I).WidthDisplay = CreateGraphics.MeasureString(CStr(Choose(I + 1, "BranchXX", "12345678901234567890123456789012345", "12345678901234567890123456789012345", "Main Stem", "Computed?", "Tsivoglou/Wallace", "Dobbins-O'Connor", "Georgia Soil Equation")), .Styles.Normal.Font).Width * 1.1
+                        .Cols(I).WidthDisplay = gr.MeasureString(CStr(Choose(I + 1, "BranchXX", "12345678901234567890123456789012345", "12345678901234567890123456789012345", "Main Stem", "Computed?", "Tsivoglou/Wallace", "Dobbins-O'Connor", "Georgia Soil Equation")), .Styles.Normal.Font).Width * 1.1
                     Next
+                    gr.Dispose()
                 End With
 
                 For Branch = 1 To .NumBranches
