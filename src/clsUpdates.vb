@@ -59,10 +59,10 @@ Public Class clsUpdates
         End Using
     End Sub
 
-    ' The location as a URL ending in "/"; "www.site/Download" gives "http://www.site/Download/".
+    ' The location as a URL ending in "/"; "www.site/Download" gives "https://www.site/Download/".
     Private Function LocationUrl(ByVal Location As String) As String
         LocationUrl = IIf(Location = "", UpdateUrl, Location)
-        If Not LocationUrl.Contains("://") Then LocationUrl = "http://" & LocationUrl
+        If Not LocationUrl.Contains("://") Then LocationUrl = "https://" & LocationUrl
         If Not LocationUrl.EndsWith("/") Then LocationUrl &= "/"
     End Function
 

@@ -366,7 +366,7 @@ Partial Public Class frmMain
     Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
         Application.DoEvents()
-        UpdateLocation = GetSetting("DOSAG", "Updates", "Location", "http://www.updates.example/Download/")
+        UpdateLocation = GetSetting("DOSAG", "Updates", "Location", "https://www.updates.example/Download/")
         ' Automatic update checks stay off unless the setting is stored as true.
         AutoUpdates = GetSetting("DOSAG", "Updates", "AutoUpdates", False)
         If AutoUpdates Then

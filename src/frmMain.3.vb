@@ -37,10 +37,9 @@ Partial Public Class frmMain
 			.Filter = "All files (*.*)|*.*"
 			.CheckFileExists = True
 			.Multiselect = True
-			.ShowDialog(Me)
-			' FileNames is empty after a cancel, so nothing is added and the project is not marked
-			' as changed.
-			If .FileNames.Length Then
+			' The dialog keeps its last selection after a cancel, so nothing is added and the project
+			' is not marked as changed unless it returns OK.
+			If .ShowDialog(Me) = DialogResult.OK AndAlso .FileNames.Length Then
 				For i = 0 To UBound(.FileNames)
 					If Dir(.FileNames(i)) <> "" Then _
 						AddOtherFile(.FileNames(i))
@@ -63,7 +62,7 @@ Partial Public Class frmMain
 			ilLargeIcons.Images.Add(imgTemp)
 			DisposeIcon(icoTemp)
 			icoTemp = GetIcon(strFile, True)
-			If icoTemp Is Nothing Then Exit Sub
+			If icoTemp Is Nothing Then ilLargeIcons.Images.RemoveAt(idxFileIcon) : Exit Sub
 			imgTemp = Bitmap.FromHicon(icoTemp.Handle)
 			ilSmallIcons.Images.Add(imgTemp)
 			DisposeIcon(icoTemp)
@@ -86,6 +85,8 @@ Partial Public Class frmMain
 				.ImageIndex = idxFileIcon
 			End With
 		Catch ex As Exception
+			' An image added for a file that got no item is dropped, so the images stay aligned.
+			If ilLargeIcons.Images.Count > lvFileList.Items.Count Then ilLargeIcons.Images.RemoveAt(idxFileIcon)
 			ErrorMsg("", ex)
 		End Try
 	End Sub
@@ -138,6 +139,7 @@ Partial Public Class frmMain
 			lvFileList.Enabled = True
 
 		Catch ex As Exception
+			lvFileList.Enabled = True
 			ErrorMsg("", ex)
 		End Try
 	End Sub

@@ -45,6 +45,26 @@ Public Class HelpTests
         Dim Installer As String = Commandline.Trim(""""c)
         Assert.Equal(20000, New IO.FileInfo(Installer).Length)
         IO.File.Delete(Installer)
+        ' A location typed without a scheme, and the built-in one, are asked over HTTPS: the
+        ' stand-in's plain HTTP gives them no update.
+        Dim Texts As New List(Of String)
+        Dim Note As Action(Of Form) = Sub(f)
+                                          Texts.Add(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                                          f.Close()
+                                      End Sub
+        Boxes(Sub() Updates.UpdatesInstalled(Location.Substring("http://".Length), True, Commandline), Note)
+        Dim Saved As String = GetSetting("DOSAG", "Updates", "Location")
+        Restore("Updates", "Location", "")
+        Try
+            Using frm As New frmMain
+                frm.Show()
+                Application.DoEvents()
+                Boxes(Sub() frm.mnuHelpUpdates.PerformClick(), Note)
+            End Using
+        Finally
+            Restore("Updates", "Location", Saved)
+        End Try
+        Assert.Equal({Location.Replace("http:", "https:"), "https://www.updates.example/Download/"}, Texts.Select(Function(t) t.Split(vbCr)(0).Replace("Unable to check for updates at ", "")))
     End Sub
 
     ''' <summary>
@@ -114,6 +134,18 @@ Public Class HelpTests
                 Threading.Thread.Sleep(100)
             Next
             Assert.Equal(IntroductionFile & vbLf, IO.File.ReadAllText(Opened))
+            ' An other file of the project that nothing here can open: both messages, and the
+            ' list can be used again.
+            IO.File.Delete(IO.Path.Combine(Folder, "xdg-open"))
+            Environment.SetEnvironmentVariable("PATH", Folder)
+            Using frm = OpenSample()
+                frm.TabMain.SelectedIndex = 5
+                frm.lvFileList.Items.Add("Notes").Tag = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Introduction to SolleMex.pdf")
+                frm.lvFileList.Items(0).Selected = True
+                Assert.Equal({"Warning", "SolleMex Error"}, Boxes(Sub() frm.GetType.GetMethod("OpenOtherFiles", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, Nothing)))
+                Assert.True(frm.lvFileList.Enabled)
+                ThisProject.ProjectData.Modified = False
+            End Using
         Finally
             Environment.SetEnvironmentVariable("PATH", SavedPath)
             IntroductionFile = SavedFile

@@ -60,6 +60,18 @@ Public Class ProjectFileTests
             NumProjects = 2
             Dim OtherFile As String = TempFile("Notes")
             frm.lvFileList.Items.Add("Notes").Tag = OtherFile
+            ' Other Files > Add: a file chosen, then the dialog opened again and cancelled. The
+            ' file lies in a folder of its own: the dialog can hang on closing while it still draws
+            ' pictures of the folder's image files.
+            Dim Added As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)).FullName, "More notes.txt")
+            File.WriteAllText(Added, "More notes")
+            Dim Add As Action = Sub() frm.GetType.GetMethod("AddOtherFiles", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, Nothing)
+            frm.OpenFileDialog.FileName = Added
+            Boxes(Add, Sub(f) f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick())
+            ThisProject.ProjectData.Modified = False
+            Boxes(Add)
+            Assert.Equal({OtherFile, Added}, frm.lvFileList.Items.Cast(Of ListViewItem).Select(Function(i) CStr(i.Tag)))
+            Assert.False(ThisProject.ProjectData.Modified)
             ' As Save As does once the name is chosen.
             FileName = Name
             frm.msFileSave.PerformClick()
@@ -73,7 +85,7 @@ Public Class ProjectFileTests
             Assert.Equal(12.5, ThisProject.ProjectData.DSRMile)
             Assert.Equal("Second Version", Project(1).ProjectData.Name)
             Assert.Equal(3.25, Project(1).ProjectData.Reach(1).Length)
-            Assert.Equal(OtherFile, frm.lvFileList.Items(0).Tag)
+            Assert.Equal({OtherFile, Added}, frm.lvFileList.Items.Cast(Of ListViewItem).Select(Function(i) CStr(i.Tag)))
             Assert.Empty(Closer.Captions)
         End Using
     End Sub
