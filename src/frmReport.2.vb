@@ -240,8 +240,8 @@ Partial Public Class frmReport
         SaveWindowPos("DOSAG", Me)
 
         With GraphOptions
-            ' Values are written with CStr so the load code can read them back with GetSetting and
-            ' Val.
+            ' Values are written with CStr so the load code can read them back with GetSetting; the
+            ' axis limits are written with Str, whose "." Val reads back in any locale.
             SaveSetting("DOSAG", "GraphOptions", "Display_computed", CStr(.Display_computed))
             SaveSetting("DOSAG", "GraphOptions", "Display_calibration", CStr(.Display_calibration))
             SaveSetting("DOSAG", "GraphOptions", "Display_DO_standards", CStr(.Display_DO_standards))
@@ -262,11 +262,11 @@ Partial Public Class frmReport
             SaveSetting("DOSAG", "GraphOptions", "Computed_symbols", CStr(.Computed_symbols))
             SaveSetting("DOSAG", "GraphOptions", "Monochrome_plots", CStr(.Monochrome_plots))
             SaveSetting("DOSAG", "GraphOptions", "AutoX", CStr(.AutoX))
-            SaveSetting("DOSAG", "GraphOptions", "MinX", CStr(.MinX))
-            SaveSetting("DOSAG", "GraphOptions", "MaxX", CStr(.MaxX))
+            SaveSetting("DOSAG", "GraphOptions", "MinX", Str(.MinX))
+            SaveSetting("DOSAG", "GraphOptions", "MaxX", Str(.MaxX))
             SaveSetting("DOSAG", "GraphOptions", "AutoY", CStr(.AutoY))
-            SaveSetting("DOSAG", "GraphOptions", "MinY", CStr(.MinY))
-            SaveSetting("DOSAG", "GraphOptions", "MaxY", CStr(.MaxY))
+            SaveSetting("DOSAG", "GraphOptions", "MinY", Str(.MinY))
+            SaveSetting("DOSAG", "GraphOptions", "MaxY", Str(.MaxY))
             SaveSetting("DOSAG", "GraphOptions", "Footnote", .Footnote)
         End With
     End Sub

@@ -17,7 +17,7 @@ Partial Public Class frmReport
         ' 1, or tab 5 with its sub-tab 1.
         dlg.IsGrid = Not (TabMain.SelectedIndex = 3 Or (TabMain.SelectedIndex = 4 And TabPart.SelectedIndex = 1) Or (TabMain.SelectedIndex = 5 And TabCal.SelectedIndex = 1))
         dlg.TabName = TabMain.SelectedTab.Text
-        If dlg.ShowDialog(Me) = DialogResult.Cancel Then Exit Sub
+        If dlg.ShowDialog(Me) = DialogResult.Cancel Then dlg.Dispose() : Exit Sub
 
         OutputDoc = New frmPrint
         OutputDoc.Initialize(True)
@@ -283,6 +283,7 @@ Partial Public Class frmReport
             Me.DrawGraph(enumChart.chtCalibration)
             Me.DrawGraph(enumChart.chtPartition)
         End If
+        dlg.Dispose()
 
     End Sub
     Private Sub TabMain_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabMain.SelectedIndexChanged

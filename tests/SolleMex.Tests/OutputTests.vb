@@ -249,6 +249,20 @@ Public Class OutputTests
         End Using
     End Sub
 
+    ' Issue 28.21: all tabs without graphs page through the calibration categories and put that
+    ' combo, not the table's, back on its first item.
+    <Fact>
+    Public Sub AllTablesPutTheCalibrationCategoryBack()
+        Dim Report = Results()
+        Answer(Of frmPrintOptions)(Sub(f)
+                                       f.optAllTabs.Checked = True
+                                       f.btnOK.PerformClick()
+                                   End Sub)
+        AnswerSave("tables.txt")
+        Report.msFileSendToTextFile.PerformClick()
+        Assert.Equal(0, Report.cboCategoryCal.SelectedIndex)
+    End Sub
+
     ' Issue 18.5: Graph on a results table's menu draws it over the table; Return shows the table.
     <Fact>
     Public Sub TableGraphAndReturn()

@@ -165,6 +165,28 @@ Public Class RunTests
         End Try
     End Sub
 
+    ' Issue 28.20: the main stem ends in a warm tributary, whose lower DO saturation leaves the
+    ' model's outlet DO below every reach's minimum; the summary shows that DO at the End of Model.
+    <Fact>
+    Public Sub SummaryShowsALowerOutletAsEndOfModel()
+        Dim frm = OpenSample()
+        Try
+            Edit(frm, Sub()
+                          With ThisProject.ProjectData.Reach(5)
+                              .Type = clsProject.enumReachType.rtTributary
+                              .Temp = 35
+                          End With
+                      End Sub)
+            Assert.Empty(Boxes(Sub() frm.msModelRun.PerformClick()))
+            With ThisProject.ProjectData
+                Assert.True(.Branch(1).DOx.CalcDO < .Reach(1).DoMin)
+                Assert.Equal(String.Format("EOM~End of Model~9999~0.00~{0:0.00}", .Branch(1).DOx.CalcDO), RowText(Reports.Single.fgSummary, 1))
+            End With
+        Finally
+            CloseAll(frm)
+        End Try
+    End Sub
+
     ' Slips 27, 28 and 31: axis titles, substance at every reach, DO standard on minimum DO.
     <Fact>
     Public Sub GraphsFollowTheirCategory()
@@ -184,8 +206,26 @@ Public Class RunTests
             rpt.chkStdData.Checked = True
             rpt.cboCategoryGraph.SelectedIndex = 2
             Assert.NotNull(SeriesNamed(rpt.chtData, "Main Stem - DO Std"))
+
+            ' Issue 28.14: tributary labels ticked alone in Graph Options put Mill Creek's green
+            ' label at the bottom of the graph.
+            rpt.TabMain.SelectedIndex = 3
+            Boxes(Sub() rpt.btnOptions.PerformClick(),
+                  Sub(f)
+                      With CType(f, frmGraphOptions)
+                          .lstDisplay.SetItemChecked(12, True)
+                          .btnOK.PerformClick()
+                      End With
+                  End Sub)
+            With rpt.chtData
+                Using bmp As New Bitmap(.Width, .Height)
+                    .DrawToBitmap(bmp, New Rectangle(0, 0, .Width, .Height))
+                    Assert.Contains(Enumerable.Range(0, bmp.Width * bmp.Height), Function(i) bmp.GetPixel(i Mod bmp.Width, i \ bmp.Width).ToArgb = Color.Green.ToArgb)
+                End Using
+            End With
         Finally
             CloseAll(frm)
+            SaveSetting("DOSAG", "GraphOptions", "Label_tributaries", "False")
         End Try
     End Sub
 
