@@ -11,6 +11,7 @@ Partial Friend Class clsProject
     '**********************************************************************
     Friend Sub BuildReport(arReportNum() As enumReports, fgDest As MyFlexGrid, Output As enumOutput, Optional ThisBranch As Integer = 0, Optional SourceForm As System.Windows.Forms.Form = Nothing)
 
+        Dim Print As frmPrint
         Try
 
             'Initialize print page and print settings:
@@ -19,7 +20,6 @@ Partial Friend Class clsProject
             ' absent.
             Dim PrintFooter As Boolean = CBool(GetSetting("DOSAG", "Reports", "Print Footer", CStr(True)))
 
-            Dim Print As frmPrint
             ' For screen-only output no print form is created.
             If Output = enumOutput.outputNone Then
                 'NOP
@@ -764,11 +764,10 @@ Partial Friend Class clsProject
 
                             'Check if Off column was shown in the report:
                             Dim HasOff As Boolean = False
-                            ' HasOff is set when any cell in column 1 onward of the whole print
-                            ' grid is exactly "Off" (case-sensitive, full match). The search
-                            ' covers everything added so far, including earlier reports in the
-                            ' same job. Column 0 is not searched.
-                            With Print.fgPrint
+                            ' HasOff is set when any cell in column 1 onward of this report's
+                            ' table is exactly "Off" (case-sensitive, full match). Earlier
+                            ' reports in the same job are not searched. Column 0 is not searched.
+                            With fgDest
                                 For J As Integer = 1 To .Cols.Count - 1
                                     If .FindRow("Off", 0, J, True, True, False) <> -1 Then _
                                     HasOff = True
@@ -833,7 +832,7 @@ Partial Friend Class clsProject
                                     ' line.
                                     Call Print.AddGridContents("", "Notes:|~All results represent 'Head of Reach' values.|" & IIf(HasOff, "~Off means variable is turned off by user.|", "") & "~Maximum allowable instream total ammonia concentrations based on national criterion for ammonia in fresh water.|" & "~Ref: 1999 Update of Ambient Water Quality Criteria for Ammonia, USEPA,  EPA-822-R-99-014,  December 1999|" & "~CCC Present = Chronic Criterion when fish early life stages are present|" & "~CCC Absent = Chronic Criterion when fish early life stages are absent|" & "~CMC Present: Acute Criterion when Salmonid species are present|" & "~CMC Absent: Acute Criterion when Salmonid species are absent", IIf(HasOff, 9, 8), 6, 0)
                                 Case enumReports.Custom
-                                    Call Print.AddGridContents("", "Note:|" & IIf(HasOff, "~Off means variable is turned off by user.|", "") & "~All results represent 'Head of Reach' values.", 2, 6, 0)
+                                    Call Print.AddGridContents("", "Note:|" & IIf(HasOff, "~Off means variable is turned off by user.|", "") & "~All results represent 'Head of Reach' values.", IIf(HasOff, 3, 2), 6, 0)
                             End Select
                         End If
                     End If 'Report is not General Input nor Branch Input
@@ -858,8 +857,9 @@ Partial Friend Class clsProject
             End If
         Catch ex As Exception
             ' Any failure is reported through ErrorMsg and the method returns normally, so the
-            ' caller never sees the exception.
+            ' caller never sees the exception. A print form already made is disposed.
             Call ErrorMsg("", ex)
+            If Print IsNot Nothing Then Print.Dispose()
         End Try
 
     End Sub

@@ -97,6 +97,7 @@ Partial Friend Class clsProject
             FileClose(FN)
             Return True
         Catch ex As Exception
+            FileClose(FN)
             ErrorMsg("Error while reading Calibration file; the file is invalid.", ex)
             Return False
         End Try
@@ -158,7 +159,7 @@ Partial Friend Class clsProject
             FileClose(FN)
             Return True
         Catch ex As Exception
-
+            FileClose(FN)
             ErrorMsg("", ex)
             Return False
         End Try
@@ -234,6 +235,7 @@ Partial Friend Class clsProject
             FileClose(FN)
             Return True
         Catch ex As Exception
+            FileClose(FN)
             ErrorMsg("Error while reading DO Standards/Natural DO file; the file is invalid.", ex)
             Return False
         End Try
@@ -360,7 +362,8 @@ Partial Friend Class clsProject
                 ' The picture is drawn twice. The first bitmap is 50 pixels high because ymax is
                 ' 0. The second is sized from ymax as the first pass left it, plus 50.
                 For type = 1 To 2
-                    ' The previous pass's bitmap is disposed before it is replaced.
+                    ' The previous pass's graphics and bitmap are disposed before they are replaced.
+                    If gr IsNot Nothing Then gr.Dispose()
                     If objPicture IsNot Nothing Then objPicture.Dispose()
                     objPicture = New Bitmap(picNetwork.Width, CInt(Max(10, ymax + 50)))
                     gr = Graphics.FromImage(objPicture)
@@ -402,6 +405,7 @@ Partial Friend Class clsProject
                     DrawText(gr, "Horizontal Scale: 1""=" & Math.Round(.ScaleX(1 * gr.DpiX, clsScaledPicture.ScaleUnits.PixelsToUser), 2) & " mi", _
                          0, CInt(.ScaleY((ymax + 50), clsScaledPicture.ScaleUnits.UserToPixels)), 0, StringAlignment.Near, StringAlignment.Far, Nothing, Nothing)
                 End With
+                gr.Dispose()
                 ' Only the second pass's bitmap is shown.
                 picNetwork.Image = objPicture
             End With

@@ -35,7 +35,8 @@ Partial Friend Class clsProject
 
 		Try
 
-			picNetwork.Font = New Font("Arial", 8)
+			' The font is made once; later calls, the recursive ones too, keep the one already set.
+			If picNetwork.Font.OriginalFontName <> "Arial" OrElse picNetwork.Font.SizeInPoints <> 8 Then picNetwork.Font = New Font("Arial", 8)
 			With ScaledPicture
 				hgt = g.MeasureString("X", picNetwork.Font)
 				' DamWidth is the width of "X" in user units and sizes every symbol.
@@ -90,7 +91,9 @@ Partial Friend Class clsProject
 						' length.
 						TextString = CStr(b) & ". " & IIf(DispNames, ProjectData.Reach(b).Name.PadRight(15).Substring(0, 15), "")
 						SelectReach = (SelectedReach = b)
-						DrawText(g, TextString, ScaledPicture.ScalePt(x - ProjectData.Reach(b).Length / 2.0#, y + 5.0#, modCommon.clsScaledPicture.ScaleUnits.UserToPixels), 90.0#, StringAlignment.Far, StringAlignment.Center, New Font(picNetwork.Font, CType(IIf(SelectReach, FontStyle.Bold, FontStyle.Regular), FontStyle)), CType(IIf(SelectReach, Brushes.Red, Brushes.Black), Brush))
+						Dim ReachFont As New Font(picNetwork.Font, CType(IIf(SelectReach, FontStyle.Bold, FontStyle.Regular), FontStyle))
+						DrawText(g, TextString, ScaledPicture.ScalePt(x - ProjectData.Reach(b).Length / 2.0#, y + 5.0#, modCommon.clsScaledPicture.ScaleUnits.UserToPixels), 90.0#, StringAlignment.Far, StringAlignment.Center, ReachFont, CType(IIf(SelectReach, Brushes.Red, Brushes.Black), Brush))
+						ReachFont.Dispose()
 						ymax = Max(ymax, y + 5.0# + g.MeasureString(TextString, picNetwork.Font).Width)
 						' Pt keeps the pixel midpoint of the reach on the river line.
 						ProjectData.Reach(b).Pt = ScaledPicture.ScalePt(x - ProjectData.Reach(b).Length / 2.0#, y, modCommon.clsScaledPicture.ScaleUnits.UserToPixels)
@@ -107,7 +110,9 @@ Partial Friend Class clsProject
 					g.DrawLine(Pens.Blue, ScaledPicture.ScalePt(ArrowX, s, modCommon.clsScaledPicture.ScaleUnits.UserToPixels), ScaledPicture.ScalePt(ArrowX + DamWidth, s - 2.5#, modCommon.clsScaledPicture.ScaleUnits.UserToPixels))
 
 					SelectBranch = (SelectedBranch = BranchNum)
-					DrawText(g, Trim(.Name), ScaledPicture.ScalePt((StartX + x) / 2.0#, y - 25.0#, modCommon.clsScaledPicture.ScaleUnits.UserToPixels), 0.0#, StringAlignment.Center, StringAlignment.Far, New Font("Arial", 10, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point), CType(IIf(SelectBranch, Brushes.Red, Brushes.Black), Brush))
+					Dim BranchFont As New Font("Arial", 10, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point)
+					DrawText(g, Trim(.Name), ScaledPicture.ScalePt((StartX + x) / 2.0#, y - 25.0#, modCommon.clsScaledPicture.ScaleUnits.UserToPixels), 0.0#, StringAlignment.Center, StringAlignment.Far, BranchFont, CType(IIf(SelectBranch, Brushes.Red, Brushes.Black), Brush))
+					BranchFont.Dispose()
 					ProjectData.Branch(BranchNum).Pt = ScaledPicture.ScalePt((StartX + x) / 2.0#, y - 25.0#, modCommon.clsScaledPicture.ScaleUnits.UserToPixels)
 
 				End With
@@ -139,6 +144,7 @@ Partial Friend Class clsProject
 							LinePen.DashStyle = System.Drawing.Drawing2D.DashStyle.Solid
 							g.DrawLine(LinePen, ScaledPicture.ScalePt(StartX + s, 60 + (level * HGap) - (HGap * (level - tmp_level)), modCommon.clsScaledPicture.ScaleUnits.UserToPixels), ScaledPicture.ScalePt(StartX + s + DamWidth / 2, 60 + (level * HGap) - (HGap * (level - tmp_level)) + 10, modCommon.clsScaledPicture.ScaleUnits.UserToPixels))
 							g.DrawLine(LinePen, ScaledPicture.ScalePt(StartX + s, 60 + (level * HGap) - (HGap * (level - tmp_level)), modCommon.clsScaledPicture.ScaleUnits.UserToPixels), ScaledPicture.ScalePt(StartX + s - DamWidth / 2, 60 + (level * HGap) - (HGap * (level - tmp_level)) + 10, modCommon.clsScaledPicture.ScaleUnits.UserToPixels))
+							LinePen.Dispose()
 							DrawBranch(picNetwork, DispNames, DispTribs, DispIntakes, DispDams, SelectedBranch, SelectedReach, g, b, StartX + s)
 						End If
 					Next b
