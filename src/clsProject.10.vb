@@ -293,6 +293,16 @@ Partial Friend Class clsProject
                         Case enumReports.CalibrationInput
                             strTitle = "Calibration Data"
 
+                            Show(0) = True
+                            Show(1) = True
+                            Show(4) = True
+                            For I As Integer = 89 To 101
+                                Show(I) = True
+                            Next I
+                            Show(97) = .CBOD2Flag
+                            Show(99) = .ToxicFlag
+                            Show(100) = .Substance.Flag
+
                         Case enumReports.CalculatedReachRpt
                             strTitle = "Calculated Reach Results"
 
@@ -524,9 +534,9 @@ Partial Friend Class clsProject
                             End If
                         Next
 
-                        ' At least two columns must be on. Every report above except
-                        ' CalibrationInput and Custom turns on ids 0 and 1, so those two are the
-                        ' ones this check can stop. On stopping, fgDest loses all its columns and
+                        ' At least two columns must be on. Every report above except Custom
+                        ' turns on ids 0 and 1, so Custom is the one this check can stop.
+                        ' On stopping, fgDest loses all its columns and
                         ' the print form is dropped. Reports already gathered from earlier entries
                         ' in arReportNum are then not printed either.
                         If NumShown <= 1 Then

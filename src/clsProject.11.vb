@@ -138,26 +138,26 @@ Partial Friend Class clsProject
             prj = Me
             ' ReDim gives the copy a new array so that Array.Copy fills its own storage rather
             ' than the shared one.
-            ReDim prj.Description(Description.Length)
+            ReDim prj.Description(Description.Length - 1)
             Array.Copy(Description, prj.Description, Description.Length)
-            ReDim prj.ReportHeading(ReportHeading.Length)
+            ReDim prj.ReportHeading(ReportHeading.Length - 1)
             Array.Copy(ReportHeading, prj.ReportHeading, ReportHeading.Length)
-            ReDim prj.NumBranchType(NumBranchType.Length)
+            ReDim prj.NumBranchType(NumBranchType.Length - 1)
             Array.Copy(NumBranchType, prj.NumBranchType, NumBranchType.Length)
-            ReDim prj.NumReachType(NumReachType.Length)
+            ReDim prj.NumReachType(NumReachType.Length - 1)
             Array.Copy(NumReachType, prj.NumReachType, NumReachType.Length)
             ' Branches go through structBranch.Copy because each one holds its own NumReachType
             ' array; Array.Copy alone would leave those arrays shared.
-            ReDim prj.Branch(Branch.Length)
+            ReDim prj.Branch(Branch.Length - 1)
             ' Relies on Branch having at least NumBranches + 1 elements, slot 0 included.
             For i As Integer = 0 To NumBranches
                 prj.Branch(i) = Branch(i).Copy()
             Next
-            ReDim prj.Reach(Reach.Length)
+            ReDim prj.Reach(Reach.Length - 1)
             ' structReach holds no array fields, so copying the elements by value is enough to
             ' make the reaches independent.
             Array.Copy(Reach, prj.Reach, Reach.Length)
-            ReDim prj.Dam(Dam.Length)
+            ReDim prj.Dam(Dam.Length - 1)
             ' structDam holds only value fields and a string, so an element copy separates it from
             ' the original.
             Array.Copy(Dam, prj.Dam, Dam.Length)
@@ -221,7 +221,7 @@ Partial Friend Class clsProject
         ''' </summary>
         Public Function Copy() As structBranch
             Dim br As structBranch = Me
-            ReDim br.NumReachType(NumReachType.Length)
+            ReDim br.NumReachType(NumReachType.Length - 1)
             Array.Copy(NumReachType, br.NumReachType, NumReachType.Length)
             Return br
         End Function

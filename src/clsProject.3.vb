@@ -76,7 +76,7 @@ Partial Friend Class clsProject
                 WriteLine(fil, "TNH3", "mg/L", " = Name and Units")
                 WriteLine(fil, "")
                 With .Substance
-                    WriteLine(fil, Int(.Flag), " = Arbitrary Substance, " & .Name & ", " & IIf(.Flag, "WILL", "will NOT") & " be used.")
+                    WriteLine(fil, Int(.Flag), " = Arbitrary Substance, " & .Name.Replace("""", "''") & ", " & IIf(.Flag, "WILL", "will NOT") & " be used.")
                     WriteLine(fil, .Name.Replace("""", "''"), .Units.Replace("""", "''"), " = Name and Units")
                 End With
                 WriteLine(fil, "")
@@ -248,7 +248,7 @@ Partial Friend Class clsProject
                 ' the newer format.
                 If Not Version2 Then
                     WriteLine(fil, "")
-                    WriteLine(fil, "Reach No.,  CALIBRATION: CBODu, CBODu2, NBODu, DEF, DO, NH3, " & .Substance.Name & ", Flow, Velocity, Depth, Temp, DOSat, pH")
+                    WriteLine(fil, "Reach No.,  CALIBRATION: CBODu, CBODu2, NBODu, DEF, DO, NH3, " & .Substance.Name.Replace("""", "''") & ", Flow, Velocity, Depth, Temp, DOSat, pH")
                     ' Row 0 is written first, under the label "EOM": the end of the model, which
                     ' the grids, the run and the reports keep with branch 1, the main stem.
                     For i = 0 To .NumReaches

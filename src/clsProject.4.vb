@@ -133,7 +133,7 @@ Partial Friend Class clsProject
                             nextrch = .USReach
                             If .Type = type Then
                                 WriteLine(FN, "")
-                                WriteLine(FN, "Branch " & rchnum & ": " & .Name)
+                                WriteLine(FN, "Branch " & rchnum & ": " & .Name.Replace("""", "''"))
                                 For j = 1 To .NumReaches
                                     With ProjectData.Reach(IIf(nextrch = EOM, 0, nextrch))
                                         ' The label is "EOB" when j equals the branch's
@@ -270,7 +270,7 @@ Partial Friend Class clsProject
                         nextrch = .USReach
                         If .Type = type Then
                             WriteLine(FN, "")
-                            WriteLine(FN, "Branch " & rchnum & ": " & .Name)
+                            WriteLine(FN, "Branch " & rchnum & ": " & .Name.Replace("""", "''"))
                             For j = 1 To .NumReaches
                                 With ProjectData.Reach(IIf(nextrch = EOM, 0, nextrch))
                                     If NaturalDO Then
@@ -286,7 +286,7 @@ Partial Friend Class clsProject
                             Next j
                             ' The EOB row's last field is read back into the branch's DoStd.MinDO
                             ' by ReadStdData for version 300 or later.
-                            WriteLine(FN, "EOB", "End of Branch", 0, .RMile, Math.Round(.DOx.CalcDO, 2))
+                            WriteLine(FN, "EOB", "End of Branch", 0, .RMile, IIf(NaturalDO, Math.Round(.DOx.CalcDO, 2), .DoStd.MinDO))
                         End If
                     End With
                 Next rchnum

@@ -591,6 +591,16 @@ Partial Friend Class clsProject
                     Next
                 Next
 
+                For i As Integer = 0 To 7
+                    .NumReachType(i) = 0
+                Next
+
+
+                'Set reach type count for whole program
+                For n As Integer = 1 To .NumReaches
+                    .NumReachType(.Reach(n).Type) += 1
+                Next
+
                 'setup boundary conditions and change units of reach types
                 With .Branch(0)
                     ' Branch(0) stands for the whole model: it starts at reach 1 and spans every
@@ -603,16 +613,6 @@ Partial Friend Class clsProject
                         .NumReachType(i) = ProjectData.NumReachType(i)
                     Next
                 End With
-
-                For i As Integer = 0 To 7
-                    .NumReachType(i) = 0
-                Next
-
-
-                'Set reach type count for whole program
-                For n As Integer = 1 To .NumReaches
-                    .NumReachType(.Reach(n).Type) += 1
-                Next
 
                 'Set branch type count for whole program
                 For i As Integer = 0 To 11
@@ -786,9 +786,10 @@ Partial Friend Class clsProject
 
         Catch ex As Exception
             ErrorMsg("", ex)
+            Return False
         End Try
 
-        ' True is returned after a caught exception as well; only a geometry error returns False.
+        ' A geometry error or a caught exception returns False.
         Return True
     End Function
 

@@ -600,7 +600,7 @@ Partial Friend Class clsProject
 
                 KaColdTC = 20.0                                     'Coldwater ToxTemp value for acute
                 KaWarmTC = 25.0                                     'Warm ToxTemp value for acute
-                KcColdTC = MAX_DAM_HT                               'Coldwater ToxTemp value for chronic
+                KcColdTC = 15.0                                     'Coldwater ToxTemp value for chronic
                 KcWarmTC = 20.0                                     'Warm ToxTemp value for chronic
 
                 wCold = 0.52
@@ -609,7 +609,7 @@ Partial Friend Class clsProject
                 'Above values reflect the adjusted coldwater and warm water pollutant criteria.
 
                 .xReach.pH = .Reach(f).pH * ProjectData.ScaleFactor.pH
-                .xReach.Temp = .Reach(f).Temp * ProjectData.ScaleFactor.Temp
+                .xReach.Temp = .Reach(f).Temp + ProjectData.ScaleFactor.Temp
 
                 'Set the unionized ammonia NH3 proportion based on the rchpH and temp; from
                 'Thurston et al. (1974)

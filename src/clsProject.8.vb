@@ -504,7 +504,7 @@ Partial Friend Class clsProject
 
             ' Only numeric text is reformatted. Labels such as "HW", empty strings, Dashes and
             ' TypeDesc descriptions are returned as assigned. Numbers are first converted
-            ' implicitly to text by the Case branches above and then parsed back with Val, so the
+            ' implicitly to text by the Case branches above and then parsed back with CDbl, so the
             ' format chosen here decides the final look.
             If IsNumeric(strRval) Then
                 Select Case VarNum
@@ -516,19 +516,19 @@ Partial Friend Class clsProject
                          enumReportVars.VelocityCoef, enumReportVars.VelocityExp, enumReportVars.DepthCoef, enumReportVars.DepthExp,
                          38 To 51, 72 To 82
                         ' Three decimals, for example 0.5 shows as "0.500".
-                        strRval = String.Format("{0:0.000}", Val(strRval))
+                        strRval = String.Format("{0:0.000}", CDbl(strRval))
                     Case enumReportVars.SubstanceInput, enumReportVars.Substance
                         ' Substance values use scientific notation because they may be very small
                         ' or very large. For example, 0.00042 shows as "4.200e-04".
-                        strRval = String.Format("{0:0.000e00}", Val(strRval))
+                        strRval = String.Format("{0:0.000e00}", CDbl(strRval))
                     Case enumReportVars.ReachNum
-                        strRval = String.Format("{0}", Val(strRval))
+                        strRval = String.Format("{0}", CDbl(strRval))
                     Case enumReportVars.TempInput, enumReportVars.Temp
                         ' Temperatures get one decimal, for example 21.37 shows as "21.4".
-                        strRval = String.Format("{0:0.0}", Val(strRval))
+                        strRval = String.Format("{0:0.0}", CDbl(strRval))
                     Case Else
                         ' Every other numeric value gets two decimals.
-                        strRval = String.Format("{0:0.00}", Val(strRval))
+                        strRval = String.Format("{0:0.00}", CDbl(strRval))
                 End Select
             End If
         End With
@@ -650,7 +650,7 @@ Partial Friend Class clsProject
 
             ' All numeric scale factors get two decimals, whatever the variable. For example, 1
             ' shows as "1.00" and 0.125 shows as "0.13".
-            If strRval <> "" And IsNumeric(strRval) Then strRval = String.Format("{0:0.00}", Val(strRval))
+            If strRval <> "" And IsNumeric(strRval) Then strRval = String.Format("{0:0.00}", CDbl(strRval))
 
             Return strRval
         End With

@@ -36,7 +36,7 @@ Partial Friend Class clsProject
                 End If
 
                 ' Var is a String, so each numeric result is converted to text here and parsed
-                ' again by Val in the formatting step at the end.
+                ' again by CDbl in the formatting step at the end.
                 Select Case VarNum
                     Case enumReportVars.ReachNum : Var = ReachNum
                     Case enumReportVars.ReachName : Var = .Name
@@ -316,15 +316,15 @@ Partial Friend Class clsProject
             Select Case VarNum
                 ' Rates, coefficients, exponents, Tot, Length and Slope get three decimals.
                 ' Example: 0.0234 becomes 0.023.
-                Case enumReportVars.K1dInput To enumReportVars.KPRInput, enumReportVars.K1d To enumReportVars.KPR, enumReportVars.Tot, enumReportVars.SumTot, enumReportVars.Length, enumReportVars.Slope, enumReportVars.DepthCoef, enumReportVars.DepthExp, enumReportVars.FlowFactor, enumReportVars.VelocityCoef, enumReportVars.VelocityExp : Var = String.Format("{0:0.000}", Val(Var))
+                Case enumReportVars.K1dInput To enumReportVars.KPRInput, enumReportVars.K1d To enumReportVars.KPR, enumReportVars.Tot, enumReportVars.SumTot, enumReportVars.Length, enumReportVars.Slope, enumReportVars.DepthCoef, enumReportVars.DepthExp, enumReportVars.FlowFactor, enumReportVars.VelocityCoef, enumReportVars.VelocityExp : Var = String.Format("{0:0.000}", CDbl(Var))
                 ' Substance values use scientific notation. Example: 0.00123 becomes 1.230e-03.
-                Case enumReportVars.SubstanceInput, enumReportVars.Substance : Var = String.Format("{0:0.000e00}", Val(Var))
+                Case enumReportVars.SubstanceInput, enumReportVars.Substance : Var = String.Format("{0:0.000e00}", CDbl(Var))
                 ' The reach number is printed without decimals.
-                Case enumReportVars.ReachNum : Var = String.Format("{0}", Val(Var))
+                Case enumReportVars.ReachNum : Var = String.Format("{0}", CDbl(Var))
                 ' Temperatures get one decimal. Example: 18.46 becomes 18.5.
-                Case enumReportVars.Temp, enumReportVars.TempInput : Var = String.Format("{0:0.0}", Val(Var))
+                Case enumReportVars.Temp, enumReportVars.TempInput : Var = String.Format("{0:0.0}", CDbl(Var))
                 ' Everything else gets two decimals. Example: 7.456 becomes 7.46.
-                Case Else : Var = String.Format("{0:0.00}", Val(Var))
+                Case Else : Var = String.Format("{0:0.00}", CDbl(Var))
             End Select
         End If
         Return Var

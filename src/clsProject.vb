@@ -84,7 +84,7 @@ Partial Friend Class clsProject
                     With .Reach(cnt)
                         .Initialize(reachType)
                         .USReach = CInt(IIf(cnt = ProjectData.NumReaches - numReachesAdded + 1, 0, cnt - 1))
-                        .DSReach = CInt(IIf(cnt = ProjectData.NumReaches, DSReach, cnt + 1))
+                        .DSReach = CInt(IIf(cnt = ProjectData.NumReaches, DSReach + IIf(After, 1, 0), cnt + 1))
                         ProjectData.NumReachType(.Type) += 1
                     End With
                 Next
@@ -114,7 +114,7 @@ Partial Friend Class clsProject
                     ' discharges into it. DSReach 5 with After gives 6.
                     .DSReach = DSReach + IIf(After, 1, 0)
                     ' One level deeper than the branch that holds the reach it discharges into.
-                    .Type = CType(ProjectData.Branch(CalcBN(.DSReach)).Type + 1, enumBranchType)
+                    If ProjectData.NumBranches > 1 Then .Type = CType(ProjectData.Branch(CalcBN(.DSReach)).Type + 1, enumBranchType)
                 End With
 
                 .Modified = True
@@ -149,7 +149,7 @@ Partial Friend Class clsProject
                     .Reach(cnt) = NewReach(cnt - reachesPre)
                     With .Reach(cnt)
                         .USReach = CInt(IIf(cnt = ProjectData.NumReaches - rCount + 1, 0, cnt - 1))
-                        .DSReach = CInt(IIf(cnt = ProjectData.NumReaches, DSReach, cnt + 1))
+                        .DSReach = CInt(IIf(cnt = ProjectData.NumReaches, DSReach + IIf(After, 1, 0), cnt + 1))
                         ProjectData.NumReachType(.Type) += 1
                     End With
                 Next

@@ -183,6 +183,22 @@ Public Class EditingTests
             End With
             Assert.True(ThisProject.CalcProcess(True))
             Assert.Contains("Branch 3. West Fork", frm.cboReachProp.Items.Cast(Of String))
+            ' Added after a reach, new or copied: the junction goes below that reach, and the
+            ' branch and its last reach both drain into it.
+            With ThisProject.ProjectData
+                ThisProject.AddBranch("South Fork", 1, True, 2, enumReachType.rtStream)
+                Assert.Equal({2, 2}, {.Branch(4).DSReach, .Reach(.NumReaches).DSReach})
+                ThisProject.AddBranch("Copy", 1, True, .Branch(2).Copy, {Nothing, .Reach(.Branch(2).USReach)})
+                Assert.Equal({2, 2}, {.Branch(5).DSReach, .Reach(.NumReaches).DSReach})
+                Assert.Equal(enumReachType.rtBranch, .Reach(2).Type)
+                Assert.True(ThisProject.CalcProcess(True))
+            End With
+            ' The first branch of an empty model is the main stem.
+            Dim Empty As New clsProject
+            Empty.ProjectData.NumBranches = 0
+            Empty.ProjectData.NumReaches = 0
+            Empty.AddBranch("Main Stem", EOM, False, 2, enumReachType.rtStream)
+            Assert.Equal(enumBranchType.btMainStem, Empty.ProjectData.Branch(1).Type)
         End Using
     End Sub
 

@@ -34,6 +34,11 @@ Public Class ModelTests
                 ' NaN in the file is no data; reach 5 has an observed DO.
                 Assert.True(Double.IsNaN(.Reach(1).Calibration.DOx))
                 Assert.Equal(6.8, .Reach(5).Calibration.DOx)
+                ' After a reach type changes, the whole-model counts (Branch(0)) follow it.
+                .Reach(2).Type = enumReachType.rtStream
+                Assert.True(ThisProject.CalcProcess(True))
+                Assert.Equal(.NumReachType, .Branch(0).NumReachType)
+                Assert.Equal(4, .Branch(0).NumReachType(enumReachType.rtStream))
             End With
         End Using
     End Sub

@@ -85,6 +85,25 @@ Public Class OutputTests
             Assert.Equal("_Branch 1:  " & .Branch(1).Name, Grid(2, 1))
             Assert.Equal(.Reach(.Branch(1).USReach).Name, Grid(3, 1))
         End With
+        ' The calibration data report lists the observed columns; reach 5 has an observed DO.
+        Dim Cal As New MyFlexGrid
+        ThisProject.BuildReport({clsProject.enumReports.CalibrationInput}, Cal, enumOutput.outputNone, 0, Main)
+        Assert.Equal(13, Cal.Cols.Count)
+        Assert.Equal("6.80", Cal(7, 7))
+        ' Under a comma-decimal culture a fraction is kept: the North Fork's headwater DO of 7.5
+        ' and a scale factor of 1.5.
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim WQ As New MyFlexGrid
+            ThisProject.BuildReport({clsProject.enumReports.WaterQualityInput}, WQ, enumOutput.outputNone, 0, Main)
+            Assert.Equal("7,50", WQ(11, 5))
+            ThisProject.ProjectData.ScaleFactor.CBOD = 1.5
+            Assert.Equal("1,50", ThisProject.GetReportSF(enumReportVars.CBODInput))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            ThisProject.ProjectData.ScaleFactor.CBOD = 1
+        End Try
     End Sub
 
     <Fact>

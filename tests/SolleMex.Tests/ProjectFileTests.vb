@@ -56,6 +56,8 @@ Public Class ProjectFileTests
             Dim Second As New clsProject
             Second.ProjectData.Name = "Second Version"
             Second.ProjectData.Reach(1).Length = 3.25
+            ' A substance name typed with double quotes, which are kept as two single quotes.
+            Second.ProjectData.Substance.Name = "Dye ""A"""
             Project = {ThisProject, Second}
             NumProjects = 2
             Dim OtherFile As String = TempFile("Notes")
@@ -73,6 +75,7 @@ Public Class ProjectFileTests
             Assert.Equal(12.5, ThisProject.ProjectData.DSRMile)
             Assert.Equal("Second Version", Project(1).ProjectData.Name)
             Assert.Equal(3.25, Project(1).ProjectData.Reach(1).Length)
+            Assert.Equal("Dye ''A''", Project(1).ProjectData.Substance.Name)
             Assert.Equal(OtherFile, frm.lvFileList.Items(0).Tag)
             Assert.Empty(Closer.Captions)
         End Using

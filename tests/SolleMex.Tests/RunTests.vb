@@ -62,6 +62,14 @@ Public Class RunTests
             Assert.Equal({"Warning"}, Boxes(Sub() frm.msModelRun.PerformClick()))
             Assert.Empty(Reports)
             Assert.Equal(0, ThisProject.NumPriorRuns)
+            ' Joined to a reach past the last one: the check stops with an error, and so does the run.
+            Dim Seen = Boxes(Sub()
+                                 Edit(frm, Sub() ThisProject.ProjectData.Branch(2).DSReach = 50)
+                                 frm.msModelRun.PerformClick()
+                             End Sub)
+            Assert.Contains("SolleMex Error", Seen)
+            Assert.Empty(Reports)
+            Assert.Equal(0, ThisProject.NumPriorRuns)
         Finally
             CloseAll(frm)
         End Try
@@ -126,8 +134,11 @@ Public Class RunTests
     Public Sub NaturalDOFileKeepsTheComputedDO()
         Dim frm = OpenSample()
         Dim NdoFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString & ".ndo")
+        Dim StdFile As String = IO.Path.ChangeExtension(NdoFile, ".std")
         Try
             Boxes(Sub() frm.msModelRun.PerformClick())
+            ' A branch name with double quotes is written so the file still reads.
+            ThisProject.ProjectData.Branch(2).Name = "North ""Fork"""
             ThisProject.WriteStdData(NdoFile, True)
             Dim Other As New clsProject With {.ProjectData = ThisProject.ProjectData.Copy}
             Assert.True(Other.ReadStdData(NdoFile))
@@ -135,8 +146,14 @@ Public Class RunTests
                 Assert.Equal(Math.Round(ThisProject.ProjectData.Reach(r).xDO, 2), Other.ProjectData.Reach(r).DoStd.MinDO)
             Next
             Assert.Equal(Math.Round(ThisProject.ProjectData.Branch(2).DOx.CalcDO, 2), Other.ProjectData.Branch(2).DoStd.MinDO)
+            ' A DO standards file keeps the branch's own minimum standard.
+            ThisProject.ProjectData.Branch(2).DoStd.MinDO = 5.5
+            ThisProject.WriteStdData(StdFile, False)
+            Assert.True(Other.ReadStdData(StdFile))
+            Assert.Equal(5.5, Other.ProjectData.Branch(2).DoStd.MinDO)
         Finally
             IO.File.Delete(NdoFile)
+            IO.File.Delete(StdFile)
             CloseAll(frm)
         End Try
     End Sub

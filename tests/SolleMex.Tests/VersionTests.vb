@@ -50,6 +50,9 @@ Public Class VersionTests
             frm.NewVersion("Higher DO")
             Assert.Equal("Model Version (2/2):", frm.lblVersion.Text)
             Assert.Equal("Higher DO", frm.txtProjName.Text)
+            ' The copy's arrays are as long as the original's.
+            Dim Lengths = Function(p As clsProject.structProject) {p.Description.Length, p.ReportHeading.Length, p.NumBranchType.Length, p.NumReachType.Length, p.Branch.Length, p.Reach.Length, p.Dam.Length, p.Branch(1).NumReachType.Length}
+            Assert.Equal(Lengths(Project(0).ProjectData), Lengths(Project(1).ProjectData))
             frm.txtMinDO.Text = "6"
             ' Picking another version keeps the edit in the version shown.
             frm.cboVersion.SelectedIndex = 0
