@@ -16,4 +16,8 @@ Partial Public Class frmMain
 
 #End Region ' Form-Level Variable Declarations
 
+#Region "Properties"
+
+#End Region
+
 End Class
