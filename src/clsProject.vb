@@ -496,22 +496,22 @@ Partial Friend Class clsProject
 
     'Read the header information at the beginning of all project (inputs) files
     Private Function ReadHeader(ByRef Proj As structProject, fil As Integer, ByRef Ver As Integer, IsModelFile As Boolean) As Boolean
-        Dim GarbageStr As String, VerStr As String
+        Dim LabelStr As String, VerStr As String
         Dim numReaches As Integer 'these count the number of reaches and branches
         Dim numBranches As Integer 'found in the intake file.  if it doesn't agree with #'s in project
         'the project is invalid.
         Try
-            GarbageStr = ""
+            LabelStr = ""
             VerStr = ""
             ' Each Input call takes one comma-delimited field. The label written before each value
-            ' is read into GarbageStr and dropped, so this order must follow WriteHeader.
-            Input(fil, GarbageStr)
+            ' is read into LabelStr and dropped, so this order must follow WriteHeader.
+            Input(fil, LabelStr)
             Input(fil, Proj.Name)
             Proj.Name = Proj.Name.Trim
-            Input(fil, GarbageStr)
+            Input(fil, LabelStr)
             Input(fil, Proj.ModelDate)
             Input(fil, VerStr)
-            Input(fil, GarbageStr)
+            Input(fil, LabelStr)
             ' Version text becomes an integer in hundredths: 4.00 gives 400 and 2.1 gives 210.
             Ver = CInt(Val(VerStr) * 100)
             ' Model file headers carry no reach and branch counts, matching WriteHeader.
@@ -519,12 +519,12 @@ Partial Friend Class clsProject
                 Return True
             End If
 
-            Input(fil, GarbageStr)
+            Input(fil, LabelStr)
             Input(fil, numReaches)
-            Input(fil, GarbageStr)
+            Input(fil, LabelStr)
             Input(fil, numBranches)
-            Input(fil, GarbageStr)
-            Input(fil, GarbageStr)
+            Input(fil, LabelStr)
+            Input(fil, LabelStr)
             'if there is an error in these two numbers, SOLLEMEX will not run.  It's the users'
             'responsibility to ensure that these numbers are accurate
             If numReaches <> ProjectData.NumReaches Or numBranches <> ProjectData.NumBranches Then
