@@ -6,7 +6,7 @@ Partial Class clsProject 'storage for all project data
     ''' read.
     ''' </summary>
     Friend Function ReadModelData(ByVal fil As Integer, Optional ByVal Append As Boolean = False) As Boolean
-        Dim dum As String
+        Dim subsect As String
         Dim file, sect, item As String
         Dim v As Integer
 
@@ -47,7 +47,7 @@ Partial Class clsProject 'storage for all project data
                 If ReadHeader(temp, fil, v, True) = False Then Return False
 
                 ' file and item receive section labels, row labels and spare fields that are not
-                ' kept. item, sect and dum still feed the error message, so they show how far the
+                ' kept. item, sect and subsect still feed the error message, so they show how far the
                 ' read got.
                 Input(fil, file)
 
@@ -236,7 +236,7 @@ Partial Class clsProject 'storage for all project data
                 Input(fil, sect)
                 Input(fil, file) 'spare
 
-                Input(fil, dum) 'head numreaches
+                Input(fil, subsect) 'head numreaches
                 Input(fil, file) 'spare
                 Input(fil, file) 'spare
 
@@ -258,7 +258,7 @@ Partial Class clsProject 'storage for all project data
                     Next
 
                     Input(fil, file)
-                    Input(fil, dum) 'head branchdata
+                    Input(fil, subsect) 'head branchdata
                     Input(fil, file) 'spare
                     Input(fil, file) 'spare
 
@@ -284,9 +284,9 @@ Partial Class clsProject 'storage for all project data
                     Input(fil, sect) 'head dams
                 End With
 
-                ' dum is cleared so an error in the dam section does not report the last branch
+                ' subsect is cleared so an error in the dam section does not report the last branch
                 ' subsection.
-                dum = ""
+                subsect = ""
                 Input(fil, file)
                 Input(fil, temp.NumDams)
                 Input(fil, item)
@@ -316,7 +316,7 @@ Partial Class clsProject 'storage for all project data
                     Input(fil, file)
                     Input(fil, sect) 'head dam names
                     Input(fil, file) 'blank head
-                    Input(fil, dum) 'blank head
+                    Input(fil, subsect) 'blank head
 
                     For i = 1 To .NumReaches
                         With .Reach(i)
@@ -339,7 +339,7 @@ Partial Class clsProject 'storage for all project data
                     Next
 
                     Input(fil, file)
-                    Input(fil, dum) 'head reaches
+                    Input(fil, subsect) 'head reaches
 
                     For i = 1 To .NumReaches
                         With .Reach(i)
@@ -359,7 +359,7 @@ Partial Class clsProject 'storage for all project data
                     Next
 
                     Input(fil, file)
-                    Input(fil, dum) 'head depth
+                    Input(fil, subsect) 'head depth
 
                     'if not for an error in dosag, the simulated in-reach flow would have been saved
                     For i = 1 To .NumReaches
@@ -380,7 +380,7 @@ Partial Class clsProject 'storage for all project data
                     Next
 
                     Input(fil, file)
-                    Input(fil, dum) 'head velocity
+                    Input(fil, subsect) 'head velocity
 
                     ' flg counts the reaches whose K1r differed, so the user gets one summary
                     ' message instead of one per reach.
@@ -414,7 +414,7 @@ Partial Class clsProject 'storage for all project data
                     End If
 
                     Input(fil, file)
-                    Input(fil, dum) 'head reaeration
+                    Input(fil, subsect) 'head reaeration
 
                     For i = 1 To .NumReaches
                         With .Reach(i)
@@ -433,7 +433,7 @@ Partial Class clsProject 'storage for all project data
                     Next
 
                     Input(fil, file)
-                    Input(fil, dum) 'head k2
+                    Input(fil, subsect) 'head k2
 
                     For i = 1 To .NumReaches
                         With .Reach(i)
@@ -458,7 +458,7 @@ Partial Class clsProject 'storage for all project data
                     ' Older files keep whatever Initialize set.
                     If v >= 300 Then
                         Input(fil, file)
-                        Input(fil, dum) 'head calibration
+                        Input(fil, subsect) 'head calibration
 
                         ' These two loops include reach 0, so the file holds NumReaches + 1 rows
                         ' for each.
@@ -501,7 +501,7 @@ Partial Class clsProject 'storage for all project data
                         .Branch(1).Calibration = .Reach(0).Calibration
 
                         Input(fil, file)
-                        Input(fil, dum) 'head dostd
+                        Input(fil, subsect) 'head dostd
 
                         For i = 0 To .NumReaches
                             With .Reach(i)
@@ -515,7 +515,7 @@ Partial Class clsProject 'storage for all project data
                         .Branch(1).DoStd.MinDO = .Reach(0).DoStd.MinDO
 
                         Input(fil, file)
-                        Input(fil, dum) 'head errors
+                        Input(fil, subsect) 'head errors
 
                         With .Errors
                             ' The order of the records in the file decides which bound each one
@@ -578,7 +578,7 @@ Partial Class clsProject 'storage for all project data
                 ErrorMsg("An error occurred while reading the file: " & FileName & ". " &
                      "The last successfully read sections of the file, just prior to the error, were:" & vbCr & vbCr &
                          "Section: " & sect & vbCr &
-                         "Subsection: " & dum & vbCr &
+                         "Subsection: " & subsect & vbCr &
                          "Item: " & item, ex)
 
                 ' Progress is set to complete so it does not stay partway after the error.
