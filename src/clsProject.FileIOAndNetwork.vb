@@ -8,7 +8,7 @@ Partial Friend Class clsProject
     Friend Function ReadCalibrationData(FileName As String) As Boolean
         Dim FN As Integer 'File Number (for reading files)
         Dim status As String
-        Dim rchtype As enumBranchType
+        Dim brtype As enumBranchType
         Dim ctr As Integer
         Dim nextrch As Integer, versions As Integer, tempstr As String
 
@@ -34,10 +34,10 @@ Partial Friend Class clsProject
                 ' Branches are visited grouped by type, then by branch number.
                 ' WriteCalibrationData loops in the same order, so both loops must change together
                 ' or values land on the wrong reaches.
-                For rchtype = enumBranchType.btMainStem To CType(11, enumBranchType)
-                    For rchnum = 1 To .NumBranches
-                        With .Branch(rchnum)
-                            If .Type = rchtype Then
+                For brtype = enumBranchType.btMainStem To CType(11, enumBranchType)
+                    For brnum = 1 To .NumBranches
+                        With .Branch(brnum)
+                            If .Type = brtype Then
                                 ' A branch is walked from its upstream reach along DSReach. A
                                 ' reach whose DSReach is EOM ends the walk and maps to slot 0 of
                                 ' Reach.
@@ -85,8 +85,8 @@ Partial Friend Class clsProject
                                 Input(FN, status)
                             End If
                         End With
-                    Next rchnum
-                Next rchtype
+                    Next brnum
+                Next brtype
 
                 ' The file name is stored and the modified flag cleared only after every branch
                 ' has been read.
@@ -129,17 +129,17 @@ Partial Friend Class clsProject
                                 "CBODU", "NBODU", "DEF", "DO", "TNH3", "Subst")
 
                 For type = enumBranchType.btMainStem To CType(11, enumBranchType)
-                    For rchnum = 1 To .NumBranches
-                        With .Branch(rchnum)
+                    For brnum = 1 To .NumBranches
+                        With .Branch(brnum)
                             nextrch = .USReach
                             If .Type = type Then
                                 WriteLine(FN, "")
-                                WriteLine(FN, "Branch " & rchnum & ": " & .Name.Replace("""", "''"))
+                                WriteLine(FN, "Branch " & brnum & ": " & .Name.Replace("""", "''"))
                                 For j = 1 To .NumReaches
                                     With ProjectData.Reach(IIf(nextrch = EOM, 0, nextrch))
                                         ' The label is "EOB" when j equals the branch's
                                         ' NumReachType entry for this type, and "Rch n" otherwise.
-                                        WriteLine(FN, IIf(j = ProjectData.Branch(rchnum).NumReachType(CInt(type)), "EOB", "Rch " & nextrch), ReachDesc(CInt(.Type)), .Type, .RMile, _
+                                        WriteLine(FN, IIf(j = ProjectData.Branch(brnum).NumReachType(CInt(type)), "EOB", "Rch " & nextrch), ReachDesc(CInt(.Type)), .Type, .RMile, _
                                             FromNaN(.Calibration.CBOD), FromNaN(.Calibration.NBOD), FromNaN(.Calibration.DODef), FromNaN(.Calibration.DOx), FromNaN(.Calibration.NH3), FromNaN(.Calibration.Substance))
 
                                         nextrch = .DSReach
@@ -150,7 +150,7 @@ Partial Friend Class clsProject
                                 WriteLine(FN, " eBr", "", "", .RMile)
                             End If
                         End With
-                    Next rchnum
+                    Next brnum
                 Next type
 
                 .CalFileName = FileName
@@ -168,7 +168,7 @@ Partial Friend Class clsProject
     Friend Function ReadStdData(FileName As String) As Boolean
         Dim FN As Integer 'File Number (for reading files)
         Dim status As String
-        Dim rchtype As enumBranchType
+        Dim brtype As enumBranchType
         Dim ctr As Integer
         Dim nextrch As Integer, versions As Double, tempstr As String
 
@@ -189,12 +189,12 @@ Partial Friend Class clsProject
                     Input(FN, status)
                 Next ctr
 
-                For rchtype = enumBranchType.btMainStem To CType(11, enumBranchType)
-                    For rchnum = 1 To .NumBranches
-                        With .Branch(rchnum)
+                For brtype = enumBranchType.btMainStem To CType(11, enumBranchType)
+                    For brnum = 1 To .NumBranches
+                        With .Branch(brnum)
                             nextrch = .USReach
 
-                            If .Type = rchtype Then
+                            If .Type = brtype Then
                                 Input(FN, status) ' --> FLAGS: IGNLANE, etc
                                 Input(FN, tempstr) ' BRANCH#: FIXED INPUT NAME - UPSTREAM TO DOWNSTREAM
 
@@ -225,8 +225,8 @@ Partial Friend Class clsProject
                                 End If
                             End If
                         End With
-                    Next rchnum
-                Next rchtype
+                    Next brnum
+                Next brtype
 
                 .StdFileName = FileName
                 .StdModified = False
@@ -267,12 +267,12 @@ Partial Friend Class clsProject
             WriteLine(FN, "Reach", "TypeNm", "TypeNo", "RivMi", IIf(NaturalDO, "NatDO", "DOstd"))
 
             For type = enumBranchType.btMainStem To CType(11, enumBranchType)
-                For rchnum = 1 To .NumBranches
-                    With .Branch(rchnum)
+                For brnum = 1 To .NumBranches
+                    With .Branch(brnum)
                         nextrch = .USReach
                         If .Type = type Then
                             WriteLine(FN, "")
-                            WriteLine(FN, "Branch " & rchnum & ": " & .Name.Replace("""", "''"))
+                            WriteLine(FN, "Branch " & brnum & ": " & .Name.Replace("""", "''"))
                             For j = 1 To .NumReaches
                                 With ProjectData.Reach(IIf(nextrch = EOM, 0, nextrch))
                                     If NaturalDO Then
@@ -291,7 +291,7 @@ Partial Friend Class clsProject
                             WriteLine(FN, "EOB", "End of Branch", 0, .RMile, IIf(NaturalDO, Math.Round(.DOx.CalcDO, 2), .DoStd.MinDO))
                         End If
                     End With
-                Next rchnum
+                Next brnum
             Next type
 
             .StdFileName = FileName
@@ -361,7 +361,7 @@ Partial Friend Class clsProject
                 xmin = 0 : xmax = 0 : ymin = 0 : ymax = 0
                 ' The picture is drawn twice. The first bitmap is 50 pixels high because ymax is
                 ' 0. The second is sized from ymax as the first pass left it, plus 50.
-                For type = 1 To 2
+                For pass = 1 To 2
                     ' The previous pass's graphics and bitmap are disposed before they are replaced.
                     If gr IsNot Nothing Then gr.Dispose()
                     If objPicture IsNot Nothing Then objPicture.Dispose()
