@@ -34,7 +34,7 @@ Partial Friend Class clsProject
                 ' Branches are visited grouped by type, then by branch number.
                 ' WriteCalibrationData loops in the same order, so both loops must change together
                 ' or values land on the wrong reaches.
-                For brtype = enumBranchType.btMainStem To CType(11, enumBranchType)
+                For brtype = enumBranchType.btMainStem To enumBranchType.btSubBranchMax
                     For brnum = 1 To .NumBranches
                         With .Branch(brnum)
                             If .Type = brtype Then
@@ -128,7 +128,7 @@ Partial Friend Class clsProject
                 WriteLine(FN, "Reach", "TypeNm", "TypeNo", "RivMi", _
                                 "CBODU", "NBODU", "DEF", "DO", "TNH3", "Subst")
 
-                For type = enumBranchType.btMainStem To CType(11, enumBranchType)
+                For type = enumBranchType.btMainStem To enumBranchType.btSubBranchMax
                     For brnum = 1 To .NumBranches
                         With .Branch(brnum)
                             nextrch = .USReach
@@ -189,7 +189,7 @@ Partial Friend Class clsProject
                     Input(FN, status)
                 Next ctr
 
-                For brtype = enumBranchType.btMainStem To CType(11, enumBranchType)
+                For brtype = enumBranchType.btMainStem To enumBranchType.btSubBranchMax
                     For brnum = 1 To .NumBranches
                         With .Branch(brnum)
                             nextrch = .USReach
@@ -266,7 +266,7 @@ Partial Friend Class clsProject
             WriteLine(FN, .FileName & IIf(NaturalDO, " --> SolleMex Natural DO File", " --> SolleMex DO Standards File"))
             WriteLine(FN, "Reach", "TypeNm", "TypeNo", "RivMi", IIf(NaturalDO, "NatDO", "DOstd"))
 
-            For type = enumBranchType.btMainStem To CType(11, enumBranchType)
+            For type = enumBranchType.btMainStem To enumBranchType.btSubBranchMax
                 For brnum = 1 To .NumBranches
                     With .Branch(brnum)
                         nextrch = .USReach
