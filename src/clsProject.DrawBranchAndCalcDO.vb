@@ -24,7 +24,7 @@ Partial Friend Class clsProject
 		Dim i As Integer
 		Dim TextX, TextY As Double
 		Dim TextString As String
-		Dim hgt As SizeF
+		Dim charSize As SizeF
 		Dim DamWidth As Double
 		Dim HGap As Double
 		Dim Wid As Double
@@ -38,9 +38,9 @@ Partial Friend Class clsProject
 			' The font is made once; later calls, the recursive ones too, keep the one already set.
 			If picNetwork.Font.OriginalFontName <> "Arial" OrElse picNetwork.Font.SizeInPoints <> 8 Then picNetwork.Font = New Font("Arial", 8)
 			With ScaledPicture
-				hgt = g.MeasureString("X", picNetwork.Font)
+				charSize = g.MeasureString("X", picNetwork.Font)
 				' DamWidth is the width of "X" in user units and sizes every symbol.
-				DamWidth = .ScaleDistX(hgt.Width, modCommon.clsScaledPicture.ScaleUnits.PixelsToUser)
+				DamWidth = .ScaleDistX(charSize.Width, modCommon.clsScaledPicture.ScaleUnits.PixelsToUser)
 
 				HGap = 75.0#
 				If DispNames Then HGap = HGap + 85.0#
