@@ -271,10 +271,10 @@ Partial Friend Class clsProject
 				' Percent saturation is clamped to 0..100, so alpha stays between 0.5 and about
 				' 2.03.
 				.xReach.DOSat = Min(Max(.xReach.DOSat, 0.0#), 100.0#)
-				alpha = CDbl(Math.Exp(0.014 * .xReach.DOSat)) / 2.0#
+				alpha = Math.Exp(0.014 * .xReach.DOSat) / 2.0#
 
 				'Apply McCoy equation
-				theta = 0.116 * alpha * .Dam(d).Coefficient * CDbl(.Dam(d).Height)
+				theta = 0.116 * alpha * .Dam(d).Coefficient * .Dam(d).Height
 				rho = 1.0# - (0.034 * .Dam(d).Height)
 				TempFactor = 1.0# + (0.046 * .Reach(f).Temp)
 				Term = 1.0# / (1.0# + (theta * rho * TempFactor))
@@ -324,7 +324,7 @@ Partial Friend Class clsProject
 											' and flow 32 give 0.5 * 4 = 2.
 											Dim Flow = CalcFlowAvg(b, r, f)
 											.Depth.CalcDepth = 0.0#
-											If (Flow > 0.0#) And (.Depth.Exponent > 0) Then .Depth.CalcDepth = Max(0.0#, .Depth.Coefficient * CDbl(Flow ^ .Depth.Exponent))
+											If (Flow > 0.0#) And (.Depth.Exponent > 0) Then .Depth.CalcDepth = Max(0.0#, .Depth.Coefficient * Flow ^ .Depth.Exponent)
 										End If
 										' Depths are listed only when checking is on and the
 										' branch's DepthFlag is set. The list is appended to here,
@@ -380,7 +380,7 @@ Partial Friend Class clsProject
 						' Example: saturation 9 at 90% with scale 1 gives 8.1.
 						.Branch(b).Headwater.DOx.CalcDO = .Branch(b).Headwater.DOSat * .Branch(b).Headwater.DOx.PctSat / 100.0# * .ScaleFactor.DOx.PctSat
 					End If
-					.Branch(b).Headwater.DODef = CDbl(.Branch(b).Headwater.DOSat - .Branch(b).Headwater.DOx.CalcDO * .ScaleFactor.DOx.DOx)
+					.Branch(b).Headwater.DODef = .Branch(b).Headwater.DOSat - .Branch(b).Headwater.DOx.CalcDO * .ScaleFactor.DOx.DOx
 
 					If ProjectData.Errors.DODef.CheckIt Then
 						If .Branch(b).Headwater.DODef < .Errors.DODef.LBound Then .Errors.DODef.ReachList = .Errors.DODef.ReachList & "Branch " & CStr(b) & " headwater, "
@@ -414,7 +414,7 @@ Partial Friend Class clsProject
 										Else
 											.Reach(f).DOx.CalcDO = .Reach(f).DOSat * .Reach(f).DOx.PctSat / 100.0# * .ScaleFactor.DOx.PctSat
 										End If
-										.Reach(f).DoDef = CDbl(.Reach(f).DOSat - .Reach(f).DOx.CalcDO * .ScaleFactor.DOx.DOx)
+										.Reach(f).DoDef = .Reach(f).DOSat - .Reach(f).DOx.CalcDO * .ScaleFactor.DOx.DOx
 										If ProjectData.Errors.DODef.CheckIt Then
 											If .Reach(f).DoDef < .Errors.DODef.LBound Then .Errors.DODef.ReachList = .Errors.DODef.ReachList & CStr(f) & ", "
 										End If
@@ -480,12 +480,12 @@ Partial Friend Class clsProject
 			'StdMethods (20th Ed, pt4500-OC, p4-126)
 			temp = DoTemp + 273.15
 			CalcDoSat = -139.34411 + 157570.1 / temp - 66423080 / (temp ^ 2) + 12438000000 / (temp ^ 3) - 862194900000 / (temp ^ 4)
-			CalcDoSat = CDbl(Math.Exp(CalcDoSat))
+			CalcDoSat = Math.Exp(CalcDoSat)
 		End If
 
 		If ProjectData.DOElevFlag Then
 			' Elevation correction. MSL 1000 gives a factor of about 0.964.
-			frac = (1.0# - 0.00000697 * CDbl(MSL)) ^ 5.167
+			frac = (1.0# - 0.00000697 * MSL) ^ 5.167
 		Else
 			frac = 1.0#
 		End If
