@@ -237,8 +237,7 @@ Partial Friend Class clsProject
 	''' </summary>
 	Public Sub CalcCalZero()
 
-		Dim r = ProjectData.NumReaches
-		For i = 1 To r
+		For i = 1 To ProjectData.NumReaches
 			ProjectData.Reach(i).Calibration.Initialize()
 		Next i
 
