@@ -16,7 +16,7 @@ Partial Friend Class clsProject
     Public Sub CalcElevRm()
 
         Dim rId As Integer
-        Dim t, rm, elv As Double
+        Dim rm, elv As Double
 
         Try
 
@@ -55,20 +55,20 @@ Partial Friend Class clsProject
 
                         End If 'BranchType
 
-                        t = .Branch(i).RMile
+                        rm = .Branch(i).RMile
                         elv = .Branch(i).Elev
 
                         For j As Integer = 1 To .Branch(i).NumReaches
 
                             If .Reach(rId).Type = enumReachType.rtStream Then
                                 ' Only stream reaches add length and scaled elevation change. For
-                                ' example, t = 10 and Length = 2.5 gives RMile 12.5. Point
+                                ' example, rm = 10 and Length = 2.5 gives RMile 12.5. Point
                                 ' features such as junctions, dams and inflows take the value of
                                 ' the reach below them.
-                                .Reach(rId).RMile = t + .Reach(rId).Length
+                                .Reach(rId).RMile = rm + .Reach(rId).Length
                                 .Reach(rId).Elev = elv + .Reach(rId).DeltaElev * .ScaleFactor.DeltaElev
                             Else
-                                .Reach(rId).RMile = t
+                                .Reach(rId).RMile = rm
                                 .Reach(rId).Elev = elv
 
                                 If .Reach(rId).Type = enumReachType.rtBranch Then
@@ -89,7 +89,7 @@ Partial Friend Class clsProject
                             ' Move up one reach. The top reach's river mile and elevation become
                             ' the branch headwater values.
                             If j < .Branch(i).NumReaches Then
-                                t = .Reach(rId).RMile
+                                rm = .Reach(rId).RMile
                                 elv = .Reach(rId).Elev
                                 rId = .Reach(rId).USReach
                             Else
@@ -279,19 +279,19 @@ Partial Friend Class clsProject
             '   ReachNum = position of f within BranchNum
             '   f = current reach number
 
-            Dim i As Double
+            Dim DSFlow As Double
 
             'initialize downstream flow
 
             If ReachNum < .Branch(BranchNum).NumReaches Then
-                i = .Reach(.Reach(f).DSReach).SumFlow
+                DSFlow = .Reach(.Reach(f).DSReach).SumFlow
             Else
                 'at branch outlet, use accum flow of branch (DS flow)
-                i = .Branch(BranchNum).Flow
+                DSFlow = .Branch(BranchNum).Flow
             End If
 
             'then  average these flows
-            Return (.Reach(f).SumFlow + i) / 2.0#
+            Return (.Reach(f).SumFlow + DSFlow) / 2.0#
         End With
     End Function
     ''' <summary>
@@ -338,19 +338,19 @@ Partial Friend Class clsProject
 
         Dim mT As Double
         Dim qT, qR, Fq, c As Double
-        Dim Z As enumReachType
+        Dim ReachType As enumReachType
         Dim BR As Integer
 
         Try
 
             With ProjectData
-                Z = .Reach(f).Type
+                ReachType = .Reach(f).Type
 
                 'initialize pointers  for branch type
                 BR = 0
                 ' Find the branch that enters at this junction. If none matches, BR stays 0 and
                 ' Branch(0) supplies the concentrations.
-                If Z = enumReachType.rtBranch Then
+                If ReachType = enumReachType.rtBranch Then
                     For i As Integer = 1 To .NumBranches
                         If .Branch(i).DSReach = f Then
                             BR = i
@@ -374,9 +374,9 @@ Partial Friend Class clsProject
                 End If
 
                 'initialize flow withdrawl/discharge
-                If Z = enumReachType.rtBranch Then
+                If ReachType = enumReachType.rtBranch Then
                     qR = .Branch(BR).Flow
-                ElseIf Z = enumReachType.rtIntake Or Z = enumReachType.rtDischarge Then
+                ElseIf ReachType = enumReachType.rtIntake Or ReachType = enumReachType.rtDischarge Then
                     qR = .Reach(f).Flow.CalcFlow
                 Else
                     qR = .Reach(f).Flow.CalcFlow * .ScaleFactor.Flow.Flow
@@ -394,7 +394,7 @@ Partial Friend Class clsProject
                 End If
 
                 'set upstream concentration
-                Select Case Z
+                Select Case ReachType
                     Case enumReachType.rtStream, enumReachType.rtDischarge, enumReachType.rtTributary
                         c = .Reach(f).DoDef
 
@@ -413,7 +413,7 @@ Partial Friend Class clsProject
 
                 ' A tributary takes its DO saturation from the nearest stream reach above it. If
                 ' it reaches the top of the branch first, it uses the branch headwater.
-                If Z = enumReachType.rtTributary Then
+                If ReachType = enumReachType.rtTributary Then
                     Dim x As Integer = f
                     Do
                         If .Reach(x).USReach = 0 Then 'multiple headwater branches
@@ -433,7 +433,7 @@ Partial Friend Class clsProject
                 End With
 
                 'set upstream concentration
-                Select Case Z
+                Select Case ReachType
                     Case enumReachType.rtStream, enumReachType.rtDischarge, enumReachType.rtTributary
                         Dim ScaleFactor As Double
 
@@ -441,7 +441,7 @@ Partial Friend Class clsProject
                         ' Discharge concentrations are used as entered. Only stream and tributary
                         ' inputs get the project scale factor. A negative value is reported but
                         ' still mixed in.
-                        If Z = enumReachType.rtDischarge Then ScaleFactor = 1
+                        If ReachType = enumReachType.rtDischarge Then ScaleFactor = 1
                         c = .Reach(f).CBOD * ScaleFactor
                         If c < 0 Then
                             ErrorMsg("rConc is less than zero for CBOD in CalcMassBal", Nothing)
@@ -457,12 +457,12 @@ Partial Friend Class clsProject
                 End If
 
                 'set upstream concentration
-                Select Case Z
+                Select Case ReachType
                     Case enumReachType.rtStream, enumReachType.rtDischarge, enumReachType.rtTributary
                         Dim ScaleFactor As Double
 
                         ScaleFactor = .ScaleFactor.CBOD2
-                        If Z = enumReachType.rtDischarge Then ScaleFactor = 1
+                        If ReachType = enumReachType.rtDischarge Then ScaleFactor = 1
                         c = .Reach(f).CBOD2 * ScaleFactor
                         If c < 0 Then
                             ErrorMsg("rConc is less than zero for CBOD2 in CalcMassBal", Nothing)
@@ -478,12 +478,12 @@ Partial Friend Class clsProject
                 End If
 
                 'set upstream concentration
-                Select Case Z
+                Select Case ReachType
                     Case enumReachType.rtStream, enumReachType.rtDischarge, enumReachType.rtTributary
                         Dim ScaleFactor As Double
 
                         ScaleFactor = .ScaleFactor.NBOD
-                        If Z = enumReachType.rtDischarge Then ScaleFactor = 1
+                        If ReachType = enumReachType.rtDischarge Then ScaleFactor = 1
                         c = .Reach(f).NBOD * ScaleFactor
                         If c < 0 Then
                             ErrorMsg("rConc is less than zero for NBOD in CalcMassBal", Nothing)
@@ -499,12 +499,12 @@ Partial Friend Class clsProject
                 End If
 
                 'set upstream concentration
-                Select Case Z
+                Select Case ReachType
                     Case enumReachType.rtStream, enumReachType.rtDischarge, enumReachType.rtTributary
                         Dim ScaleFactor As Double
 
                         ScaleFactor = .ScaleFactor.NH3
-                        If Z = enumReachType.rtDischarge Then ScaleFactor = 1
+                        If ReachType = enumReachType.rtDischarge Then ScaleFactor = 1
                         c = .Reach(f).NH3 * ScaleFactor
                         If c < 0 Then
                             ErrorMsg("rConc is less than zero for NH3 in CalcMassBal", Nothing)
@@ -520,12 +520,12 @@ Partial Friend Class clsProject
                 End If
 
                 'set upstream concentration
-                Select Case Z
+                Select Case ReachType
                     Case enumReachType.rtStream, enumReachType.rtDischarge, enumReachType.rtTributary
                         Dim ScaleFactor As Double
 
                         ScaleFactor = .ScaleFactor.Substance
-                        If Z = enumReachType.rtDischarge Then ScaleFactor = 1
+                        If ReachType = enumReachType.rtDischarge Then ScaleFactor = 1
                         c = .Reach(f).Substance * ScaleFactor
                         If c < 0 Then
                             ErrorMsg("rConc is less than zero for Substance in CalcMassBal", Nothing)

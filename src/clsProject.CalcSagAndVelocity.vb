@@ -420,7 +420,7 @@ Partial Friend Class clsProject
     Public Sub CalcTemp()
         'Calculates temperatures for all reaches
 
-        Dim BrNum As Integer
+        Dim BranchType As Integer
         Dim r As Integer
         Dim rUS As Integer
         Dim rX As Integer
@@ -428,10 +428,10 @@ Partial Friend Class clsProject
         Try
             With ProjectData
                 'Calc temp for remainder of system - BRANCHES LAST
-                For BrNum = enumBranchType.btIntake To enumBranchType.btMainStream Step -1
+                For BranchType = enumBranchType.btIntake To enumBranchType.btMainStream Step -1
 
                     For r = 1 To .NumBranches
-                        If .Branch(r).Type = BrNum Then
+                        If .Branch(r).Type = BranchType Then
 
                             rUS = .Branch(r).USReach
                             For rX = 1 To .Branch(r).NumReaches
@@ -472,7 +472,7 @@ Partial Friend Class clsProject
                             Next 'reaches in branch
                         End If
                     Next r ' branch
-                Next 'BrNum
+                Next 'BranchType
             End With
         Catch ex As Exception
             ErrorMsg("", ex)

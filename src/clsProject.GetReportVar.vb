@@ -7,14 +7,14 @@ Partial Friend Class clsProject
     ''' </summary>
     Friend Function GetReportVar(VarNum As enumReportVars, Optional ReachNum As Integer = 0, Optional BranchNum As Integer = 0) As String
         Dim Var$ = ""
-        Dim kSOD, BOD12, NH3Spec, CCC_Spec, CMC_Spec As Double
+        Dim ReachSOD, CMC_Absent, CCC_Absent, CCC_Present, CMC_Present As Double
         Dim BranchNumber = CalcBN(ReachNum)
 
         Select Case VarNum
             ' The four toxicity values are computed only for cells from CCC_Present through
             ' NH3Violation, so this relies on the enum order. For every other cell they stay 0.
             Case enumReportVars.CCC_Present To enumReportVars.NH3Violation
-                CalcTox1999(ReachNum, CCC_Spec, NH3Spec, CMC_Spec, BOD12)
+                CalcTox1999(ReachNum, CCC_Present, CCC_Absent, CMC_Present, CMC_Absent)
         End Select
 
         If ReachNum <> 0 Then
@@ -23,15 +23,15 @@ Partial Friend Class clsProject
                 ' KSubstance cells read ProjectData.xReach, and this call fills it for this reach.
                 CalcRates(ReachNum, enumCalcRatesType.FlowThru)
 
-                ' kSOD is computed only when the SOD cell is asked for. With the branch depth flag
+                ' ReachSOD is computed only when the SOD cell is asked for. With the branch depth flag
                 ' off it stays 0, and the SOD case gates it on the same flag.
                 If VarNum = enumReportVars.SOD Then
                     If ProjectData.Branch(BranchNumber).DepthFlag = True Then
                         ' Example: KSOD 2.0, CalcDepth 6.56 and depth scale 1 give 2.0 / (6.56 /
                         ' 3.28) = 1.0.
-                        kSOD = ProjectData.xReach.KSOD / (.Depth.CalcDepth * ProjectData.ScaleFactor.Depth / 3.28)
+                        ReachSOD = ProjectData.xReach.KSOD / (.Depth.CalcDepth * ProjectData.ScaleFactor.Depth / 3.28)
                     Else
-                        kSOD = 0
+                        ReachSOD = 0
                     End If
                 End If
 
@@ -128,7 +128,7 @@ Partial Friend Class clsProject
                     Case enumReportVars.ReaerationEqn : Var = IIf(.K2.Type = enumInputType.itInput, "Fixed", ReaerationEqnDesc(ProjectData.Branch(BranchNumber).ReaerationEqn))
                     Case enumReportVars.K2 : Var = ProjectData.xReach.K2.CalcK2
                     Case enumReportVars.KSOD : Var = OnOff(ProjectData.SODFlag, ProjectData.xReach.KSOD)
-                    Case enumReportVars.SOD : Var = OnOff(ProjectData.Branch(BranchNumber).DepthFlag, kSOD)
+                    Case enumReportVars.SOD : Var = OnOff(ProjectData.Branch(BranchNumber).DepthFlag, ReachSOD)
                     Case enumReportVars.BotFrac : Var = OnOff(ProjectData.SODFlag, .BotFrac * ProjectData.ScaleFactor.BotFrac)
                     Case enumReportVars.KPR : Var = OnOff(ProjectData.NetPRFlag, ProjectData.xReach.KPR)
                     Case enumReportVars.DoDefCBOD : Var = .DoDefPart.CBOD
@@ -155,13 +155,13 @@ Partial Friend Class clsProject
                     ' The test is strictly less than, so a minimum DO equal to the standard is not
                     ' reported.
                     Case enumReportVars.DoViolation : Var = IIf(.DoMin < .DoStd.CalcMinDO, "Yes", Dashes)
-                    Case enumReportVars.CCC_Present : Var = CCC_Spec
-                    Case enumReportVars.CCC_Absent : Var = NH3Spec
-                    Case enumReportVars.CMC_Present : Var = CMC_Spec
-                    Case enumReportVars.CMC_Absent : Var = BOD12
+                    Case enumReportVars.CCC_Present : Var = CCC_Present
+                    Case enumReportVars.CCC_Absent : Var = CCC_Absent
+                    Case enumReportVars.CMC_Present : Var = CMC_Present
+                    Case enumReportVars.CMC_Absent : Var = CMC_Absent
                     ' NH3 is compared with the smallest of the four toxicity values. A tie is not
                     ' a violation.
-                    Case enumReportVars.NH3Violation : Var = IIf(.xNH3 > Min(CCC_Spec, NH3Spec, CMC_Spec, BOD12), "Yes", Dashes)
+                    Case enumReportVars.NH3Violation : Var = IIf(.xNH3 > Min(CCC_Present, CCC_Absent, CMC_Present, CMC_Absent), "Yes", Dashes)
                     Case Else : Var = Dashes
                 End Select
 
