@@ -139,366 +139,366 @@ Partial Friend Class clsProject
                         Case enumReports.StructureInput
                             strTitle = "Model Reach Structure"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(3) = True
-                            Show(5) = True
-                            Show(6) = True
-                            Show(11) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachType) = True
+                            Show(enumReportVars.RMile) = True
+                            Show(enumReportVars.Elev) = True
+                            Show(enumReportVars.SumArea) = True
 
                         Case enumReports.GeometryInput
                             strTitle = "Stream Geometry"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(4) = True
-                            Show(7) = True
-                            Show(8) = True
-                            Show(9) = True
-                            Show(10) = True
-                            Show(12) = True
-                            Show(13) = True
-                            Show(14) = True
-                            Show(15) = True
-                            Show(16) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachTypeShort) = True
+                            Show(enumReportVars.Length) = True
+                            Show(enumReportVars.DeltaElev) = True
+                            Show(enumReportVars.Slope) = True
+                            Show(enumReportVars.Area) = True
+                            Show(enumReportVars.DepthFixed) = True
+                            Show(enumReportVars.DepthCoef) = True
+                            Show(enumReportVars.DepthExp) = True
+                            Show(enumReportVars.DepthType) = True
+                            Show(enumReportVars.DepthUsed) = True
 
                         Case enumReports.FlowInput
                             strTitle = "Stream Flow & Velocity"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(4) = True
-                            Show(17) = True
-                            Show(18) = True
-                            Show(19) = True
-                            Show(20) = True
-                            Show(22) = True
-                            Show(23) = True
-                            Show(24) = True
-                            Show(25) = True
-                            Show(26) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachTypeShort) = True
+                            Show(enumReportVars.FlowFixed) = True
+                            Show(enumReportVars.FlowFactor) = True
+                            Show(enumReportVars.FlowType) = True
+                            Show(enumReportVars.FlowUsed) = True
+                            Show(enumReportVars.VelocityFixed) = True
+                            Show(enumReportVars.VelocityCoef) = True
+                            Show(enumReportVars.VelocityExp) = True
+                            Show(enumReportVars.VelocityType) = True
+                            Show(enumReportVars.VelocityUsed) = True
 
                         Case enumReports.DecayInput
                             strTitle = "Rates: BOD, TNH3, Arbitrary Substance (Base e at 20°C)"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(3) = True
-                            Show(27) = True
-                            Show(38) = True
-                            Show(39) = .CBOD2Flag
-                            Show(40) = True
-                            Show(41) = .ToxicFlag
-                            Show(42) = .Substance.Flag
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachType) = True
+                            Show(enumReportVars.TempInput) = True
+                            Show(enumReportVars.K1dInput) = True
+                            Show(enumReportVars.KCBOD2Input) = .CBOD2Flag
+                            Show(enumReportVars.K3dInput) = True
+                            Show(enumReportVars.KNH3Input) = .ToxicFlag
+                            Show(enumReportVars.KSubstanceInput) = .Substance.Flag
                         Case enumReports.ReaerationInput
                             strTitle = "Rates: Reaeration, SOD, Net P/R (Base e at 20°C)"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(4) = True
-                            Show(27) = True
-                            Show(50) = .SODFlag 'SOD rate
-                            Show(49) = .SODFlag 'SOD, 20C
-                            Show(51) = .NetPRFlag 'NetP/R
-                            Show(44) = True
-                            Show(45) = True
-                            Show(48) = True
-                            Show(43) = True
-                            Show(46) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachTypeShort) = True
+                            Show(enumReportVars.TempInput) = True
+                            Show(enumReportVars.BotFracInput) = .SODFlag 'SOD rate
+                            Show(enumReportVars.KSODInput) = .SODFlag 'SOD, 20C
+                            Show(enumReportVars.KPRInput) = .NetPRFlag 'NetP/R
+                            Show(enumReportVars.K2Fixed) = True
+                            Show(enumReportVars.K2Coef) = True
+                            Show(enumReportVars.DepthOn) = True
+                            Show(enumReportVars.ReaerationEqn) = True
+                            Show(enumReportVars.K2Used) = True
                         Case enumReports.WaterQualityInput
                             strTitle = "Water Quality Input"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(4) = True
-                            Show(27) = True
-                            Show(33) = True
-                            Show(34) = .CBOD2Flag
-                            Show(35) = True
-                            Show(29) = True
-                            Show(30) = True
-                            Show(31) = True
-                            Show(32) = True
-                            Show(28) = True
-                            Show(36) = .ToxicFlag
-                            Show(37) = .Substance.Flag
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachTypeShort) = True
+                            Show(enumReportVars.TempInput) = True
+                            Show(enumReportVars.CBODInput) = True
+                            Show(enumReportVars.CBOD2Input) = .CBOD2Flag
+                            Show(enumReportVars.NBODInput) = True
+                            Show(enumReportVars.DoFixed) = True
+                            Show(enumReportVars.DoPctSatInput) = True
+                            Show(enumReportVars.DoType) = True
+                            Show(enumReportVars.DoUsed) = True
+                            Show(enumReportVars.pHInput) = True
+                            Show(enumReportVars.NH3Input) = .ToxicFlag
+                            Show(enumReportVars.SubstanceInput) = .Substance.Flag
 
                         Case enumReports.IntakesDischargesInput
                             strTitle = "Water Intake & Wastewater Discharge Summary"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(3) = True
-                            Show(21) = True
-                            Show(33) = True
-                            Show(34) = .CBOD2Flag
-                            Show(35) = True
-                            Show(32) = True
-                            Show(36) = .ToxicFlag
-                            Show(37) = .Substance.Flag
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachType) = True
+                            Show(enumReportVars.FlowUsedMgd) = True
+                            Show(enumReportVars.CBODInput) = True
+                            Show(enumReportVars.CBOD2Input) = .CBOD2Flag
+                            Show(enumReportVars.NBODInput) = True
+                            Show(enumReportVars.DoUsed) = True
+                            Show(enumReportVars.NH3Input) = .ToxicFlag
+                            Show(enumReportVars.SubstanceInput) = .Substance.Flag
 
                         Case enumReports.AllDataInput
                             strTitle = "All Input Data"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(3) = True
-                            Show(27) = True
-                            Show(5) = True
-                            Show(6) = True
-                            Show(11) = True
-                            Show(7) = True
-                            Show(8) = True
-                            Show(9) = True
-                            Show(10) = True
-                            Show(12) = True
-                            Show(13) = True
-                            Show(14) = True
-                            Show(15) = True
-                            Show(16) = True
-                            Show(17) = True
-                            Show(18) = True
-                            Show(19) = True
-                            Show(20) = True
-                            Show(22) = True
-                            Show(23) = True
-                            Show(24) = True
-                            Show(25) = True
-                            Show(26) = True
-                            Show(38) = True
-                            Show(39) = .CBOD2Flag
-                            Show(40) = True
-                            Show(41) = .ToxicFlag
-                            Show(42) = .Substance.Flag
-                            Show(50) = .SODFlag 'SOD rate
-                            Show(49) = .SODFlag  'SOD, 20C
-                            Show(51) = .NetPRFlag 'NetP/R
-                            Show(44) = True
-                            Show(45) = True
-                            Show(48) = True
-                            Show(43) = True
-                            Show(46) = True
-                            Show(33) = True
-                            Show(34) = .CBOD2Flag
-                            Show(35) = True
-                            Show(29) = True
-                            Show(30) = True
-                            Show(31) = True
-                            Show(32) = True
-                            Show(28) = True
-                            Show(36) = .ToxicFlag
-                            Show(37) = .Substance.Flag
-                            Show(21) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachType) = True
+                            Show(enumReportVars.TempInput) = True
+                            Show(enumReportVars.RMile) = True
+                            Show(enumReportVars.Elev) = True
+                            Show(enumReportVars.SumArea) = True
+                            Show(enumReportVars.Length) = True
+                            Show(enumReportVars.DeltaElev) = True
+                            Show(enumReportVars.Slope) = True
+                            Show(enumReportVars.Area) = True
+                            Show(enumReportVars.DepthFixed) = True
+                            Show(enumReportVars.DepthCoef) = True
+                            Show(enumReportVars.DepthExp) = True
+                            Show(enumReportVars.DepthType) = True
+                            Show(enumReportVars.DepthUsed) = True
+                            Show(enumReportVars.FlowFixed) = True
+                            Show(enumReportVars.FlowFactor) = True
+                            Show(enumReportVars.FlowType) = True
+                            Show(enumReportVars.FlowUsed) = True
+                            Show(enumReportVars.VelocityFixed) = True
+                            Show(enumReportVars.VelocityCoef) = True
+                            Show(enumReportVars.VelocityExp) = True
+                            Show(enumReportVars.VelocityType) = True
+                            Show(enumReportVars.VelocityUsed) = True
+                            Show(enumReportVars.K1dInput) = True
+                            Show(enumReportVars.KCBOD2Input) = .CBOD2Flag
+                            Show(enumReportVars.K3dInput) = True
+                            Show(enumReportVars.KNH3Input) = .ToxicFlag
+                            Show(enumReportVars.KSubstanceInput) = .Substance.Flag
+                            Show(enumReportVars.BotFracInput) = .SODFlag 'SOD rate
+                            Show(enumReportVars.KSODInput) = .SODFlag  'SOD, 20C
+                            Show(enumReportVars.KPRInput) = .NetPRFlag 'NetP/R
+                            Show(enumReportVars.K2Fixed) = True
+                            Show(enumReportVars.K2Coef) = True
+                            Show(enumReportVars.DepthOn) = True
+                            Show(enumReportVars.ReaerationEqn) = True
+                            Show(enumReportVars.K2Used) = True
+                            Show(enumReportVars.CBODInput) = True
+                            Show(enumReportVars.CBOD2Input) = .CBOD2Flag
+                            Show(enumReportVars.NBODInput) = True
+                            Show(enumReportVars.DoFixed) = True
+                            Show(enumReportVars.DoPctSatInput) = True
+                            Show(enumReportVars.DoType) = True
+                            Show(enumReportVars.DoUsed) = True
+                            Show(enumReportVars.pHInput) = True
+                            Show(enumReportVars.NH3Input) = .ToxicFlag
+                            Show(enumReportVars.SubstanceInput) = .Substance.Flag
+                            Show(enumReportVars.FlowUsedMgd) = True
 
                         Case enumReports.CalibrationInput
                             strTitle = "Calibration Data"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(4) = True
-                            For I As Integer = 89 To 101
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachTypeShort) = True
+                            For I As Integer = enumReportVars.CalibrationDepth To enumReportVars.CalibrationpH
                                 Show(I) = True
                             Next I
-                            Show(97) = .CBOD2Flag
-                            Show(99) = .ToxicFlag
-                            Show(100) = .Substance.Flag
+                            Show(enumReportVars.CalibrationCBOD2) = .CBOD2Flag
+                            Show(enumReportVars.CalibrationNH3) = .ToxicFlag
+                            Show(enumReportVars.CalibrationSubstance) = .Substance.Flag
 
                         Case enumReports.CalculatedReachRpt
                             strTitle = "Calculated Reach Results"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(4) = True
-                            Show(61) = True
-                            Show(63) = True
-                            Show(64) = True
-                            Show(67) = True
-                            Show(68) = .CBOD2Flag
-                            Show(69) = True
-                            Show(70) = .ToxicFlag
-                            Show(71) = .Substance.Flag
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachTypeShort) = True
+                            Show(enumReportVars.DOx) = True
+                            Show(enumReportVars.DoMin) = True
+                            Show(enumReportVars.DoMinRMile) = True
+                            Show(enumReportVars.CBOD) = True
+                            Show(enumReportVars.CBOD2) = .CBOD2Flag
+                            Show(enumReportVars.NBOD) = True
+                            Show(enumReportVars.NH3) = .ToxicFlag
+                            Show(enumReportVars.Substance) = .Substance.Flag
 
                         Case enumReports.WastewaterRpt
                             strTitle = "Wastewater Discharge Summary"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(21) = True
-                            Show(33) = True
-                            Show(34) = .CBOD2Flag
-                            Show(35) = True
-                            Show(32) = True
-                            Show(36) = .ToxicFlag
-                            Show(37) = .Substance.Flag
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.FlowUsedMgd) = True
+                            Show(enumReportVars.CBODInput) = True
+                            Show(enumReportVars.CBOD2Input) = .CBOD2Flag
+                            Show(enumReportVars.NBODInput) = True
+                            Show(enumReportVars.DoUsed) = True
+                            Show(enumReportVars.NH3Input) = .ToxicFlag
+                            Show(enumReportVars.SubstanceInput) = .Substance.Flag
 
                         Case enumReports.ProcessedReachRpt
                             strTitle = "Processed Reach Data"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(4) = True
-                            Show(55) = True
-                            Show(56) = True
-                            Show(57) = True
-                            Show(58) = True
-                            Show(59) = True
-                            Show(72) = True
-                            Show(74) = True
-                            Show(78) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachTypeShort) = True
+                            Show(enumReportVars.SumFlow) = True
+                            Show(enumReportVars.Velocity) = True
+                            Show(enumReportVars.Tot) = True
+                            Show(enumReportVars.SumTot) = True
+                            Show(enumReportVars.Temp) = True
+                            Show(enumReportVars.K1d) = True
+                            Show(enumReportVars.K3d) = True
+                            Show(enumReportVars.K2) = True
                         Case enumReports.DecayRatesRpt
                             strTitle = "Rates: BOD, TNH3, Arbitrary Substance (Base e at T °C)"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(4) = True
-                            Show(59) = True
-                            Show(72) = True
-                            Show(73) = .CBOD2Flag
-                            Show(74) = True
-                            Show(75) = .ToxicFlag
-                            Show(76) = .ToxicFlag
-                            Show(77) = .Substance.Flag
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachTypeShort) = True
+                            Show(enumReportVars.Temp) = True
+                            Show(enumReportVars.K1d) = True
+                            Show(enumReportVars.KCBOD2) = .CBOD2Flag
+                            Show(enumReportVars.K3d) = True
+                            Show(enumReportVars.NH3Inhibit) = .ToxicFlag
+                            Show(enumReportVars.KNH3) = .ToxicFlag
+                            Show(enumReportVars.KSubstance) = .Substance.Flag
                         Case enumReports.ReaerationRpt
                             strTitle = "Rates: Reaeration, SOD, Net P/R (Base e at T °C)"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(4) = True
-                            Show(59) = True 'Base theta temperature
-                            Show(82) = .NetPRFlag
-                            Show(81) = .SODFlag
-                            Show(79) = .SODFlag
-                            Show(52) = True
-                            Show(80) = .SODFlag
-                            Show(43) = True
-                            Show(78) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachTypeShort) = True
+                            Show(enumReportVars.Temp) = True 'Base theta temperature
+                            Show(enumReportVars.KPR) = .NetPRFlag
+                            Show(enumReportVars.BotFrac) = .SODFlag
+                            Show(enumReportVars.KSOD) = .SODFlag
+                            Show(enumReportVars.Depth) = True
+                            Show(enumReportVars.SOD) = .SODFlag
+                            Show(enumReportVars.ReaerationEqn) = True
+                            Show(enumReportVars.K2) = True
                         Case enumReports.AmmoniaRpt
                             strTitle = "Ammonia Toxicity Results"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(4) = True
-                            Show(59) = True
-                            Show(60) = True
-                            Show(70) = True
-                            Show(105) = True
-                            Show(106) = True
-                            Show(107) = True
-                            Show(108) = True
-                            Show(109) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachTypeShort) = True
+                            Show(enumReportVars.Temp) = True
+                            Show(enumReportVars.pH) = True
+                            Show(enumReportVars.NH3) = True
+                            Show(enumReportVars.CCC_Present) = True
+                            Show(enumReportVars.CCC_Absent) = True
+                            Show(enumReportVars.CMC_Present) = True
+                            Show(enumReportVars.CMC_Absent) = True
+                            Show(enumReportVars.NH3Violation) = True
                         Case enumReports.DoSummaryRpt
                             strTitle = "Dissolved Oxygen Summary"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(4) = True
-                            Show(61) = True
-                            Show(62) = True
-                            Show(63) = True
-                            Show(64) = True
-                            Show(65) = True
-                            Show(66) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachTypeShort) = True
+                            Show(enumReportVars.DOx) = True
+                            Show(enumReportVars.DoDef) = True
+                            Show(enumReportVars.DoMin) = True
+                            Show(enumReportVars.DoMinRMile) = True
+                            Show(enumReportVars.DoSat) = True
+                            Show(enumReportVars.DoPctSat) = True
                             ' Only one of the two standard columns is shown: 103 for the
                             ' natural-DO standard, 102 for every other type.
-                            If .DOStd.Type = enumDOStd.doNatural Then Show(103) = True Else Show(102) = True
-                            Show(104) = True
+                            If .DOStd.Type = enumDOStd.doNatural Then Show(enumReportVars.DoStdNatural) = True Else Show(enumReportVars.DoStd) = True
+                            Show(enumReportVars.DoViolation) = True
 
                         Case enumReports.Geometry 'Legacy (pre-1.3) report
                             strTitle = "Stream Geometry"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(3) = True
-                            Show(5) = True
-                            Show(52) = True
-                            Show(53) = True
-                            Show(10) = True
-                            Show(11) = True
-                            Show(9) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachType) = True
+                            Show(enumReportVars.RMile) = True
+                            Show(enumReportVars.Depth) = True
+                            Show(enumReportVars.Width) = True
+                            Show(enumReportVars.Area) = True
+                            Show(enumReportVars.SumArea) = True
+                            Show(enumReportVars.Slope) = True
                         Case enumReports.Hydraulics 'Legacy (pre-1.3) report
-                            Show(0) = True
-                            Show(1) = True
-                            Show(3) = True
-                            Show(5) = True
-                            Show(55) = True
-                            Show(56) = True
-                            Show(57) = True
-                            Show(58) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachType) = True
+                            Show(enumReportVars.RMile) = True
+                            Show(enumReportVars.SumFlow) = True
+                            Show(enumReportVars.Velocity) = True
+                            Show(enumReportVars.Tot) = True
+                            Show(enumReportVars.SumTot) = True
                         Case enumReports.WaterQuality 'Legacy (pre-1.3) report
-                            Show(0) = True
-                            Show(1) = True
-                            Show(3) = True
-                            Show(5) = True
-                            Show(59) = True
-                            Show(61) = True
-                            Show(67) = True
-                            Show(68) = .CBOD2Flag
-                            Show(69) = True
-                            Show(70) = .ToxicFlag
-                            Show(71) = .Substance.Flag
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachType) = True
+                            Show(enumReportVars.RMile) = True
+                            Show(enumReportVars.Temp) = True
+                            Show(enumReportVars.DOx) = True
+                            Show(enumReportVars.CBOD) = True
+                            Show(enumReportVars.CBOD2) = .CBOD2Flag
+                            Show(enumReportVars.NBOD) = True
+                            Show(enumReportVars.NH3) = .ToxicFlag
+                            Show(enumReportVars.Substance) = .Substance.Flag
 
                         Case enumReports.DoSummary 'Legacy (1.3) report
-                            Show(0) = True
-                            Show(1) = True
-                            Show(3) = True
-                            Show(5) = True
-                            Show(61) = True
-                            Show(62) = True
-                            Show(63) = True
-                            Show(64) = True
-                            Show(65) = True
-                            Show(66) = True
-                            If .DOStd.Type = enumDOStd.doNatural Then Show(103) = True Else Show(102) = True
-                            Show(104) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachType) = True
+                            Show(enumReportVars.RMile) = True
+                            Show(enumReportVars.DOx) = True
+                            Show(enumReportVars.DoDef) = True
+                            Show(enumReportVars.DoMin) = True
+                            Show(enumReportVars.DoMinRMile) = True
+                            Show(enumReportVars.DoSat) = True
+                            Show(enumReportVars.DoPctSat) = True
+                            If .DOStd.Type = enumDOStd.doNatural Then Show(enumReportVars.DoStdNatural) = True Else Show(enumReportVars.DoStd) = True
+                            Show(enumReportVars.DoViolation) = True
                         Case enumReports.DecayRates
-                            Show(0) = True
-                            Show(1) = True
-                            Show(3) = True
-                            Show(59) = True 'Base theta temperature
-                            Show(72) = True
-                            Show(73) = .CBOD2Flag
-                            Show(74) = True
-                            Show(75) = .ToxicFlag
-                            Show(76) = .ToxicFlag
-                            Show(77) = .Substance.Flag
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachType) = True
+                            Show(enumReportVars.Temp) = True 'Base theta temperature
+                            Show(enumReportVars.K1d) = True
+                            Show(enumReportVars.KCBOD2) = .CBOD2Flag
+                            Show(enumReportVars.K3d) = True
+                            Show(enumReportVars.NH3Inhibit) = .ToxicFlag
+                            Show(enumReportVars.KNH3) = .ToxicFlag
+                            Show(enumReportVars.KSubstance) = .Substance.Flag
                         Case enumReports.Reaeration
-                            Show(0) = True
-                            Show(1) = True
-                            Show(3) = True
-                            Show(59) = True 'Base theta temperature
-                            Show(43) = True
-                            Show(78) = True
-                            Show(79) = .SODFlag
-                            Show(80) = .SODFlag
-                            Show(81) = .SODFlag
-                            Show(82) = .NetPRFlag
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachType) = True
+                            Show(enumReportVars.Temp) = True 'Base theta temperature
+                            Show(enumReportVars.ReaerationEqn) = True
+                            Show(enumReportVars.K2) = True
+                            Show(enumReportVars.KSOD) = .SODFlag
+                            Show(enumReportVars.SOD) = .SODFlag
+                            Show(enumReportVars.BotFrac) = .SODFlag
+                            Show(enumReportVars.KPR) = .NetPRFlag
                         Case enumReports.Ammonia
-                            Show(0) = True
-                            Show(1) = True
-                            Show(3) = True
-                            Show(59) = True
-                            Show(70) = True
-                            Show(60) = True
-                            Show(105) = True
-                            Show(106) = True
-                            Show(107) = True
-                            Show(108) = True
-                            Show(109) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachType) = True
+                            Show(enumReportVars.Temp) = True
+                            Show(enumReportVars.NH3) = True
+                            Show(enumReportVars.pH) = True
+                            Show(enumReportVars.CCC_Present) = True
+                            Show(enumReportVars.CCC_Absent) = True
+                            Show(enumReportVars.CMC_Present) = True
+                            Show(enumReportVars.CMC_Absent) = True
+                            Show(enumReportVars.NH3Violation) = True
                         Case enumReports.DoDefPart
                             strTitle = "Dissolved Oxygen Deficit Partition"
 
-                            Show(0) = True
-                            Show(1) = True
-                            Show(3) = True
-                            Show(61) = True
-                            Show(65) = True
-                            Show(62) = True
-                            Show(83) = True
-                            Show(84) = .CBOD2Flag
-                            Show(85) = True
-                            Show(86) = True
-                            Show(87) = True
-                            Show(88) = True
+                            Show(enumReportVars.ReachNum) = True
+                            Show(enumReportVars.ReachName) = True
+                            Show(enumReportVars.ReachType) = True
+                            Show(enumReportVars.DOx) = True
+                            Show(enumReportVars.DoSat) = True
+                            Show(enumReportVars.DoDef) = True
+                            Show(enumReportVars.DoDefCBOD) = True
+                            Show(enumReportVars.DoDefCBOD2) = .CBOD2Flag
+                            Show(enumReportVars.DoDefNBOD) = True
+                            Show(enumReportVars.DoDefReaeration) = True
+                            Show(enumReportVars.DoDefSOD) = True
+                            Show(enumReportVars.DoDefNetPR) = True
 
                         Case enumReports.Custom
                             strTitle = "Custom Table"
@@ -507,7 +507,7 @@ Partial Friend Class clsProject
                                 Select Case I
                                     ' Only column ids 0 to 11 and 52 to 109 can be picked for a
                                     ' custom table; ids 12 to 51 always stay off here.
-                                    Case 0 To 11, 52 To 109
+                                    Case enumReportVars.ReachNum To enumReportVars.ComputedDO14, enumReportVars.CBODu To enumReportVars.ToxLimit
                                         ' Each choice is stored under the heading text from
                                         ' GetReportHdg, so renaming a heading makes older saved
                                         ' choices fall back to "True", as the list shows. The

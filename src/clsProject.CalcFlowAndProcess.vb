@@ -24,13 +24,13 @@ Partial Friend Class clsProject
                 ' Branch types are walked in ascending order, mainstem first. A junction reach
                 ' hands its river mile and elevation to the joining branch before that branch's
                 ' own, higher type is reached.
-                For BranchType As enumBranchType = enumBranchType.btMainStem To 11
+                For BranchType As enumBranchType = enumBranchType.btMainStem To enumBranchType.btSubBranchMax
 
                 For i As Integer = 1 To .NumBranches
                     If .Branch(i).Type = BranchType Then
 
                         'Get upstream reach of branch....
-                        If BranchType = 0 Then
+                        If BranchType = enumBranchType.btMainStem Then
                             For j As Integer = 1 To .NumReaches
                                 If .Reach(j).DSReach = EOM Then
                                     rId = j
@@ -126,7 +126,7 @@ Partial Friend Class clsProject
                 For i As Integer = 1 To .NumBranches
 
                     'calculate flow at headwater of branch....
-                    If .Branch(i).Headwater.Flow.Type = 0 Then
+                    If .Branch(i).Headwater.Flow.Type = enumInputType.itInput Then
                         ' Flow.Type 0 means the entered flow is used directly. Any other type
                         ' treats Factor as a yield per unit area, multiplied by the scaled
                         ' drainage area.
@@ -145,7 +145,7 @@ Partial Friend Class clsProject
                 For r As Integer = 1 To .NumReaches
                     Select Case .Reach(r).Type
                         Case enumReachType.rtStream, enumReachType.rtTributary
-                            If .Reach(r).Flow.Type = 0 Then
+                            If .Reach(r).Flow.Type = enumInputType.itInput Then
                                 .Reach(r).Flow.CalcFlow = .Reach(r).Flow.Flow
                             Else
                                 .Reach(r).Flow.CalcFlow = .Reach(r).Flow.Factor * .ScaleFactor.Flow.Factor * .Reach(r).Area * .ScaleFactor.Area
@@ -175,7 +175,7 @@ Partial Friend Class clsProject
                 '   We calculate flow starting within lower last branch and work back
                 '   toward mainstem.
 
-                For BranchType As Integer = 11 To 0 Step -1
+                For BranchType As Integer = enumBranchType.btIntake To enumBranchType.btMainStream Step -1
                     ' Branch types run from 11 down to 0 so that a side branch's outlet flow
                     ' (Branch.Flow) is already totalled before the branch it joins reaches that
                     ' junction reach. Reversing the order would add a stale or zero flow at each
@@ -574,7 +574,7 @@ Partial Friend Class clsProject
                 Next
 
                 'Get branch type counts
-                For BranchType As Integer = 0 To 11
+                For BranchType As Integer = enumBranchType.btMainStream To enumBranchType.btIntake
                     For Branch As Integer = 1 To .NumBranches
                         With .Branch(Branch)
                             If .Type = BranchType Then
@@ -628,20 +628,20 @@ Partial Friend Class clsProject
                     MsgVar &= vbCr & "First branch's downstream reach is not EOM."
                 End If
 
-                If .NumBranchType(0) <> 1 Then
+                If .NumBranchType(enumBranchType.btMainStem) <> 1 Then
                     MsgVar &= vbCr & "There can only be one mainstem branch."
                     GeoVar = True
                 End If
 
 
-                If .NumBranches = 1 And .NumReachType(5) <> 0 Then
+                If .NumBranches = 1 And .NumReachType(enumReachType.rtBranch) <> 0 Then
                     GeoVar = True
                     MsgVar &= vbCr & "In a single branch model there should be no 'Branch Junction' reaches."
                 End If
 
                 ' Each branch other than the mainstem joins at exactly one junction reach (type
                 ' 5). For example, 3 branches need 2 junction reaches.
-                If .NumBranches <> .NumReachType(5) + 1 Then
+                If .NumBranches <> .NumReachType(enumReachType.rtBranch) + 1 Then
                     GeoVar = True
                     MsgVar &= vbCr & "There is a inconsistency between the number of branches and the number of 'Branch Junction' reaches."
                 End If
@@ -715,7 +715,7 @@ Partial Friend Class clsProject
                         End If
 
                     Next
-                    If .NumDams <> .NumReachType(6) Then
+                    If .NumDams <> .NumReachType(enumReachType.rtDam) Then
                         GeoVar = True
                         MsgVar &= vbCr & "Number of dam reaches is inconsistent with number of dams found in model."
                     End If
@@ -864,7 +864,7 @@ SkipCBOD:
                             If .Tot > 0 Then
                                 .DETot = .DeltaElev * ProjectData.ScaleFactor.DeltaElev / .Tot
                             End If
-                            If .K2.Type = 0 Then
+                            If .K2.Type = enumInputType.itInput Then
                                 .K2.CalcK2 = .K2.K2
                             Else
                                 'calculate reaeration--except for ct=1,2 for stream part of NH3 inhibition calc

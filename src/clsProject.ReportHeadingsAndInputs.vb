@@ -508,13 +508,13 @@ Partial Friend Class clsProject
             ' format chosen here decides the final look.
             If IsNumeric(strRval) Then
                 Select Case VarNum
-                    ' Case ranges such as 38 To 51 and 72 To 82 are matched against the underlying
+                    ' Case ranges such as K1dInput To KPRInput and K1d To KPR are matched against the underlying
                     ' integer values of enumReportVars, not against names. Reordering or inserting
                     ' enum members moves which variables fall into these ranges and get three
                     ' decimals.
                     Case enumReportVars.Tot, enumReportVars.SumTot, enumReportVars.Length, enumReportVars.Slope, enumReportVars.FlowFactor,
                          enumReportVars.VelocityCoef, enumReportVars.VelocityExp, enumReportVars.DepthCoef, enumReportVars.DepthExp,
-                         38 To 51, 72 To 82
+                         enumReportVars.K1dInput To enumReportVars.KPRInput, enumReportVars.K1d To enumReportVars.KPR
                         ' Three decimals, for example 0.5 shows as "0.500".
                         strRval = String.Format("{0:0.000}", CDbl(strRval))
                     Case enumReportVars.SubstanceInput, enumReportVars.Substance
