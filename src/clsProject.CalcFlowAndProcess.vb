@@ -16,7 +16,7 @@ Partial Friend Class clsProject
     Public Sub CalcElevRm()
 
         Dim rId As Integer
-        Dim t, rm, elv As Double
+        Dim rm, elv As Double
 
         Try
 
@@ -24,13 +24,13 @@ Partial Friend Class clsProject
                 ' Branch types are walked in ascending order, mainstem first. A junction reach
                 ' hands its river mile and elevation to the joining branch before that branch's
                 ' own, higher type is reached.
-                For BranchType As enumBranchType = enumBranchType.btMainStem To 11
+                For BranchType As enumBranchType = enumBranchType.btMainStem To enumBranchType.btSubBranchMax
 
                 For i As Integer = 1 To .NumBranches
                     If .Branch(i).Type = BranchType Then
 
                         'Get upstream reach of branch....
-                        If BranchType = 0 Then
+                        If BranchType = enumBranchType.btMainStem Then
                             For j As Integer = 1 To .NumReaches
                                 If .Reach(j).DSReach = EOM Then
                                     rId = j
@@ -55,20 +55,20 @@ Partial Friend Class clsProject
 
                         End If 'BranchType
 
-                        t = .Branch(i).RMile
+                        rm = .Branch(i).RMile
                         elv = .Branch(i).Elev
 
                         For j As Integer = 1 To .Branch(i).NumReaches
 
                             If .Reach(rId).Type = enumReachType.rtStream Then
                                 ' Only stream reaches add length and scaled elevation change. For
-                                ' example, t = 10 and Length = 2.5 gives RMile 12.5. Point
+                                ' example, rm = 10 and Length = 2.5 gives RMile 12.5. Point
                                 ' features such as junctions, dams and inflows take the value of
                                 ' the reach below them.
-                                .Reach(rId).RMile = t + .Reach(rId).Length
+                                .Reach(rId).RMile = rm + .Reach(rId).Length
                                 .Reach(rId).Elev = elv + .Reach(rId).DeltaElev * .ScaleFactor.DeltaElev
                             Else
-                                .Reach(rId).RMile = t
+                                .Reach(rId).RMile = rm
                                 .Reach(rId).Elev = elv
 
                                 If .Reach(rId).Type = enumReachType.rtBranch Then
@@ -89,7 +89,7 @@ Partial Friend Class clsProject
                             ' Move up one reach. The top reach's river mile and elevation become
                             ' the branch headwater values.
                             If j < .Branch(i).NumReaches Then
-                                t = .Reach(rId).RMile
+                                rm = .Reach(rId).RMile
                                 elv = .Reach(rId).Elev
                                 rId = .Reach(rId).USReach
                             Else
@@ -126,7 +126,7 @@ Partial Friend Class clsProject
                 For i As Integer = 1 To .NumBranches
 
                     'calculate flow at headwater of branch....
-                    If .Branch(i).Headwater.Flow.Type = 0 Then
+                    If .Branch(i).Headwater.Flow.Type = enumInputType.itInput Then
                         ' Flow.Type 0 means the entered flow is used directly. Any other type
                         ' treats Factor as a yield per unit area, multiplied by the scaled
                         ' drainage area.
@@ -145,7 +145,7 @@ Partial Friend Class clsProject
                 For r As Integer = 1 To .NumReaches
                     Select Case .Reach(r).Type
                         Case enumReachType.rtStream, enumReachType.rtTributary
-                            If .Reach(r).Flow.Type = 0 Then
+                            If .Reach(r).Flow.Type = enumInputType.itInput Then
                                 .Reach(r).Flow.CalcFlow = .Reach(r).Flow.Flow
                             Else
                                 .Reach(r).Flow.CalcFlow = .Reach(r).Flow.Factor * .ScaleFactor.Flow.Factor * .Reach(r).Area * .ScaleFactor.Area
@@ -175,7 +175,7 @@ Partial Friend Class clsProject
                 '   We calculate flow starting within lower last branch and work back
                 '   toward mainstem.
 
-                For BranchType As Integer = 11 To 0 Step -1
+                For BranchType As Integer = enumBranchType.btIntake To enumBranchType.btMainStream Step -1
                     ' Branch types run from 11 down to 0 so that a side branch's outlet flow
                     ' (Branch.Flow) is already totalled before the branch it joins reaches that
                     ' junction reach. Reversing the order would add a stale or zero flow at each
@@ -279,19 +279,19 @@ Partial Friend Class clsProject
             '   ReachNum = position of f within BranchNum
             '   f = current reach number
 
-            Dim i As Double
+            Dim DSFlow As Double
 
             'initialize downstream flow
 
             If ReachNum < .Branch(BranchNum).NumReaches Then
-                i = .Reach(.Reach(f).DSReach).SumFlow
+                DSFlow = .Reach(.Reach(f).DSReach).SumFlow
             Else
                 'at branch outlet, use accum flow of branch (DS flow)
-                i = .Branch(BranchNum).Flow
+                DSFlow = .Branch(BranchNum).Flow
             End If
 
             'then  average these flows
-            Return (.Reach(f).SumFlow + i) / 2.0#
+            Return (.Reach(f).SumFlow + DSFlow) / 2.0#
         End With
     End Function
     ''' <summary>
@@ -338,19 +338,19 @@ Partial Friend Class clsProject
 
         Dim mT As Double
         Dim qT, qR, Fq, c As Double
-        Dim Z As enumReachType
+        Dim ReachType As enumReachType
         Dim BR As Integer
 
         Try
 
             With ProjectData
-                Z = .Reach(f).Type
+                ReachType = .Reach(f).Type
 
                 'initialize pointers  for branch type
                 BR = 0
                 ' Find the branch that enters at this junction. If none matches, BR stays 0 and
                 ' Branch(0) supplies the concentrations.
-                If Z = enumReachType.rtBranch Then
+                If ReachType = enumReachType.rtBranch Then
                     For i As Integer = 1 To .NumBranches
                         If .Branch(i).DSReach = f Then
                             BR = i
@@ -374,9 +374,9 @@ Partial Friend Class clsProject
                 End If
 
                 'initialize flow withdrawl/discharge
-                If Z = enumReachType.rtBranch Then
+                If ReachType = enumReachType.rtBranch Then
                     qR = .Branch(BR).Flow
-                ElseIf Z = enumReachType.rtIntake Or Z = enumReachType.rtDischarge Then
+                ElseIf ReachType = enumReachType.rtIntake Or ReachType = enumReachType.rtDischarge Then
                     qR = .Reach(f).Flow.CalcFlow
                 Else
                     qR = .Reach(f).Flow.CalcFlow * .ScaleFactor.Flow.Flow
@@ -394,7 +394,7 @@ Partial Friend Class clsProject
                 End If
 
                 'set upstream concentration
-                Select Case Z
+                Select Case ReachType
                     Case enumReachType.rtStream, enumReachType.rtDischarge, enumReachType.rtTributary
                         c = .Reach(f).DoDef
 
@@ -413,7 +413,7 @@ Partial Friend Class clsProject
 
                 ' A tributary takes its DO saturation from the nearest stream reach above it. If
                 ' it reaches the top of the branch first, it uses the branch headwater.
-                If Z = enumReachType.rtTributary Then
+                If ReachType = enumReachType.rtTributary Then
                     Dim x As Integer = f
                     Do
                         If .Reach(x).USReach = 0 Then 'multiple headwater branches
@@ -433,7 +433,7 @@ Partial Friend Class clsProject
                 End With
 
                 'set upstream concentration
-                Select Case Z
+                Select Case ReachType
                     Case enumReachType.rtStream, enumReachType.rtDischarge, enumReachType.rtTributary
                         Dim ScaleFactor As Double
 
@@ -441,7 +441,7 @@ Partial Friend Class clsProject
                         ' Discharge concentrations are used as entered. Only stream and tributary
                         ' inputs get the project scale factor. A negative value is reported but
                         ' still mixed in.
-                        If Z = enumReachType.rtDischarge Then ScaleFactor = 1
+                        If ReachType = enumReachType.rtDischarge Then ScaleFactor = 1
                         c = .Reach(f).CBOD * ScaleFactor
                         If c < 0 Then
                             ErrorMsg("rConc is less than zero for CBOD in CalcMassBal", Nothing)
@@ -457,12 +457,12 @@ Partial Friend Class clsProject
                 End If
 
                 'set upstream concentration
-                Select Case Z
+                Select Case ReachType
                     Case enumReachType.rtStream, enumReachType.rtDischarge, enumReachType.rtTributary
                         Dim ScaleFactor As Double
 
                         ScaleFactor = .ScaleFactor.CBOD2
-                        If Z = enumReachType.rtDischarge Then ScaleFactor = 1
+                        If ReachType = enumReachType.rtDischarge Then ScaleFactor = 1
                         c = .Reach(f).CBOD2 * ScaleFactor
                         If c < 0 Then
                             ErrorMsg("rConc is less than zero for CBOD2 in CalcMassBal", Nothing)
@@ -478,12 +478,12 @@ Partial Friend Class clsProject
                 End If
 
                 'set upstream concentration
-                Select Case Z
+                Select Case ReachType
                     Case enumReachType.rtStream, enumReachType.rtDischarge, enumReachType.rtTributary
                         Dim ScaleFactor As Double
 
                         ScaleFactor = .ScaleFactor.NBOD
-                        If Z = enumReachType.rtDischarge Then ScaleFactor = 1
+                        If ReachType = enumReachType.rtDischarge Then ScaleFactor = 1
                         c = .Reach(f).NBOD * ScaleFactor
                         If c < 0 Then
                             ErrorMsg("rConc is less than zero for NBOD in CalcMassBal", Nothing)
@@ -499,12 +499,12 @@ Partial Friend Class clsProject
                 End If
 
                 'set upstream concentration
-                Select Case Z
+                Select Case ReachType
                     Case enumReachType.rtStream, enumReachType.rtDischarge, enumReachType.rtTributary
                         Dim ScaleFactor As Double
 
                         ScaleFactor = .ScaleFactor.NH3
-                        If Z = enumReachType.rtDischarge Then ScaleFactor = 1
+                        If ReachType = enumReachType.rtDischarge Then ScaleFactor = 1
                         c = .Reach(f).NH3 * ScaleFactor
                         If c < 0 Then
                             ErrorMsg("rConc is less than zero for NH3 in CalcMassBal", Nothing)
@@ -520,12 +520,12 @@ Partial Friend Class clsProject
                 End If
 
                 'set upstream concentration
-                Select Case Z
+                Select Case ReachType
                     Case enumReachType.rtStream, enumReachType.rtDischarge, enumReachType.rtTributary
                         Dim ScaleFactor As Double
 
                         ScaleFactor = .ScaleFactor.Substance
-                        If Z = enumReachType.rtDischarge Then ScaleFactor = 1
+                        If ReachType = enumReachType.rtDischarge Then ScaleFactor = 1
                         c = .Reach(f).Substance * ScaleFactor
                         If c < 0 Then
                             ErrorMsg("rConc is less than zero for Substance in CalcMassBal", Nothing)
@@ -574,7 +574,7 @@ Partial Friend Class clsProject
                 Next
 
                 'Get branch type counts
-                For BranchType As Integer = 0 To 11
+                For BranchType As Integer = enumBranchType.btMainStream To enumBranchType.btIntake
                     For Branch As Integer = 1 To .NumBranches
                         With .Branch(Branch)
                             If .Type = BranchType Then
@@ -628,20 +628,20 @@ Partial Friend Class clsProject
                     MsgVar &= vbCr & "First branch's downstream reach is not EOM."
                 End If
 
-                If .NumBranchType(0) <> 1 Then
+                If .NumBranchType(enumBranchType.btMainStem) <> 1 Then
                     MsgVar &= vbCr & "There can only be one mainstem branch."
                     GeoVar = True
                 End If
 
 
-                If .NumBranches = 1 And .NumReachType(5) <> 0 Then
+                If .NumBranches = 1 And .NumReachType(enumReachType.rtBranch) <> 0 Then
                     GeoVar = True
                     MsgVar &= vbCr & "In a single branch model there should be no 'Branch Junction' reaches."
                 End If
 
                 ' Each branch other than the mainstem joins at exactly one junction reach (type
                 ' 5). For example, 3 branches need 2 junction reaches.
-                If .NumBranches <> .NumReachType(5) + 1 Then
+                If .NumBranches <> .NumReachType(enumReachType.rtBranch) + 1 Then
                     GeoVar = True
                     MsgVar &= vbCr & "There is a inconsistency between the number of branches and the number of 'Branch Junction' reaches."
                 End If
@@ -715,7 +715,7 @@ Partial Friend Class clsProject
                         End If
 
                     Next
-                    If .NumDams <> .NumReachType(6) Then
+                    If .NumDams <> .NumReachType(enumReachType.rtDam) Then
                         GeoVar = True
                         MsgVar &= vbCr & "Number of dam reaches is inconsistent with number of dams found in model."
                     End If
@@ -864,7 +864,7 @@ SkipCBOD:
                             If .Tot > 0 Then
                                 .DETot = .DeltaElev * ProjectData.ScaleFactor.DeltaElev / .Tot
                             End If
-                            If .K2.Type = 0 Then
+                            If .K2.Type = enumInputType.itInput Then
                                 .K2.CalcK2 = .K2.K2
                             Else
                                 'calculate reaeration--except for ct=1,2 for stream part of NH3 inhibition calc
