@@ -15,22 +15,22 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub LoadProperties()
         Try
-            Dim expandProps As Boolean
+            Dim allCollapsed As Boolean
 
             ' With nothing selected there is nothing to show, so the grid is left as it is.
             If cboReachProp.SelectedIndex = -1 Then Exit Sub
 
             ' This scan runs before any AddPropRow call, so it reads the grid as it stood before
-            ' this load. expandProps stays True only if every node row is collapsed, or if the
+            ' this load. allCollapsed stays True only if every node row is collapsed, or if the
             ' grid has no node rows at all.
             With fgReachProp
-                expandProps = True
+                allCollapsed = True
 
                 ' Moving this loop below the AddPropRow calls would make it read the rows of the
                 ' new item, not the grid as the user left it.
                 For i As Integer = 0 To .Rows.Count - 1
                     If .Rows(i).IsNode Then
-                        If Not .Rows(i).Node.Collapsed Then expandProps = False
+                        If Not .Rows(i).Node.Collapsed Then allCollapsed = False
                     End If
                 Next
 
@@ -346,7 +346,7 @@ Partial Public Class frmMain
                     If .Rows(i).IsNode Then
                         With .Rows(i).Node
                             If .Level = 0 Then
-                                .Collapsed = expandProps
+                                .Collapsed = allCollapsed
                             Else
                                 .Collapsed = True
                             End If
