@@ -22,7 +22,7 @@ Partial Public Class frmMain
     Private Sub DrawGraph()
         Dim aColor(11) As Color, nSelectedBranch As Integer, Marker As C1.Chart.SymbolMarker, aData As List(Of clsChartData),
             nReach As Integer, nCount As Integer, d As Double, aReach As structReach,
-            nDSRMile As Double, K2 As Double, ypos As Double,
+            nDSRMile As Double, SODRate As Double, NetPRRate As Double,
             t As C1.Win.Chart.Annotation.Text, Series1 As C1.Win.Chart.Series
 
         Try
@@ -143,22 +143,21 @@ Partial Public Class frmMain
                                     '   can't allow K2 (e.g., calculated K2) = 0 (no  reaeration)
                                     If (ThisProject.ProjectData.xReach.K2.CalcK2 <= 0) Then ThisProject.ProjectData.xReach.K2.CalcK2 = 0.00001
                                     ThisProject.ProjectData.xReach.K3d *= ThisProject.ProjectData.Reach(nReach).NH3Inhibit    '-- reduction due to ammonia toxicity
-                                    K2 = 0.0
-                                    ' This second "K2" is not reaeration. It is KSOD divided by
-                                    ' depth in metres (feet / 3.28). It is left at 0 unless
-                                    ' DepthFlag is set and the scaled depth is positive, which
-                                    ' avoids dividing by zero. Example: depth 6.56 ft, scale 1,
+                                    SODRate = 0.0
+                                    ' SODRate is KSOD divided by depth in metres (feet / 3.28). It is
+                                    ' left at 0 unless DepthFlag is set and the scaled depth is positive,
+                                    ' which avoids dividing by zero. Example: depth 6.56 ft, scale 1,
                                     ' KSOD 1.0 gives 1.0 / 2 = 0.5.
                                     If (ThisProject.ProjectData.Branch(i).DepthFlag) AndAlso (.Depth.CalcDepth * ThisProject.ProjectData.ScaleFactor.Depth > 0) Then
-                                        K2 = ThisProject.ProjectData.xReach.KSOD / (ThisProject.ProjectData.Reach(nReach).Depth.CalcDepth * ThisProject.ProjectData.ScaleFactor.Depth / 3.28)
+                                        SODRate = ThisProject.ProjectData.xReach.KSOD / (ThisProject.ProjectData.Reach(nReach).Depth.CalcDepth * ThisProject.ProjectData.ScaleFactor.Depth / 3.28)
                                     End If
-                                    ypos = ThisProject.ProjectData.xReach.KPR
+                                    NetPRRate = ThisProject.ProjectData.xReach.KPR
 
                                     ' Choose is 1-based, hence SelectedIndex + 1. The order of
                                     ' these 15 values must match the item order of cboProfileCat.
                                     d = Choose(cboProfileCat.SelectedIndex + 1, .Elev, .Slope,
                                         .Temp, .pH, .SumFlow, .SumTot, .K1d, .KCBOD2,
-                                        .K3d, .KNH3, .KSubstance, ThisProject.ProjectData.xReach.K2.CalcK2, K2, ypos, .K2.EscCoefficient)
+                                        .K3d, .KNH3, .KSubstance, ThisProject.ProjectData.xReach.K2.CalcK2, SODRate, NetPRRate, .K2.EscCoefficient)
 
                                     ' X and Y are rounded to 2 decimals. The reach number is
                                     ' stored as the Tag shown in the tooltip.
