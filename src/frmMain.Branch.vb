@@ -13,7 +13,7 @@ Partial Public Class frmMain
 
             If cboBranch.SelectedIndex = -1 Then Exit Sub
             Dim Row, Reach As Integer
-            Dim DSBranch, CurrReach As String
+            Dim DSBranch, ReachTypeList As String
 
             Dim LoadBranchNum As Integer = cboBranch.SelectedIndex
             Dim fg As MyFlexGrid
@@ -101,7 +101,7 @@ Partial Public Class frmMain
                 Next
 
                 'Load Combo List for fgReaches
-                CurrReach = ""
+                ReachTypeList = ""
                 fg = fgReaches
                 fg.Rows.Count = .Branch(LoadBranchNum).NumReaches + 1
                 Row = 0
@@ -121,9 +121,9 @@ Partial Public Class frmMain
                     fgReaches.SetRow(Row, "Reach|No.", "Reach|Name", "Reach|Type", "River|Mile", "Elevation|ft msl")
                 End If
                 For I = 1 To 6
-                    CurrReach &= IIf(CurrReach = "", "", "|") & clsProject.ReachDesc(Choose(I, clsProject.enumReachType.rtStream, clsProject.enumReachType.rtTributary, clsProject.enumReachType.rtDischarge, clsProject.enumReachType.rtIntake, clsProject.enumReachType.rtDam, clsProject.enumReachType.rtBranch))
+                    ReachTypeList &= IIf(ReachTypeList = "", "", "|") & clsProject.ReachDesc(Choose(I, clsProject.enumReachType.rtStream, clsProject.enumReachType.rtTributary, clsProject.enumReachType.rtDischarge, clsProject.enumReachType.rtIntake, clsProject.enumReachType.rtDam, clsProject.enumReachType.rtBranch))
                 Next
-                fgReaches.Cols(2).ComboList = CurrReach
+                fgReaches.Cols(2).ComboList = ReachTypeList
                 fgReaches.Cols.Fixed = 1
 
                 'Load fgReaches
@@ -332,7 +332,7 @@ Partial Public Class frmMain
             ' fgGeneral was never set up.
             If cboBranch.SelectedIndex = LastSelectedIndex OrElse LastSelectedIndex = -1 OrElse LastSelectedIndex > ThisProject.ProjectData.NumBranches OrElse fgGeneral.Cols.Count = 0 Then Exit Sub
 
-            Dim Row, Col, Reach, StartRow As Integer
+            Dim Row, Col, Reach, AtReachPos As Integer
             Dim DSBranch As String
 
             ' The grids still hold the branch that was shown before the selection changed, so
@@ -360,11 +360,11 @@ Partial Public Class frmMain
                             If DSBranch Like "(*" Then
                                 .DSReach = 9999
                             Else
-                                StartRow = DSBranch.IndexOf("@ Reach") 'Trib/Forested branch
+                                AtReachPos = DSBranch.IndexOf("@ Reach") 'Trib/Forested branch
                                 ' For the text LoadBranch writes, such as "Reach 12 (Upper)", "@
                                 ' Reach" is not found and IndexOf gives -1. Substring(6) then
                                 ' gives "12 (Upper)", and Val stops at the space, returning 12.
-                                .DSReach = Val(DSBranch.Substring(StartRow + 7))
+                                .DSReach = Val(DSBranch.Substring(AtReachPos + 7))
                             End If
                             ' A branch that feeds another gets the receiving branch's Type plus
                             ' one. A branch ending the model keeps its stored Type.
