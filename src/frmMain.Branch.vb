@@ -81,7 +81,7 @@ Partial Public Class frmMain
                         With .Branch(Branch)
 
                             ' A DSReach of 9999 marks a branch that ends the model.
-                            If .DSReach = 9999 Then
+                            If .DSReach = clsProject.EOM Then
                                 DSBranch = "(End of Model)"
                             Else
                                 DSBranch = String.Format("Reach {0} ({1})", .DSReach, ThisProject.ProjectData.Branch(ThisProject.CalcBN(.DSReach)).Name)
@@ -301,9 +301,9 @@ Partial Public Class frmMain
                         'Do DS Standard
                         With .Branch(Branch)
                             If ThisProject.ProjectData.DOStd.Type = clsProject.enumDOStd.doNatural Then
-                                fgStandards.SetRow(Row, IIf(Reach = 9999, "EOM", "EOB"), "End of " & IIf(Reach = 9999, "Model", "Branch"), .DoStd.MinDO, Math.Round(.DoStd.MinDO * ThisProject.ProjectData.DOStd.NaturalMult, 2))
+                                fgStandards.SetRow(Row, IIf(Reach = clsProject.EOM, "EOM", "EOB"), "End of " & IIf(Reach = clsProject.EOM, "Model", "Branch"), .DoStd.MinDO, Math.Round(.DoStd.MinDO * ThisProject.ProjectData.DOStd.NaturalMult, 2))
                             Else
-                                fgStandards.SetRow(Row, IIf(Reach = 9999, "EOM", "EOB"), "End of " & IIf(Reach = 9999, "Model", "Branch"), .DoStd.MinDO)
+                                fgStandards.SetRow(Row, IIf(Reach = clsProject.EOM, "EOM", "EOB"), "End of " & IIf(Reach = clsProject.EOM, "Model", "Branch"), .DoStd.MinDO)
                             End If
                         End With
 
@@ -358,7 +358,7 @@ Partial Public Class frmMain
                             .DobbinsCoef = Math.Round(fgGeneral.GetCell(Row, Col), 2)
                             .VelocityEqn = fgGeneral.GetCell(Row, Col, clsProject.VelocityEqnDesc)
                             If DSBranch Like "(*" Then
-                                .DSReach = 9999
+                                .DSReach = clsProject.EOM
                             Else
                                 AtReachPos = DSBranch.IndexOf("@ Reach") 'Trib/Forested branch
                                 ' For the text LoadBranch writes, such as "Reach 12 (Upper)", "@
@@ -368,7 +368,7 @@ Partial Public Class frmMain
                             End If
                             ' A branch that feeds another gets the receiving branch's Type plus
                             ' one. A branch ending the model keeps its stored Type.
-                            If .DSReach <> 9999 Then .Type = ThisProject.ProjectData.Branch(ThisProject.CalcBN(.DSReach)).Type + 1
+                            If .DSReach <> clsProject.EOM Then .Type = ThisProject.ProjectData.Branch(ThisProject.CalcBN(.DSReach)).Type + 1
                             Row += 1
                         End With
                     End If

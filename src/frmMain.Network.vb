@@ -187,7 +187,7 @@ Partial Public Class frmMain
                             nDSRMile = .RMile
                             ' 9999 marks a branch with no downstream reach. The branch's own last
                             ' reach is used in that case.
-                            If nReach = 9999 Then
+                            If nReach = EOM Then
                                 aReach = ThisProject.ProjectData.Reach(.USReach + .NumReaches - 1)
                             Else
                                 aReach = ThisProject.ProjectData.Reach(nReach)
@@ -216,7 +216,7 @@ Partial Public Class frmMain
                             With t2
                                 ' Label the end point "EOM" when there is no downstream reach,
                                 ' otherwise with the downstream reach number.
-                                If nReach = 9999 Then
+                                If nReach = EOM Then
                                     .Content = "EOM"
                                 Else
                                     .Content = nReach & " (EOB)"
@@ -398,7 +398,7 @@ Partial Public Class frmMain
             ElseIf caption = "Add Branch" Then
                 ' "Reach " is 6 characters long, so Substring(6) starts at the number. When no
                 ' reach is selected, 9999 is passed.
-                AddBranch(If(cboReachProp.Text Like "Reach*", Val(cboReachProp.Text.Substring(6)), 9999))
+                AddBranch(If(cboReachProp.Text Like "Reach*", Val(cboReachProp.Text.Substring(6)), EOM))
 
             ElseIf caption = "Delete Branch" Then
                 If cboReachProp.Text Like "Branch*" Then
