@@ -24,10 +24,10 @@ Partial Public Class frmMain
 
 			'Clear existing stream rows & columns
 			With fgStreams
-				' One header row plus NumReachType(1) data rows. The loop below writes one row per
+				' One header row plus NumReachType(rtStream) data rows. The loop below writes one row per
 				' stream reach of this branch, and SaveStreamCat reads the same rows back starting
 				' at row 1.
-				.Rows.Count = ThisProject.ProjectData.Branch(br).NumReachType(1) + 1
+				.Rows.Count = ThisProject.ProjectData.Branch(br).NumReachType(clsProject.enumReachType.rtStream) + 1
 			End With
 
 			'build the Stream Grid
