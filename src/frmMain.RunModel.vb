@@ -5,10 +5,10 @@ Partial Public Class frmMain
 	Inherits System.Windows.Forms.Form
 
    ''' <summary>
-   ''' Runs the model for the current version and opens a results window for it. A is True when
-   ''' the window is to open on the Partitions tab.
+   ''' Runs the model for the current version and opens a results window for it. Partitions is
+   ''' True when the window is to open on the Partitions tab.
    ''' </summary>
-   Private Sub RunModel(ByVal A As Boolean)
+   Private Sub RunModel(ByVal Partitions As Boolean)
       Try
          If ThisProject Is Nothing Then Exit Sub
          SaveForm()
@@ -24,7 +24,7 @@ Partial Public Class frmMain
             If .NumPriorRuns = 0 Then .LastProjectData = .ProjectData.Copy
             .NumPriorRuns += 1
          End With
-         ShowResults(A)
+         ShowResults(Partitions)
       Catch ex As Exception
          ErrorMsg("", ex)
       End Try
