@@ -452,7 +452,7 @@ Partial Public Class frmMain
                             r = .Reach(r).DSReach
                         Next
                         ' r is now the reach below the branch: 9999 ends the model.
-                        SetCalRow(row, cat, IIf(r = 9999, "EOM", "EOB"), "End of " & IIf(r = 9999, "Model", "Branch"), .Branch(b).Calibration)
+                        SetCalRow(row, cat, IIf(r = EOM, "EOM", "EOB"), "End of " & IIf(r = EOM, "Model", "Branch"), .Branch(b).Calibration)
                     End If
                 Next
             End With
