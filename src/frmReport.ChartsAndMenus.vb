@@ -240,7 +240,7 @@ Partial Public Class frmReport
                         If IsCalibration Then
                             ' The end of the model is the branch's own EOM row; a branch junction
                             ' reads the junction reach's calibration.
-                            With If(.DSReach = 9999, .Calibration, ThisProject.ProjectData.Reach(.DSReach).Calibration)
+                            With If(.DSReach = clsProject.EOM, .Calibration, ThisProject.ProjectData.Reach(.DSReach).Calibration)
                                 CmpEOB = Choose(cbo.SelectedIndex + 1, .Flow, .DOx, Double.NaN, .DODef, .DOSat, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, .Velocity, .Depth, .Temp, .pH)
                             End With
                         Else

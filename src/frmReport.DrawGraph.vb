@@ -394,7 +394,7 @@ Partial Public Class frmReport
                                         ' The value 9999 is labelled as the end of the model. Any
                                         ' other value is labelled EOB with that reach's number and
                                         ' name.
-                                        If iReach = 9999 Then
+                                        If iReach = clsProject.EOM Then
                                             ubenglabel = "EOM" & IIf(Me.GraphOptions.Label_computed_name, " (End of Model)", "")
                                         Else
                                             ubenglabel = iReach & " (EOB)" & IIf(Me.GraphOptions.Label_computed_name, ". " & projData.Reach(iReach).Name, "")
@@ -417,7 +417,7 @@ Partial Public Class frmReport
                                     ubcalibration.Add(New clsChartData(.RMile, iCalibration, .DSReach))
                                     If Me.GraphOptions.Label_calibration_number Or Me.GraphOptions.Label_calibration_name Then
                                         Dim ubCalibrationLabel As String = ""
-                                        If iReach = 9999 Then
+                                        If iReach = clsProject.EOM Then
                                             ubCalibrationLabel = "EOM" & IIf(Me.GraphOptions.Label_calibration_name, " (End of Model)", "")
                                         Else
                                             ubCalibrationLabel = iReach & " (EOB)" & IIf(Me.GraphOptions.Label_calibration_name, ". " & projData.Reach(iReach).Name, "")
@@ -444,7 +444,7 @@ Partial Public Class frmReport
 
                                         If Me.GraphOptions.Label_DOStd_number Or Me.GraphOptions.Label_DOStd_name Then
                                             Dim ubCalibrationLabel As String = ""
-                                            If iReach = 9999 Then
+                                            If iReach = clsProject.EOM Then
                                                 ubCalibrationLabel = "EOM" & IIf(Me.GraphOptions.Label_DOStd_name, " (End of Model)", "")
                                             Else
                                                 ubCalibrationLabel = iReach & " (EOB)" & IIf(Me.GraphOptions.Label_DOStd_name, ". " & projData.Reach(iReach).Name, "")

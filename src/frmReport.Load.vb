@@ -115,7 +115,7 @@ Partial Public Class frmReport
                         dblRMile = .DSRMile
                         ' 9999 marks the end of the model rather than a real reach; the row shows
                         ' "EOM" and "End of Model", and 9999 itself appears in the reach column.
-                        intReachAtMinimum = 9999
+                        intReachAtMinimum = clsProject.EOM
                     End If
                     'Next reach in branch
                     If intCount < .Branch(intBranch).NumReaches Then
@@ -124,8 +124,8 @@ Partial Public Class frmReport
                 Next
                 'Next branch
                 fgSummary.AddRow(String.Format("{0}~{1}~{2}~{3:0.00}~{4:0.00}", _
-                        IIf(intReachAtMinimum = 9999, "EOM", intBranch), _
-                        IIf(intReachAtMinimum = 9999, "End of Model", .Branch(intBranch).Name), _
+                        IIf(intReachAtMinimum = clsProject.EOM, "EOM", intBranch), _
+                        IIf(intReachAtMinimum = clsProject.EOM, "End of Model", .Branch(intBranch).Name), _
                         intReachAtMinimum, dblRMile, dblDOMin))
             Next
         End With
