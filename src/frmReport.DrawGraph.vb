@@ -23,8 +23,8 @@ Partial Public Class frmReport
             Dim projData As clsProject.structProject
             Dim version2 As clsProject.structProject
             Dim blnDraw As Boolean
-            Dim bln2Series As Boolean
             Dim blnDifferences As Boolean
+            Dim blnRegression As Boolean
             Dim i As Integer
             Dim iBranch As Integer
             Dim iReach As Integer
@@ -32,17 +32,16 @@ Partial Public Class frmReport
             Dim ubColor As Color
             Dim ubsymbol As SymbolMarker
             Dim iPoint As Integer
-            Dim ubdata As List(Of clsChartData)
             Dim ubStd As List(Of clsChartData)
             Dim ubprojected As List(Of clsChartData)
             Dim ubcalibration As List(Of clsChartData)
             Dim serProjected As Series
             Dim serProjectedPoints As Series
-            Dim iProjected As Double
-            Dim iCalibration As Double
+            Dim dblProjected As Double
+            Dim dblCalibration As Double
 
             ' Pick the controls and flags for this chart. On the calibration and partition charts,
-            ' bln2Series holds the Differences option and blnDifferences holds the Regression
+            ' blnDifferences holds the Differences option and blnRegression holds the Regression
             ' option.
             Select Case whichChart
                 Case enumChart.chtData
@@ -54,8 +53,8 @@ Partial Public Class frmReport
                     ' structure.
                     version2 = New clsProject.structProject
                     blnDraw = GraphOptions.Display_calibration
-                    bln2Series = False
                     blnDifferences = False
+                    blnRegression = False
                     chkLegendHere = chkLegend
 
                 Case enumChart.chtCalibration
@@ -65,8 +64,8 @@ Partial Public Class frmReport
                     projData = ThisProject.ProjectData
                     version2 = New clsProject.structProject
                     blnDraw = Me.optTwoSeriesCal.Checked
-                    bln2Series = Me.optDifferencesCal.Checked
-                    blnDifferences = Me.optRegressionCal.Checked
+                    blnDifferences = Me.optDifferencesCal.Checked
+                    blnRegression = Me.optRegressionCal.Checked
                     chkLegendHere = chkLegendCal
 
                 Case enumChart.chtPartition
@@ -93,8 +92,8 @@ Partial Public Class frmReport
                     End If
 
                     blnDraw = Me.optTwoSeriesPart.Checked
-                    bln2Series = Me.optDifferencesPart.Checked
-                    blnDifferences = Me.optRegressionPart.Checked
+                    blnDifferences = Me.optDifferencesPart.Checked
+                    blnRegression = Me.optRegressionPart.Checked
                     chkLegendHere = chkLegendPart
             End Select
 
@@ -103,13 +102,13 @@ Partial Public Class frmReport
             If (cboCategory.SelectedIndex = -1) Then Exit Sub
             iBranch = cboBranch.SelectedIndex
             ' Now set up the graph
-            Call SetupChart(chtPlot, CStr(IIf(iBranch = 0, "All Branches", projData.Branch(iBranch).Name)), CStr(IIf(blnDifferences, cboCategory.Text & IIf(whichChart = enumChart.chtPartition, " (Partition)", " (Observed)"), "River Mile")), cboCategory.Text & IIf(blnDifferences, " (Computed)", ""))
+            Call SetupChart(chtPlot, CStr(IIf(iBranch = 0, "All Branches", projData.Branch(iBranch).Name)), CStr(IIf(blnRegression, cboCategory.Text & IIf(whichChart = enumChart.chtPartition, " (Partition)", " (Observed)"), "River Mile")), cboCategory.Text & IIf(blnRegression, " (Computed)", ""))
             chtPlot.Legend.Position = CType(IIf(chkLegendHere.Checked, C1.Chart.Position.Bottom, C1.Chart.Position.None), C1.Chart.Position)
-            chtPlot.ChartType = CType(IIf(blnDifferences, C1.Chart.ChartType.LineSymbols, C1.Chart.ChartType.Line), C1.Chart.ChartType)
+            chtPlot.ChartType = CType(IIf(blnRegression, C1.Chart.ChartType.LineSymbols, C1.Chart.ChartType.Line), C1.Chart.ChartType)
 
             ' River-mile plots run reversed, so higher miles sit at the left. Regression plots
             ' keep the normal axis order.
-            chtPlot.AxisX.Reversed = Not blnDifferences
+            chtPlot.AxisX.Reversed = Not blnRegression
             lyrAnnotations.Annotations.Clear()         ' Remove any annotations previously set up
             chtPlot.Series.Clear()                     ' Remove any previous series
             With Me.GraphOptions
@@ -119,7 +118,7 @@ Partial Public Class frmReport
                 ' Set up the axes
                 If .AutoX Then
                     chtPlot.AxisX.Max = Double.NaN
-                    If blnDifferences Then
+                    If blnRegression Then
                         chtPlot.AxisX.Min = Double.NaN
                     Else
                         chtPlot.AxisX.Min = 0
@@ -130,7 +129,7 @@ Partial Public Class frmReport
                 End If
                 If .AutoY Then
                     chtPlot.AxisY.Max = Double.NaN
-                    If blnDifferences Then
+                    If blnRegression Then
                         chtPlot.AxisY.Min = Double.NaN
                     Else
                         chtPlot.AxisY.Min = 0
@@ -163,7 +162,7 @@ Partial Public Class frmReport
                         ' 15, and branch 15 gets 0.
                         ubmarker = (iBranch - 1 + 2) Mod 16
                         ubsymbol = modCommon.ConvertToFlexChartMarker(CInt(ubmarker))
-                        ubdata = New List(Of clsChartData)
+                        ubStd = New List(Of clsChartData)
 
                         ' Standard?
                         Dim serDOStds As C1.Win.Chart.Series = Nothing
@@ -175,7 +174,7 @@ Partial Public Class frmReport
                                 .Name = projData.Branch(iBranch).Name & " - DO Std"
                                 ' The series holds the same list object that the reach loop fills
                                 ' below.
-                                .DataSource = ubdata
+                                .DataSource = ubStd
                                 .BindingX = "X"
                                 .Binding = "Y"
                                 .Style.StrokeColor = ubColor
@@ -209,7 +208,6 @@ Partial Public Class frmReport
                         serProjectedPoints = Nothing
                         If Me.GraphOptions.Display_computed Then
                             ubprojected = New List(Of clsChartData)
-                            ubStd = New List(Of clsChartData)
                             serProjected = New C1.Win.Chart.Series
                             serProjectedPoints = New Series
                             With serProjected
@@ -224,7 +222,7 @@ Partial Public Class frmReport
                                 ' Lines with symbols are used in regression mode and in
                                 ' Differences mode on the calibration chart. Otherwise the
                                 ' Computed_symbols option picks scatter or line.
-                                If (whichChart = enumChart.chtCalibration And bln2Series) Or blnDifferences Then
+                                If (whichChart = enumChart.chtCalibration And blnDifferences) Or blnRegression Then
                                     .ChartType = C1.Chart.ChartType.LineSymbols
                                 Else
                                     If Me.GraphOptions.Computed_symbols Then
@@ -260,16 +258,16 @@ Partial Public Class frmReport
                                         ' Choose is 1-based, hence SelectedIndex + 1. The order of
                                         ' these values must match the order of the category list,
                                         ' here and in every Choose below.
-                                        iProjected = CDbl(Choose(cboCategory.SelectedIndex + 1, .SumFlow, .xDO, .DoMin, .xDoDef, .DOSat, .xCBOD, .xCBOD2, .xNBOD, .xNH3, .xSubstance, .Velocity.CalcVelocity, .Depth.CalcDepth, .Temp, .xPH))
+                                        dblProjected = CDbl(Choose(cboCategory.SelectedIndex + 1, .SumFlow, .xDO, .DoMin, .xDoDef, .DOSat, .xCBOD, .xCBOD2, .xNBOD, .xNH3, .xSubstance, .Velocity.CalcVelocity, .Depth.CalcDepth, .Temp, .xPH))
                                         If whichChart = enumChart.chtPartition Then
                                             With version2.Reach(iReach)
-                                                iCalibration = CDbl(Choose(cboCategory.SelectedIndex + 1, .SumFlow, .xDO, .DoMin, .xDoDef, .DOSat, .xCBOD, .xCBOD2, .xNBOD, .xNH3, .xSubstance, .Velocity.CalcVelocity, .Depth.CalcDepth, .Temp, .xPH))
+                                                dblCalibration = CDbl(Choose(cboCategory.SelectedIndex + 1, .SumFlow, .xDO, .DoMin, .xDoDef, .DOSat, .xCBOD, .xCBOD2, .xNBOD, .xNH3, .xSubstance, .Velocity.CalcVelocity, .Depth.CalcDepth, .Temp, .xPH))
                                             End With
                                         Else
                                             With .Calibration
                                                 ' Minimum DO has no observed value, so it compares
                                                 ' against NaN.
-                                                iCalibration = CDbl(Choose(cboCategory.SelectedIndex + 1, .Flow, .DOx, Double.NaN, .DODef, .DOSat, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, .Velocity, .Depth, .Temp, .pH))
+                                                dblCalibration = CDbl(Choose(cboCategory.SelectedIndex + 1, .Flow, .DOx, Double.NaN, .DODef, .DOSat, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, .Velocity, .Depth, .Temp, .pH))
                                             End With
                                         End If
 
@@ -277,25 +275,25 @@ Partial Public Class frmReport
                                         ' minus comparison. For example, 6.2 computed and 7.0
                                         ' observed plots -0.8, so the auto Y minimum has to be
                                         ' released.
-                                        If bln2Series Then
-                                            If iCalibration = Double.NaN Then
-                                                iProjected = Double.NaN
+                                        If blnDifferences Then
+                                            If dblCalibration = Double.NaN Then
+                                                dblProjected = Double.NaN
                                             Else
-                                                iProjected = iProjected - iCalibration
+                                                dblProjected = dblProjected - dblCalibration
                                             End If
-                                            If GraphOptions.AutoY And iCalibration < 0 Then
+                                            If GraphOptions.AutoY And dblCalibration < 0 Then
                                                 chtPlot.AxisY.Min = Double.NaN
                                             End If
                                         End If
 
                                         ' In regression mode each point is (comparison, computed).
                                         ' Otherwise it is (river mile, computed).
-                                        If blnDifferences Then
-                                            ubprojected.Add(New clsChartData(iCalibration, iProjected, iReach))
+                                        If blnRegression Then
+                                            ubprojected.Add(New clsChartData(dblCalibration, dblProjected, iReach))
                                         Else
-                                            ubprojected.Add(New clsChartData(projData.Reach(iReach).RMile, iProjected, iReach))
+                                            ubprojected.Add(New clsChartData(projData.Reach(iReach).RMile, dblProjected, iReach))
                                         End If
-                                        If GraphOptions.AutoY And iProjected < 0 Then
+                                        If GraphOptions.AutoY And dblProjected < 0 Then
                                             chtPlot.AxisY.Min = Double.NaN
                                         End If
                                         If Me.GraphOptions.Label_computed_number Or Me.GraphOptions.Label_computed_name Then
@@ -317,8 +315,8 @@ Partial Public Class frmReport
                                         ' Observed points are always placed by river mile. Points
                                         ' with a NaN value are still added so the positions stay
                                         ' aligned, but they get no label.
-                                        ubcalibration.Add(New clsChartData(projData.Reach(iReach).RMile, iCalibration, iReach))
-                                        If Not Double.IsNaN(iCalibration) AndAlso (Me.GraphOptions.Label_calibration_number Or Me.GraphOptions.Label_calibration_name) Then
+                                        ubcalibration.Add(New clsChartData(projData.Reach(iReach).RMile, dblCalibration, iReach))
+                                        If Not Double.IsNaN(dblCalibration) AndAlso (Me.GraphOptions.Label_calibration_number Or Me.GraphOptions.Label_calibration_name) Then
                                             Dim ubcalibrationtext = New C1.Win.Chart.Annotation.Text()
                                             With ubcalibrationtext
                                                 ' Reach type picks the suffix: 1 gives none, 2 gives
@@ -335,18 +333,18 @@ Partial Public Class frmReport
                                     End If
 
                                     If whichChart = enumChart.chtData And Me.GraphOptions.Display_DO_standards And cboCategory.SelectedItem Like "*Dissolved Oxygen (mg/L)" Then
-                                        ubdata.Add(New clsChartData(projData.Reach(iReach).RMile, projData.Reach(iReach).DoStd.CalcMinDO, iReach))
+                                        ubStd.Add(New clsChartData(projData.Reach(iReach).RMile, projData.Reach(iReach).DoStd.CalcMinDO, iReach))
 
                                         If Me.GraphOptions.Label_DOStd_number Or Me.GraphOptions.Label_DOStd_name Then
-                                            Dim ubcalibrationtext = New C1.Win.Chart.Annotation.Text()
-                                            With ubcalibrationtext
+                                            Dim ubStdText = New C1.Win.Chart.Annotation.Text()
+                                            With ubStdText
                                                 .Content = iReach & IIf(Me.GraphOptions.Label_DOStd_name, ". " & projData.Reach(iReach).Name, Choose(projData.Reach(iReach).Type, "", " (I)", " (D)", " (T)", " (B)", " (DAM)"))
                                                 .Position = AnnotationPosition.Top
                                                 .PointIndex = iPoint
                                                 .Attachment = AnnotationAttachment.DataIndex
                                                 .SeriesIndex = chtPlot.Series.IndexOf(serDOStds)
                                             End With
-                                            lyrAnnotations.Annotations.Add(ubcalibrationtext)
+                                            lyrAnnotations.Annotations.Add(ubStdText)
                                         End If
                                     End If
 
@@ -362,46 +360,46 @@ Partial Public Class frmReport
                             If cboCategory.SelectedIndex < 10 Then
                                 If (Me.GraphOptions.Display_computed) Then
                                     ' Then check the branch itself
-                                    iProjected = CDbl(Choose(cboCategory.SelectedIndex + 1, .Flow, .DOx.CalcDO, Double.NaN, .DoDef, .DoSat, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, Double.NaN, Double.NaN, .Temp, Double.NaN))
+                                    dblProjected = CDbl(Choose(cboCategory.SelectedIndex + 1, .Flow, .DOx.CalcDO, Double.NaN, .DoDef, .DoSat, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, Double.NaN, Double.NaN, .Temp, Double.NaN))
                                     If whichChart = enumChart.chtPartition Then
                                         With version2.Branch(iBranch)
-                                            iCalibration = CDbl(Choose(cboCategory.SelectedIndex + 1, .Flow, .DOx.CalcDO, Double.NaN, .DoDef, .DoSat, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, Double.NaN, Double.NaN, Double.NaN, Double.NaN))
+                                            dblCalibration = CDbl(Choose(cboCategory.SelectedIndex + 1, .Flow, .DOx.CalcDO, Double.NaN, .DoDef, .DoSat, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, Double.NaN, Double.NaN, Double.NaN, Double.NaN))
                                         End With
                                     Else
                                         With .Calibration
-                                            iCalibration = CDbl(Choose(cboCategory.SelectedIndex + 1, .Flow, .DOx, Double.NaN, .DODef, .DOSat, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, .Velocity, .Depth, .Temp, .pH))
+                                            dblCalibration = CDbl(Choose(cboCategory.SelectedIndex + 1, .Flow, .DOx, Double.NaN, .DODef, .DOSat, .CBOD, .CBOD2, .NBOD, .NH3, .Substance, .Velocity, .Depth, .Temp, .pH))
                                         End With
                                     End If
 
-                                    If bln2Series Then
-                                        If iCalibration = Double.NaN Then
-                                            iProjected = Double.NaN
+                                    If blnDifferences Then
+                                        If dblCalibration = Double.NaN Then
+                                            dblProjected = Double.NaN
                                         Else
-                                            iProjected = iProjected - iCalibration
+                                            dblProjected = dblProjected - dblCalibration
                                         End If
 
                                     End If
 
-                                    If blnDifferences Then
-                                        ubprojected.Add(New clsChartData(iCalibration, iProjected, .DSReach))
+                                    If blnRegression Then
+                                        ubprojected.Add(New clsChartData(dblCalibration, dblProjected, .DSReach))
                                     Else
-                                        ubprojected.Add(New clsChartData(.RMile, iProjected, .DSReach))
+                                        ubprojected.Add(New clsChartData(.RMile, dblProjected, .DSReach))
                                     End If
 
                                     If Me.GraphOptions.Label_computed_number Or Me.GraphOptions.Label_computed_name Then
-                                        Dim ubenglabel As String = ""
+                                        Dim ubEndLabel As String = ""
                                         ' iReach is now the DSReach of the branch's last reach.
                                         ' The value 9999 is labelled as the end of the model. Any
                                         ' other value is labelled EOB with that reach's number and
                                         ' name.
                                         If iReach = clsProject.EOM Then
-                                            ubenglabel = "EOM" & IIf(Me.GraphOptions.Label_computed_name, " (End of Model)", "")
+                                            ubEndLabel = "EOM" & IIf(Me.GraphOptions.Label_computed_name, " (End of Model)", "")
                                         Else
-                                            ubenglabel = iReach & " (EOB)" & IIf(Me.GraphOptions.Label_computed_name, ". " & projData.Reach(iReach).Name, "")
+                                            ubEndLabel = iReach & " (EOB)" & IIf(Me.GraphOptions.Label_computed_name, ". " & projData.Reach(iReach).Name, "")
                                         End If
                                         Dim ubtext = New C1.Win.Chart.Annotation.Text()
                                         With ubtext
-                                            .Content = ubenglabel
+                                            .Content = ubEndLabel
                                             .Position = AnnotationPosition.Top
                                             .PointIndex = iPoint
                                             .Attachment = AnnotationAttachment.DataIndex
@@ -414,7 +412,7 @@ Partial Public Class frmReport
                                 End If
 
                                 If blnDraw Then
-                                    ubcalibration.Add(New clsChartData(.RMile, iCalibration, .DSReach))
+                                    ubcalibration.Add(New clsChartData(.RMile, dblCalibration, .DSReach))
                                     If Me.GraphOptions.Label_calibration_number Or Me.GraphOptions.Label_calibration_name Then
                                         Dim ubCalibrationLabel As String = ""
                                         If iReach = clsProject.EOM Then
@@ -440,28 +438,28 @@ Partial Public Class frmReport
 
                                 If whichChart = enumChart.chtData And Me.GraphOptions.Display_DO_standards Then
                                     If cboCategory.SelectedItem Like "*Dissolved Oxygen (mg/L)" Then
-                                        ubdata.Add(New clsChartData(.RMile, .DoStd.CalcMinDO, .DSReach))
+                                        ubStd.Add(New clsChartData(.RMile, .DoStd.CalcMinDO, .DSReach))
 
                                         If Me.GraphOptions.Label_DOStd_number Or Me.GraphOptions.Label_DOStd_name Then
-                                            Dim ubCalibrationLabel As String = ""
+                                            Dim ubStdLabel As String = ""
                                             If iReach = clsProject.EOM Then
-                                                ubCalibrationLabel = "EOM" & IIf(Me.GraphOptions.Label_DOStd_name, " (End of Model)", "")
+                                                ubStdLabel = "EOM" & IIf(Me.GraphOptions.Label_DOStd_name, " (End of Model)", "")
                                             Else
-                                                ubCalibrationLabel = iReach & " (EOB)" & IIf(Me.GraphOptions.Label_DOStd_name, ". " & projData.Reach(iReach).Name, "")
+                                                ubStdLabel = iReach & " (EOB)" & IIf(Me.GraphOptions.Label_DOStd_name, ". " & projData.Reach(iReach).Name, "")
                                             End If
 
-                                            Dim ubcalibrationtext = New C1.Win.Chart.Annotation.Text()
-                                            With ubcalibrationtext
-                                                .Content = ubCalibrationLabel
+                                            Dim ubStdText = New C1.Win.Chart.Annotation.Text()
+                                            With ubStdText
+                                                .Content = ubStdLabel
                                                 .Position = AnnotationPosition.Top
                                                 .PointIndex = iPoint
                                                 .Attachment = AnnotationAttachment.DataIndex
                                                 .SeriesIndex = chtPlot.Series.IndexOf(serDOStds)
                                             End With
-                                            ' ubdata(iPoint) is taken to be the branch-end
+                                            ' ubStd(iPoint) is taken to be the branch-end
                                             ' standard point. That holds when every counted reach
                                             ' above also added a standard point.
-                                            If Not Double.IsNaN(ubdata(iPoint).Y) Then lyrAnnotations.Annotations.Add(ubcalibrationtext)
+                                            If Not Double.IsNaN(ubStd(iPoint).Y) Then lyrAnnotations.Annotations.Add(ubStdText)
                                         End If
                                     End If
                                 End If
@@ -470,8 +468,8 @@ Partial Public Class frmReport
 
                         ' This runs once for each drawn branch, after that branch's points are in
                         ' place.
-                        If Me.GraphOptions.AutoX Then Call modCommon.SetAxisLimits(chtPlot, chtPlot.AxisX, Not blnDifferences)
-                        If Me.GraphOptions.AutoY Then Call modCommon.SetAxisLimits(chtPlot, chtPlot.AxisY, Not blnDifferences)
+                        If Me.GraphOptions.AutoX Then Call modCommon.SetAxisLimits(chtPlot, chtPlot.AxisX, Not blnRegression)
+                        If Me.GraphOptions.AutoY Then Call modCommon.SetAxisLimits(chtPlot, chtPlot.AxisY, Not blnRegression)
 
                         ' Bottom labels are drawn when the label option of any reach type is on.
                         If Me.GraphOptions.Label_streams Or Me.GraphOptions.Label_intakes Or Me.GraphOptions.Label_discharges Or Me.GraphOptions.Label_tributaries Or Me.GraphOptions.Label_branches Or Me.GraphOptions.Label_dams Then
