@@ -318,8 +318,7 @@ Public Class frmPrint
     End Sub
 
     Private Sub WriteExcelRow(ByVal ws As OfficeOpenXml.ExcelWorksheet, ByVal Row As Integer, ByVal r As Integer)
-        Dim Values() As Object = RowCells(r)
-        clsExcel.WriteRow(ws, Row, Values)
+        clsExcel.WriteRow(ws, Row, RowCells(r))
     End Sub
 
 #End Region
