@@ -3,7 +3,7 @@ Imports C1.Util.Win
 Imports C1.Win.FlexGrid
 Imports C1.Win.FlexGrid.Imports
 Imports C1.Win.FlexGrid.Resizing
-Imports DateTimePicker
+Imports System.Windows.Forms.DateTimePicker
 Imports SolleMex.clsProject
 Imports SolleMex.clsProject.enumDOSatMethod
 Imports SolleMex.clsProject.enumExpType

@@ -25,8 +25,3 @@ Namespace C1.Win.FlexGrid.Resizing
     Friend Class Placeholder
     End Class
 End Namespace
-
-Namespace DateTimePicker
-    Friend Class Placeholder
-    End Class
-End Namespace
