@@ -6,7 +6,7 @@ Public Class MyPrintPreviewDialog
     Inherits PrintPreviewDialog
 
     Public Sub New()
-        Dim mnuPrint As New ToolStripMenuItem("&Print", Nothing, AddressOf mnuPreview_Click, CType(Keys.Control Or Keys.P, Keys))
+        Dim mnuPrint As New ToolStripMenuItem("&Print", Nothing, AddressOf mnuPreview_Click, Keys.Control Or Keys.P)
         mnuPrint.Font = New Font(mnuPrint.Font, FontStyle.Bold)
         Dim mnuSep As New ToolStripSeparator
         Dim mnuPageSetup As New ToolStripMenuItem("&Page Setup...", Nothing, AddressOf mnuPreview_Click)
