@@ -268,7 +268,7 @@ Public Class OutputTests
         End Using
     End Sub
 
-    ' Issue 28.21: all tabs without graphs page through the calibration categories and put that
+    ' All tabs without graphs page through the calibration categories and put that
     ' combo, not the table's, back on its first item.
     <Fact>
     Public Sub AllTablesPutTheCalibrationCategoryBack()
@@ -282,7 +282,7 @@ Public Class OutputTests
         Assert.Equal(0, Report.cboCategoryCal.SelectedIndex)
     End Sub
 
-    ' Issue 18.5: Graph on a results table's menu draws it over the table; Return shows the table.
+    ' Graph on a results table's menu draws it over the table; Return shows the table.
     <Fact>
     Public Sub TableGraphAndReturn()
         Dim Table = Results().fgSummary

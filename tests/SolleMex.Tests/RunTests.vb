@@ -105,7 +105,7 @@ Public Class RunTests
         End Try
     End Sub
 
-    ' Issue 18.1: Previous Run holds what the first run computed, although the grids recompute
+    ' Previous Run holds what the first run computed, although the grids recompute
     ' the flows from the new inputs before the second run.
     <Fact>
     Public Sub PreviousRunIsWhatTheFirstRunComputed()
@@ -158,7 +158,7 @@ Public Class RunTests
         End Try
     End Sub
 
-    ' Slips 22 and 23: the summary reads each branch's own reaches, and the graph check boxes
+    ' The summary reads each branch's own reaches, and the graph check boxes
     ' keep their saved settings.
     <Fact>
     Public Sub SummaryAndCheckBoxesFollowTheData()
@@ -182,7 +182,7 @@ Public Class RunTests
         End Try
     End Sub
 
-    ' Issue 28.20: the main stem ends in a warm tributary, whose lower DO saturation leaves the
+    ' The main stem ends in a warm tributary, whose lower DO saturation leaves the
     ' model's outlet DO below every reach's minimum; the summary shows that DO at the End of Model.
     <Fact>
     Public Sub SummaryShowsALowerOutletAsEndOfModel()
@@ -204,7 +204,7 @@ Public Class RunTests
         End Try
     End Sub
 
-    ' Slips 27, 28 and 31: axis titles, substance at every reach, DO standard on minimum DO.
+    ' Axis titles, substance at every reach, DO standard on minimum DO.
     <Fact>
     Public Sub GraphsFollowTheirCategory()
         Dim frm = OpenSample()
@@ -224,7 +224,7 @@ Public Class RunTests
             rpt.cboCategoryGraph.SelectedIndex = 2
             Assert.NotNull(SeriesNamed(rpt.chtData, "Main Stem - DO Std"))
 
-            ' Issue 28.14: tributary labels ticked alone in Graph Options put Mill Creek's green
+            ' Tributary labels ticked alone in Graph Options put Mill Creek's green
             ' label at the bottom of the graph.
             rpt.TabMain.SelectedIndex = 3
             Boxes(Sub() rpt.btnOptions.PerformClick(),
@@ -246,7 +246,7 @@ Public Class RunTests
         End Try
     End Sub
 
-    ' Slips 24, 25 and 26: all tabs to a text file hold every calibration table and partition
+    ' All tabs to a text file hold every calibration table and partition
     ' graph, titled without ":".
     <Fact>
     Public Sub TextFileHoldsEveryCategory()

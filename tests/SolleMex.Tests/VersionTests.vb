@@ -104,7 +104,7 @@ Public Class VersionTests
         End Using
     End Sub
 
-    ' Issue 18.6: of two versions named B, Save to New Sag File writes the one checked.
+    ' Of two versions named B, Save to New Sag File writes the one checked.
     <Fact>
     Public Sub VersionsOfOneNameArePickedApart()
         Dim NewFile As String = TempFile()
