@@ -2,10 +2,11 @@ Imports C1.Win.Chart.Annotation
 Imports System.Reflection
 
 ''' <summary>
-''' The plain slips mended in place in the first commit's code, shown on the sample project: each
-''' test fails on the first commit's lines.
+''' The main window on the sample project: settings and property rows saved to the model, the branch
+''' grids' widths, locked cells and refresh, run warnings, report columns, the file's nitrification
+''' label and the profile labels.
 ''' </summary>
-Public Class SlipTests
+Public Class MainWindowTests
 
     Public Sub New()
         FileName = ""
