@@ -141,7 +141,7 @@ Public Class EditingTests
             Cursor.Position = frm.fgReachProp.PointToScreen(New Point(60, 28))
             frm.fgReachProp.GetType.GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.fgReachProp, {New MouseEventArgs(MouseButtons.None, 0, 60, 28, 0)})
             Assert.Equal("General", frm.ToolTip.GetToolTip(frm.fgReachProp))
-            ThisProject.ProjectData.Branch(2).DSReach = 9999
+            ThisProject.ProjectData.Branch(2).DSReach = EOM
             Answer("OK")
             frm.btnCheck.PerformClick()
             Assert.True(frm.picRed.Visible)

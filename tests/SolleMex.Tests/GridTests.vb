@@ -53,7 +53,7 @@ Public Class GridTests
             frm.cboBranch.SelectedIndex = 2
             With ThisProject.ProjectData
                 Assert.Equal("Main Stem", .Branch(1).Name)
-                Assert.Equal(9999, .Branch(1).DSReach)
+                Assert.Equal(EOM, .Branch(1).DSReach)
                 Assert.True(.Branch(1).DepthFlag)
                 Assert.Equal(enumReaerationEqn.reTsivoglou, .Branch(1).ReaerationEqn)
                 Assert.Equal(10.5, .Branch(1).DobbinsCoef)

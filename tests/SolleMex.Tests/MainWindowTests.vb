@@ -168,8 +168,8 @@ Public Class MainWindowTests
             frm.TabMain.SelectedIndex = 4
             frm.chkReachNumbers.Checked = True
             Dim Labels = CType(GetType(frmMain).GetField("lyrProfile", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), AnnotationLayer).Annotations.Cast(Of Text)
-            Assert.DoesNotContain("9999", Labels.Select(Function(t) CStr(t.Content)))
-            Dim EOM = Labels.Single(Function(t) CStr(t.Content) = "EOM")
+            Assert.DoesNotContain("9999", Labels.Select(Function(t) t.Content))
+            Dim EOM = Labels.Single(Function(t) t.Content = "EOM")
             Assert.Equal(CType(frm.chtProfile.Series(EOM.SeriesIndex).DataSource, IList).Count - 1, EOM.PointIndex)
         End Using
     End Sub
