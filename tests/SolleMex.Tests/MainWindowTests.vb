@@ -2,10 +2,11 @@ Imports C1.Win.Chart.Annotation
 Imports System.Reflection
 
 ''' <summary>
-''' The plain slips mended in place in the first commit's code, shown on the sample project: each
-''' test fails on the first commit's lines.
+''' The main window on the sample project: settings and property rows saved to the model, the branch
+''' grids' widths, locked cells and refresh, run warnings, report columns, the file's nitrification
+''' label and the profile labels.
 ''' </summary>
-Public Class SlipTests
+Public Class MainWindowTests
 
     Public Sub New()
         FileName = ""
@@ -167,8 +168,8 @@ Public Class SlipTests
             frm.TabMain.SelectedIndex = 4
             frm.chkReachNumbers.Checked = True
             Dim Labels = CType(GetType(frmMain).GetField("lyrProfile", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), AnnotationLayer).Annotations.Cast(Of Text)
-            Assert.DoesNotContain("9999", Labels.Select(Function(t) CStr(t.Content)))
-            Dim EOM = Labels.Single(Function(t) CStr(t.Content) = "EOM")
+            Assert.DoesNotContain("9999", Labels.Select(Function(t) t.Content))
+            Dim EOM = Labels.Single(Function(t) t.Content = "EOM")
             Assert.Equal(CType(frm.chtProfile.Series(EOM.SeriesIndex).DataSource, IList).Count - 1, EOM.PointIndex)
         End Using
     End Sub
