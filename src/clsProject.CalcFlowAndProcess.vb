@@ -574,7 +574,7 @@ Partial Friend Class clsProject
                 Next
 
                 'Get branch type counts
-                For BranchType As Integer = enumBranchType.btMainStream To enumBranchType.btIntake
+                For BranchType As Integer = enumBranchType.btMainStem To enumBranchType.btSubBranchMax
                     For Branch As Integer = 1 To .NumBranches
                         With .Branch(Branch)
                             If .Type = BranchType Then

@@ -7,7 +7,7 @@ Partial Friend Class clsProject
     Private Const Dashes As String = "- - -"
 
 
-#Region "GetReportVar"
+#Region "GetReportHdg, GetReportHW and GetReportSF"
 
     ''' <summary>
     ''' Returns the Stream Variable Heading requested
