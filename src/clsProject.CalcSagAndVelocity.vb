@@ -12,7 +12,7 @@ Partial Friend Class clsProject
         Dim b As Integer
         Dim j As Integer
         Dim r As Integer
-        Dim NumReaches As Integer
+        Dim ReachInBranch As Integer
         Dim i As Integer
 
         Try
@@ -70,7 +70,7 @@ Partial Friend Class clsProject
                             'Calc initial partial pressure components at U/S limit of down stream calcs
                             CalcPartn(r)
 
-                            For NumReaches = 1 To .Branch(b).NumReaches
+                            For ReachInBranch = 1 To .Branch(b).NumReaches
 
                                 ' Reset every reach so that an inhibition from an earlier run or
                                 ' reach never lingers. Only stream reaches apply it to K3d.
@@ -91,7 +91,7 @@ Partial Friend Class clsProject
                                         End If
 
                                     Case enumReachType.rtDischarge, enumReachType.rtTributary, enumReachType.rtBranch
-                                        CalcMassBal(b, NumReaches, r)
+                                        CalcMassBal(b, ReachInBranch, r)
                                         If .xReach.DOx.CalcDO < .xReach.DoMin Then
                                             .xReach.DoMin = .xReach.DOx.CalcDO
                                             .xReach.DoMinRMile = .Reach(r).RMile
@@ -99,7 +99,7 @@ Partial Friend Class clsProject
 
                                     Case enumReachType.rtStream
                                         'Calc mass balance and all reaction rates
-                                        CalcMassBal(b, NumReaches, r)
+                                        CalcMassBal(b, ReachInBranch, r)
                                         If .xReach.DOx.CalcDO < .xReach.DoMin Then
                                             .xReach.DoMin = .xReach.DOx.CalcDO
                                             .xReach.DoMinRMile = .Reach(r).RMile
@@ -290,7 +290,7 @@ Partial Friend Class clsProject
                                 .Reach(r).DoMinRMile = .xReach.DoMinRMile
 
                                 'Is this the downstream reach of the branch?
-                                If NumReaches < .Branch(b).NumReaches Then
+                                If ReachInBranch < .Branch(b).NumReaches Then
 
                                     r = .Reach(r).DSReach                       ' Get next downstream reach number
 
@@ -493,7 +493,7 @@ Partial Friend Class clsProject
     Public Sub CalcTot()
         Dim b As Integer
         Dim r As Integer
-        Dim NumReaches As Integer
+        Dim ReachInBranch As Integer
         Dim i As Integer
         Dim dVel As Double
 
@@ -533,7 +533,7 @@ Partial Friend Class clsProject
                         ' and Branch.Tot is the time through the whole branch.
                         .Reach(r).SumTot = 0.0
 
-                        For NumReaches = 1 To .Branch(b).NumReaches
+                        For ReachInBranch = 1 To .Branch(b).NumReaches
                             'Get the Running total of Tot from the previous U/S reaches
                             Dim dTot As Double
                             dTot = 0.0
@@ -541,7 +541,7 @@ Partial Friend Class clsProject
                                 dTot = .Reach(r).Tot
                             End If
                             dTot += .Reach(r).SumTot
-                            If NumReaches < .Branch(b).NumReaches Then
+                            If ReachInBranch < .Branch(b).NumReaches Then
                                 r = .Reach(r).DSReach
                                 .Reach(r).SumTot = dTot
                             Else 'End of branch reached - save results
@@ -750,7 +750,7 @@ Private Function CalcVelCoef(ByVal rX As Integer) As Double
         Dim b As Integer
         Dim r As Integer
         Dim VelType As Integer
-        Dim NumReaches As Integer
+        Dim ReachInBranch As Integer
 
         Try
 
@@ -767,7 +767,7 @@ Private Function CalcVelCoef(ByVal rX As Integer) As Double
                         If .Branch(b).Type = br Then
 
                             r = .Branch(b).USReach
-                            For NumReaches = 1 To .Branch(b).NumReaches
+                            For ReachInBranch = 1 To .Branch(b).NumReaches
                                 If .Reach(r).Type = enumReachType.rtStream Then
                                     If .Reach(r).Velocity.Type = enumInputType.itInput Then
                                         ' Entered velocities bypass the range check below.
@@ -782,9 +782,9 @@ Private Function CalcVelCoef(ByVal rX As Integer) As Double
                                                     ' stopping the run.
                                                     Try
                                                         .Velocity.CalcVelocity = Soil(VelType).Bo * _
-                                                        ((CalcFlowAvg(b, NumReaches, r)) ^ Soil(VelType).Qa) * _
+                                                        ((CalcFlowAvg(b, ReachInBranch, r)) ^ Soil(VelType).Qa) * _
                                                         (.Slope * ProjectData.ScaleFactor.Slope) ^ Soil(VelType).Sb * _
-                                                        ((CalcAreaAvg(b, NumReaches, r)) ^ Soil(VelType).Ac) * _
+                                                        ((CalcAreaAvg(b, ReachInBranch, r)) ^ Soil(VelType).Ac) * _
                                                         (.Length) ^ Soil(VelType).Ld
                                                     Catch ex As Exception
                                                         .Velocity.CalcVelocity = 0.0
@@ -803,7 +803,7 @@ Private Function CalcVelCoef(ByVal rX As Integer) As Double
                                                     Try
                                                         .Velocity.CalcVelocity = _
                                                         (CalcVelCoef(r) * ProjectData.ScaleFactor.Velocity.Coefficient) * _
-                                                        ((CalcFlowAvg(b, NumReaches, r)) ^ _
+                                                        ((CalcFlowAvg(b, ReachInBranch, r)) ^ _
                                                         (.Velocity.Exponent * ProjectData.ScaleFactor.Velocity.Exponent))
                                                     Catch ex As Exception
                                                         .Velocity.CalcVelocity = 0.0
@@ -832,10 +832,10 @@ Private Function CalcVelCoef(ByVal rX As Integer) As Double
                                 If .Reach(r).Velocity.CalcVelocity < 0.0 Then .Reach(r).Velocity.CalcVelocity = 0.0
 
                                 'Find the downstream reach number of the current reach
-                                If NumReaches < .Branch(b).NumReaches Then
+                                If ReachInBranch < .Branch(b).NumReaches Then
                                     r = .Reach(r).DSReach
                                 End If
-                            Next 'NumReachesInBranch
+                            Next 'ReachInBranch
                         End If
                     Next 'b
                 Next 'branchtype
@@ -852,7 +852,7 @@ Private Function CalcVelCoef(ByVal rX As Integer) As Double
 
         Try
             With ProjectData
-                Dim NumReaches As Integer
+                Dim ReachInBranch As Integer
 
                 'Calculate width for entire system
                 'Order is irrelevant
@@ -861,7 +861,7 @@ Private Function CalcVelCoef(ByVal rX As Integer) As Double
                         If .Branch(BranchNum).Type = br Then
 
                             r = .Branch(BranchNum).USReach
-                            For NumReaches = 1 To .Branch(BranchNum).NumReaches
+                            For ReachInBranch = 1 To .Branch(BranchNum).NumReaches
 
                                 If .Reach(r).Type = enumReachType.rtStream Then
                                     Dim dArea As Double
@@ -869,7 +869,7 @@ Private Function CalcVelCoef(ByVal rX As Integer) As Double
                                     Try
                                         ' Width = flow / (velocity * depth). Zero velocity or
                                         ' depth yields infinity or NaN, which is stored as 0.
-                                        dArea = CalcFlowAvg(BranchNum, NumReaches, r) / (.Reach(r).Velocity.CalcVelocity * ProjectData.ScaleFactor.Velocity.Velocity)
+                                        dArea = CalcFlowAvg(BranchNum, ReachInBranch, r) / (.Reach(r).Velocity.CalcVelocity * ProjectData.ScaleFactor.Velocity.Velocity)
                                         .Reach(r).Width = dArea / (.Reach(r).Depth.CalcDepth * ProjectData.ScaleFactor.Depth)
                                         If Double.IsNaN(.Reach(r).Width) OrElse Double.IsInfinity(.Reach(r).Width) Then
                                             .Reach(r).Width = 0.0
@@ -882,10 +882,10 @@ Private Function CalcVelCoef(ByVal rX As Integer) As Double
                                 End If
 
                                 'Find the downstream reach number of the current reach
-                                If NumReaches < .Branch(BranchNum).NumReaches Then
+                                If ReachInBranch < .Branch(BranchNum).NumReaches Then
                                     r = .Reach(r).DSReach
                                 End If
-                            Next 'NumReachesInBranch
+                            Next 'ReachInBranch
                         End If
                     Next 'b
                 Next 'branchtype
